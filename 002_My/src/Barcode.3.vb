@@ -1,0 +1,443 @@
+Partial Public Class Barcode
+    Inherits System.Windows.Forms.UserControl
+
+    Private cw As String
+    Private eg As Boolean
+    Private cx As BarcodeTextAlignEnum
+    Private ds As System.Drawing.Color
+    Private dr As System.Drawing.Font
+
+    ''' <summary>
+    ''' Draws a Code 93 symbol for cw into the width-by-height area of g, with fonts scaled by ff
+    ''' percent. The drawn order is the index-47 pattern, one or two symbols per character, two
+    ''' check symbols, the index-47 pattern again, and a termination bar.
+    ''' </summary>
+    Private Sub BC_Code93(ByVal g As System.Drawing.Graphics, ByVal width As Integer, ByVal height As Integer, ByVal ff As Integer)
+        Dim LittleCode As Integer
+        Dim BigCode As Integer
+        Dim i As Integer
+        Dim j As Integer
+        Dim c As Integer
+        Dim CheckSum As Integer
+        Dim s As System.Drawing.StringFormat
+        Dim StartPoint As Integer
+        Dim StartTop As Integer
+        Dim realwidth As Integer
+        Dim MyBarcodeGraphics As System.Drawing.Drawing2D.GraphicsPath
+        Dim rect As System.Drawing.RectangleF
+        Dim strTextRect As System.Drawing.RectangleF
+        Dim BarcodeHeight As Integer
+        Dim BarcodeText As String
+        Dim PointArray() As System.Drawing.PointF
+        Dim i_text As Integer
+        Dim StringLengthInPixels As Single
+        Dim TM As System.Drawing.SizeF
+
+        StartPoint = 0
+        StartTop = 0
+        realwidth = 1
+
+        s = New System.Drawing.StringFormat
+        BarcodeText = Me.cw
+        MyBarcodeGraphics = New System.Drawing.Drawing2D.GraphicsPath
+        Dim BarcodeIsGood As Boolean = True
+        ' Only characters with codes 0 to 127 pass. Null or empty text, or any other character,
+        ' shows the error message instead.
+        If String.IsNullOrEmpty(BarcodeText) Then
+            BarcodeIsGood = False
+        Else
+            For i = 0 To BarcodeText.Length - 1
+                If Asc(BarcodeText.Substring(i, 1)) < 0 OrElse Asc(BarcodeText.Substring(i, 1)) > 127 Then
+                    BarcodeIsGood = False
+                    Exit For
+                End If
+            Next
+        End If
+        ' This path returns before Draw_Border, so an invalid code is drawn without a border.
+        If Not BarcodeIsGood Then
+            ' The font size scales by ff percent, so 12 pt at ff 50 draws at 6 pt.
+            g.DrawString("Invalid Code:" & vbLf & BarcodeText, New System.Drawing.Font(Me.dr.Name, CType(Me.dr.SizeInPoints * ff / 100, Single), Me.dr.Style), New System.Drawing.SolidBrush(Me.ds), StartPoint, StartTop)
+            Exit Sub
+        End If
+        ' j counts drawn data symbols. A character whose BigCode comes back other than -1 takes
+        ' two.
+        j = 0
+        For i = 0 To BarcodeText.Length - 1
+            Code93.Code93Extended_Split(Asc(BarcodeText.Substring(i, 1)), LittleCode, BigCode)
+            j = j + 1
+            If BigCode <> (-1) Then
+                j = j + 1
+            End If
+        Next
+        TM = g.MeasureString("Z", New System.Drawing.Font(Me.dr.Name, CType(Me.dr.SizeInPoints * ff / 100, Single), Me.dr.Style), New System.Drawing.SizeF(0F, 0F), New System.Drawing.StringFormat)
+        ' The formula counts nine modules per symbol, four extra symbols besides the data, and one
+        ' termination module. Example: two one-symbol characters give (2+4)*9+1 = 55 modules, so a
+        ' width of 220 gives 4. CInt rounds, and any result below 1 is forced to 1.
+        realwidth = CInt(width / ((j + 4) * 9 + 1))
+        If realwidth <= 0 Then
+            realwidth = 1
+        End If
+        If Me.eg = False Then
+            BarcodeHeight = height
+        Else
+            ' TM.Height, measured from "Z", reserves one text line. The bars keep at least 1 pixel
+            ' of height when the control is too short.
+            BarcodeHeight = height - TM.Height
+            If BarcodeHeight <= 0 Then
+                BarcodeHeight = 1
+            End If
+            ' Top alignments push the bars down by one text line, and bottom alignments place the
+            ' text below the bars. An alignment not listed leaves the text rectangle at 0,0 with
+            ' the default format.
+            Select Case Me.cx
+                Case BarcodeTextAlignEnum.TopLeft
+                    strTextRect.X = 0
+                    strTextRect.Y = 0
+                    StartTop = StartTop + TM.Height
+                    s.Alignment = System.Drawing.StringAlignment.Near
+                    s.LineAlignment = System.Drawing.StringAlignment.Near
+                Case BarcodeTextAlignEnum.TopCenter
+                    strTextRect.X = 0
+                    strTextRect.Y = 0
+                    StartTop = StartTop + TM.Height
+                    s.Alignment = System.Drawing.StringAlignment.Center
+                    s.LineAlignment = System.Drawing.StringAlignment.Near
+                Case BarcodeTextAlignEnum.TopRight
+                    strTextRect.X = 0
+                    strTextRect.Y = 0
+                    StartTop = StartTop + TM.Height
+                    s.Alignment = System.Drawing.StringAlignment.Far
+                    s.LineAlignment = System.Drawing.StringAlignment.Near
+                Case BarcodeTextAlignEnum.TopJustify
+                    strTextRect.X = 0
+                    strTextRect.Y = 0
+                    StartTop = StartTop + TM.Height
+                    s.Alignment = System.Drawing.StringAlignment.Near
+                    s.LineAlignment = System.Drawing.StringAlignment.Near
+                Case BarcodeTextAlignEnum.BottomLeft
+                    strTextRect.X = 0
+                    strTextRect.Y = BarcodeHeight
+                    s.Alignment = System.Drawing.StringAlignment.Near
+                    s.LineAlignment = System.Drawing.StringAlignment.Far
+                Case BarcodeTextAlignEnum.BottomCenter
+                    strTextRect.X = 0
+                    strTextRect.Y = BarcodeHeight
+                    s.Alignment = System.Drawing.StringAlignment.Center
+                    s.LineAlignment = System.Drawing.StringAlignment.Far
+                Case BarcodeTextAlignEnum.BottomRight
+                    strTextRect.X = 0
+                    strTextRect.Y = BarcodeHeight
+                    s.Alignment = System.Drawing.StringAlignment.Far
+                    s.LineAlignment = System.Drawing.StringAlignment.Far
+                Case BarcodeTextAlignEnum.BottomJustify
+                    strTextRect.X = 0
+                    strTextRect.Y = BarcodeHeight
+                    s.Alignment = System.Drawing.StringAlignment.Near
+                    s.LineAlignment = System.Drawing.StringAlignment.Far
+            End Select
+        End If
+
+        ' Patterns are read one module at a time. A "1" adds a dark bar realwidth wide, other
+        ' digits leave a gap, and StartPoint advances either way. The pattern at index 47 is drawn
+        ' both before the data and after the check symbols.
+        For i = 0 To Code93.Code93_Code(47).Length - 1
+            If CInt(Code93.Code93_Code(47).Substring(i, 1)) = 1 Then
+                MyBarcodeGraphics.AddRectangle(New System.Drawing.Rectangle(StartPoint, 0, realwidth, BarcodeHeight))
+            End If
+            StartPoint = StartPoint + realwidth
+        Next
+
+        For i = 0 To BarcodeText.Length - 1
+            Code93.Code93Extended_Split(Asc(BarcodeText.Substring(i, 1)), LittleCode, BigCode)
+            For j = 0 To Code93.Code93_Code(LittleCode).Length - 1
+                If CInt(Code93.Code93_Code(LittleCode).Substring(j, 1)) = 1 Then
+                    MyBarcodeGraphics.AddRectangle(New System.Drawing.Rectangle(StartPoint, 0, realwidth, BarcodeHeight))
+                End If
+                StartPoint = StartPoint + realwidth
+            Next
+            If BigCode <> (-1) Then
+                For j = 0 To Code93.Code93_Code(BigCode).Length - 1
+                    If CInt(Code93.Code93_Code(BigCode).Substring(j, 1)) = 1 Then
+                        MyBarcodeGraphics.AddRectangle(New System.Drawing.Rectangle(StartPoint, 0, realwidth, BarcodeHeight))
+                    End If
+                    StartPoint = StartPoint + realwidth
+                Next
+            End If
+        Next
+
+        ' The first check value weights each symbol 1, 2, ... counting from the rightmost drawn
+        ' symbol, wraps back to 1 after 20, and is taken mod 47. Walking right to left, BigCode is
+        ' added before LittleCode because it is drawn after it.
+        CheckSum = 0
+        c = 1
+        For i = BarcodeText.Length - 1 To 0 Step -1
+            Code93.Code93Extended_Split(Asc(BarcodeText.Substring(i, 1)), LittleCode, BigCode)
+            If BigCode <> (-1) Then
+                CheckSum = CheckSum + BigCode * c
+                c += 1 : If c > 20 Then c = 1
+            End If
+            CheckSum = CheckSum + LittleCode * c
+            c += 1 : If c > 20 Then c = 1
+        Next
+        CheckSum = CheckSum Mod 47
+        For i = 0 To Code93.Code93_Code(CheckSum).Length - 1
+            If CInt(Code93.Code93_Code(CheckSum).Substring(i, 1)) = 1 Then
+                MyBarcodeGraphics.AddRectangle(New System.Drawing.Rectangle(StartPoint, 0, realwidth, BarcodeHeight))
+            End If
+            StartPoint = StartPoint + realwidth
+        Next
+        ' CheckSum is not reset and c starts at 2, so the first check value joins this sum with
+        ' weight 1 and the data weights continue from 2, wrapping back to 1 after 15. Example: one
+        ' character with LittleCode 10 gives a first check of 10, then (10*1 + 10*2) mod 47 = 30.
+        c = 2
+        For i = BarcodeText.Length - 1 To 0 Step -1
+            Code93.Code93Extended_Split(Asc(BarcodeText.Substring(i, 1)), LittleCode, BigCode)
+            If BigCode <> (-1) Then
+                CheckSum = CheckSum + BigCode * c
+                c += 1 : If c > 15 Then c = 1
+            End If
+            CheckSum = CheckSum + LittleCode * c
+            c += 1 : If c > 15 Then c = 1
+        Next
+        CheckSum = CheckSum Mod 47
+        For i = 0 To Code93.Code93_Code(CheckSum).Length - 1
+            If CInt(Code93.Code93_Code(CheckSum).Substring(i, 1)) = 1 Then
+                MyBarcodeGraphics.AddRectangle(New System.Drawing.Rectangle(StartPoint, 0, realwidth, BarcodeHeight))
+            End If
+            StartPoint = StartPoint + realwidth
+        Next
+        For i = 0 To Code93.Code93_Code(47).Length - 1
+            If CInt(Code93.Code93_Code(47).Substring(i, 1)) = 1 Then
+                MyBarcodeGraphics.AddRectangle(New System.Drawing.Rectangle(StartPoint, 0, realwidth, BarcodeHeight))
+            End If
+            StartPoint = StartPoint + realwidth
+        Next
+        ' This one-module termination bar follows the closing pattern.
+        MyBarcodeGraphics.AddRectangle(New System.Drawing.Rectangle(StartPoint, 0, realwidth, BarcodeHeight))
+
+        ' The matrix maps the path's bounding box onto the bar area from (0, StartTop), width+1
+        ' across and BarcodeHeight down. The bars are therefore stretched to the control size, and
+        ' realwidth only fixes their integer proportions before that scaling.
+        rect = MyBarcodeGraphics.GetBounds()
+        rect = New System.Drawing.RectangleF(rect.X, rect.Y, rect.Width + 1, rect.Height)
+        PointArray = New System.Drawing.PointF(2) {}
+        PointArray(0) = New System.Drawing.PointF(0, StartTop)
+        PointArray(1) = New System.Drawing.PointF(width + 1, StartTop)
+        PointArray(2) = New System.Drawing.PointF(0, StartTop + BarcodeHeight)
+        MyBarcodeGraphics.Transform(New System.Drawing.Drawing2D.Matrix(rect, PointArray))
+        g.SmoothingMode = System.Drawing.Drawing2D.SmoothingMode.Default
+        g.FillPath(New System.Drawing.SolidBrush(Me.ds), MyBarcodeGraphics)
+        MyBarcodeGraphics.Dispose()
+
+        If Me.eg = True Then
+            strTextRect.Width = width
+            strTextRect.Height = TM.Height
+            If Me.cx = BarcodeTextAlignEnum.TopJustify OrElse Me.cx = BarcodeTextAlignEnum.BottomJustify Then
+                ' Each character gets a box one "Z" wide, stepped so the last box ends at the
+                ' right edge. Example: width 200, "Z" width 10 and five characters give a step of
+                ' 47.5, with the last box at 190. With one character the divisor is zero and
+                ' floating division gives a non-finite step without throwing. The loop ends before
+                ' that step is used.
+                StringLengthInPixels = (strTextRect.Width - TM.Width) / (BarcodeText.Length - 1)
+                strTextRect.Width = TM.Width
+                For i_text = 0 To BarcodeText.Length - 1
+                    g.DrawString(BarcodeText.Substring(i_text, 1), New System.Drawing.Font(Me.dr.Name, CType(Me.dr.SizeInPoints * ff / 100, Single), Me.dr.Style), New System.Drawing.SolidBrush(Me.ds), strTextRect, s)
+                    strTextRect.X = strTextRect.X + StringLengthInPixels
+                Next
+            Else
+                g.DrawString(BarcodeText, New System.Drawing.Font(Me.dr.Name, CType(Me.dr.SizeInPoints * ff / 100, Single), Me.dr.Style), New System.Drawing.SolidBrush(Me.ds), strTextRect, s)
+            End If
+        End If
+        Draw_Border(g, width, height, ff, False)
+    End Sub
+
+
+    ''' <summary>
+    ''' Draws a Codabar symbol for cw. The text is upper-cased before checking, so the error message
+    ''' also shows the upper-cased form.
+    ''' </summary>
+    Private Sub BC_Codabar(ByVal g As System.Drawing.Graphics, ByVal width As Integer, ByVal height As Integer, ByVal ff As Integer)
+        Dim i As Integer
+        Dim j As Integer
+        Dim StartPoint As Integer
+        Dim StartTop As Integer
+        Dim realwidth As Integer
+        Dim MyBarcodeGraphics As System.Drawing.Drawing2D.GraphicsPath
+        Dim rect As System.Drawing.RectangleF
+        Dim strTextRect As System.Drawing.RectangleF
+        Dim BarcodeHeight As Integer
+        Dim BarcodeText As String
+        Dim PointArray() As System.Drawing.PointF
+        Dim i_text As Integer
+        Dim StringLengthInPixels As Single
+        Dim TM As System.Drawing.SizeF
+        Dim s As System.Drawing.StringFormat
+        Dim start_ As Integer
+        Dim certain_width As Integer
+
+        StartPoint = 0
+        StartTop = 0
+        realwidth = 1
+
+        s = New System.Drawing.StringFormat
+        BarcodeText = Me.cw
+        MyBarcodeGraphics = New System.Drawing.Drawing2D.GraphicsPath
+
+        Dim BarcodeIsGood As Boolean = True
+        ' At least three characters are required. The first and last must be in dd, and the rest
+        ' in de.
+        If String.IsNullOrEmpty(BarcodeText) OrElse BarcodeText.Length <= 2 Then
+            BarcodeIsGood = False
+        Else
+            BarcodeText = BarcodeText.ToUpper
+            For i = 0 To BarcodeText.Length - 1
+                If i = 0 Then
+                    If Not Codabar.dd.Contains(BarcodeText.Substring(i, 1)) Then
+                        BarcodeIsGood = False
+                        Exit For
+                    End If
+                ElseIf i = BarcodeText.Length - 1 Then
+                    If Not Codabar.dd.Contains(BarcodeText.Substring(i, 1)) Then
+                        BarcodeIsGood = False
+                        Exit For
+                    End If
+                Else
+                    If Not Codabar.de.Contains(BarcodeText.Substring(i, 1)) Then
+                        BarcodeIsGood = False
+                        Exit For
+                    End If
+                End If
+            Next
+        End If
+        ' As in BC_Code93, this path returns before Draw_Border, so no border is drawn.
+        If Not BarcodeIsGood Then
+            g.DrawString("Invalid Code:" & vbLf & BarcodeText, New System.Drawing.Font(Me.dr.Name, CType(Me.dr.SizeInPoints * ff / 100, Single), Me.dr.Style), New System.Drawing.SolidBrush(Me.ds), StartPoint, StartTop)
+            Exit Sub
+        End If
+
+        ' certain_width sums the per-character module widths, and the divisor adds one module for
+        ' each of the Length - 1 gaps between characters. Example: widths summing to 40 over 4
+        ' characters with width 215 give CInt(215 / 43) = 5.
+        certain_width = 0
+        For i = 0 To BarcodeText.Length - 1
+            certain_width = certain_width + Codabar.Codabar_Width(BarcodeText.Substring(i, 1))
+        Next
+
+        TM = g.MeasureString("Z", New System.Drawing.Font(Me.dr.Name, CType(Me.dr.SizeInPoints * ff / 100, Single), Me.dr.Style), New System.Drawing.SizeF(0F, 0F), New System.Drawing.StringFormat)
+
+        realwidth = CInt(width / (certain_width + BarcodeText.Length - 1))
+        If realwidth <= 0 Then
+            realwidth = 1
+        End If
+
+        If Me.eg = False Then
+            BarcodeHeight = height
+        Else
+            BarcodeHeight = height - TM.Height
+            If BarcodeHeight <= 0 Then
+                BarcodeHeight = 1
+            End If
+            Select Case Me.cx
+                Case BarcodeTextAlignEnum.TopLeft
+                    strTextRect.X = 0
+                    strTextRect.Y = 0
+                    StartTop = StartTop + TM.Height
+                    s.Alignment = System.Drawing.StringAlignment.Near
+                    s.LineAlignment = System.Drawing.StringAlignment.Near
+                Case BarcodeTextAlignEnum.TopCenter
+                    strTextRect.X = 0
+                    strTextRect.Y = 0
+                    StartTop = StartTop + TM.Height
+                    s.Alignment = System.Drawing.StringAlignment.Center
+                    s.LineAlignment = System.Drawing.StringAlignment.Near
+                Case BarcodeTextAlignEnum.TopRight
+                    strTextRect.X = 0
+                    strTextRect.Y = 0
+                    StartTop = StartTop + TM.Height
+                    s.Alignment = System.Drawing.StringAlignment.Far
+                    s.LineAlignment = System.Drawing.StringAlignment.Near
+                Case BarcodeTextAlignEnum.TopJustify
+                    strTextRect.X = 0
+                    strTextRect.Y = 0
+                    StartTop = StartTop + TM.Height
+                    s.Alignment = System.Drawing.StringAlignment.Near
+                    s.LineAlignment = System.Drawing.StringAlignment.Near
+                Case BarcodeTextAlignEnum.BottomLeft
+                    strTextRect.X = 0
+                    strTextRect.Y = BarcodeHeight
+                    s.Alignment = System.Drawing.StringAlignment.Near
+                    s.LineAlignment = System.Drawing.StringAlignment.Far
+                Case BarcodeTextAlignEnum.BottomCenter
+                    strTextRect.X = 0
+                    strTextRect.Y = BarcodeHeight
+                    s.Alignment = System.Drawing.StringAlignment.Center
+                    s.LineAlignment = System.Drawing.StringAlignment.Far
+                Case BarcodeTextAlignEnum.BottomRight
+                    strTextRect.X = 0
+                    strTextRect.Y = BarcodeHeight
+                    s.Alignment = System.Drawing.StringAlignment.Far
+                    s.LineAlignment = System.Drawing.StringAlignment.Far
+                Case BarcodeTextAlignEnum.BottomJustify
+                    strTextRect.X = 0
+                    strTextRect.Y = BarcodeHeight
+                    s.Alignment = System.Drawing.StringAlignment.Near
+                    s.LineAlignment = System.Drawing.StringAlignment.Far
+            End Select
+        End If
+
+        ' Pattern positions alternate bar, space, bar. A 1 marks a wide element two modules
+        ' across, and any other digit marks a narrow one.
+        For i = 0 To BarcodeText.Length - 1
+            start_ = Codabar.dc.IndexOf(BarcodeText.Substring(i, 1))
+            For j = 0 To Codabar.df(start_).Length - 1
+                If (j + 1) Mod 2 <> 0 Then
+                    If CInt(Codabar.df(start_).Substring(j, 1)) = 1 Then
+                        MyBarcodeGraphics.AddRectangle(New System.Drawing.Rectangle(StartPoint, 0, realwidth * 2, BarcodeHeight))
+                        StartPoint = StartPoint + realwidth * 2
+                    Else
+                        MyBarcodeGraphics.AddRectangle(New System.Drawing.Rectangle(StartPoint, 0, realwidth, BarcodeHeight))
+                        StartPoint = StartPoint + realwidth
+                    End If
+                Else
+                    If CInt(Codabar.df(start_).Substring(j, 1)) = 1 Then
+                        StartPoint = StartPoint + realwidth * 2
+                    Else
+                        StartPoint = StartPoint + realwidth
+                    End If
+                End If
+            Next
+            ' A one-module gap follows every character. The gap after the last character is not
+            ' filled, so it lies outside the bounds and the scaling below drops it.
+            StartPoint = StartPoint + realwidth
+        Next
+
+        rect = MyBarcodeGraphics.GetBounds()
+        rect = New System.Drawing.RectangleF(rect.X, rect.Y, rect.Width + 1, rect.Height)
+        PointArray = New System.Drawing.PointF(2) {}
+        PointArray(0) = New System.Drawing.PointF(0, StartTop)
+        PointArray(1) = New System.Drawing.PointF(width + 1, StartTop)
+        PointArray(2) = New System.Drawing.PointF(0, StartTop + BarcodeHeight)
+        MyBarcodeGraphics.Transform(New System.Drawing.Drawing2D.Matrix(rect, PointArray))
+        g.SmoothingMode = System.Drawing.Drawing2D.SmoothingMode.Default
+        g.FillPath(New System.Drawing.SolidBrush(Me.ds), MyBarcodeGraphics)
+        MyBarcodeGraphics.Dispose()
+
+        If Me.eg = True Then
+            strTextRect.Width = width
+            strTextRect.Height = TM.Height
+            If Me.cx = BarcodeTextAlignEnum.TopJustify OrElse Me.cx = BarcodeTextAlignEnum.BottomJustify Then
+                ' Length is at least 3 here, so the divisor is never zero.
+                StringLengthInPixels = (strTextRect.Width - TM.Width) / (BarcodeText.Length - 1)
+                strTextRect.Width = TM.Width
+                For i_text = 0 To BarcodeText.Length - 1
+                    g.DrawString(BarcodeText.Substring(i_text, 1), New System.Drawing.Font(Me.dr.Name, CType(Me.dr.SizeInPoints * ff / 100, Single), Me.dr.Style), New System.Drawing.SolidBrush(Me.ds), strTextRect, s)
+                    strTextRect.X = strTextRect.X + StringLengthInPixels
+                Next
+            Else
+                g.DrawString(BarcodeText, New System.Drawing.Font(Me.dr.Name, CType(Me.dr.SizeInPoints * ff / 100, Single), Me.dr.Style), New System.Drawing.SolidBrush(Me.ds), strTextRect, s)
+            End If
+        End If
+        Draw_Border(g, width, height, ff, False)
+    End Sub
+
+End Class
