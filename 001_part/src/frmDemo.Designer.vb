@@ -82,7 +82,7 @@ Partial Class frmDemo
         Me.txtLeftGap = New System.Windows.Forms.ToolStripTextBox()
         Me.ToolStripLabel4 = New System.Windows.Forms.ToolStripLabel()
         Me.txtTopGap = New System.Windows.Forms.ToolStripTextBox()
-        Me.MstBarcode1 = New BaiqiSoft.BarcodeControl.MstBarcode()
+        Me.MstBarcode1 = New Barcode()
         Me.picFrame = New System.Windows.Forms.PictureBox()
         Me.btnDllSample = New System.Windows.Forms.Button()
         Me.MenuStrip1.SuspendLayout()
@@ -557,7 +557,7 @@ Partial Class frmDemo
         '
         Me.MstBarcode1.BarcodeHeight = 100.0!
         Me.MstBarcode1.BarcodeWidth = 200.0!
-        Me.MstBarcode1.CodeType = BaiqiSoft.BarcodeControl.CodeTypeEnum.QRCode
+        Me.MstBarcode1.BarcodeType = Barcode.BarcodeTypeEnum.QRCode
         Me.MstBarcode1.FontSize = 10.0!
         Me.MstBarcode1.GuardHeight = 8.0!
         Me.MstBarcode1.LicenseKey = ""
@@ -565,6 +565,7 @@ Partial Class frmDemo
         Me.MstBarcode1.MarginLeft = 10.0!
         Me.MstBarcode1.MarginTop = 10.0!
         Me.MstBarcode1.Name = "MstBarcode1"
+        Me.MstBarcode1.ScaleMode = Barcode.ScaleModeEnum.Pixels
         Me.MstBarcode1.Size = New System.Drawing.Size(346, 170)
         Me.MstBarcode1.SupplementLeftGap = 10.0!
         Me.MstBarcode1.SupplementTopGap = 0!
@@ -684,7 +685,7 @@ Partial Class frmDemo
     Friend WithEvents txtLeftGap As System.Windows.Forms.ToolStripTextBox
     Friend WithEvents ToolStripLabel4 As System.Windows.Forms.ToolStripLabel
     Friend WithEvents txtTopGap As System.Windows.Forms.ToolStripTextBox
-    Friend WithEvents MstBarcode1 As BaiqiSoft.BarcodeControl.MstBarcode
+    Friend WithEvents MstBarcode1 As Barcode
     Friend WithEvents btnDllSample As System.Windows.Forms.Button
 
 End Class

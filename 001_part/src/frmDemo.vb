@@ -1,4 +1,4 @@
-Imports BaiqiSoft.BarcodeControl
+Imports Barcode
 
 Friend Class frmDemo
     ''' <summary>
@@ -64,8 +64,8 @@ Friend Class frmDemo
         Next
 
         ' This fires TextChanged, which writes the same text back to the control.
-        txtBarcodeText.Text = MstBarcode1.Text
-        cboBarcodeType.SelectedIndex = MstBarcode1.CodeType
+        txtBarcodeText.Text = MstBarcode1.BarcodeText
+        cboBarcodeType.SelectedIndex = MstBarcode1.BarcodeType
 
         ' Rotate values 0 to 3 match the "0 - None" to "3 - Degree270" menu order. Any other value
         ' leaves the designer image in place.
@@ -85,7 +85,7 @@ Friend Class frmDemo
 
         ' TextAlign values 0 to 7 match the numbered menu items. Justify is shown with the Expand
         ' buttons.
-        Select Case MstBarcode1.TextAlign
+        Select Case MstBarcode1.BarcodeTextAlign
             Case 0
                 bt_TextAlign.Image = bt_TopLeft.Image
             Case 1
@@ -135,7 +135,7 @@ Friend Class frmDemo
 
 
     Private Sub txtBarcodeText_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtBarcodeText.TextChanged
-        MstBarcode1.Text = txtBarcodeText.Text
+        MstBarcode1.BarcodeText = txtBarcodeText.Text
     End Sub
 
     Private Sub cboFontSize_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboFontSize.SelectedIndexChanged
@@ -189,13 +189,13 @@ Friend Class frmDemo
     Private Sub cboBarcodeType_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboBarcodeType.SelectedIndexChanged
         ' After the type changes, the text is written again so the control keeps the text box
         ' contents.
-        MstBarcode1.CodeType = cboBarcodeType.SelectedIndex
-        MstBarcode1.Text = txtBarcodeText.Text
+        MstBarcode1.BarcodeType = cboBarcodeType.SelectedIndex
+        MstBarcode1.BarcodeText = txtBarcodeText.Text
     End Sub
 
     Private Sub cboBarcodeType_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboBarcodeType.TextChanged
-        MstBarcode1.CodeType = cboBarcodeType.SelectedIndex
-        MstBarcode1.Text = txtBarcodeText.Text
+        MstBarcode1.BarcodeType = cboBarcodeType.SelectedIndex
+        MstBarcode1.BarcodeText = txtBarcodeText.Text
     End Sub
 
     Private Sub bt_FontBold_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bt_FontBold.Click
@@ -235,42 +235,42 @@ Friend Class frmDemo
     End Sub
 
     Private Sub bt_TopLeft_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bt_TopLeft.Click
-        MstBarcode1.TextAlign = TextAlignEnum.TopLeft
+        MstBarcode1.BarcodeTextAlign = BarcodeTextAlignEnum.TopLeft
         bt_TextAlign.Image = bt_TopLeft.Image
     End Sub
 
     Private Sub bt_TopCenter_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bt_TopCenter.Click
-        MstBarcode1.TextAlign = TextAlignEnum.TopCenter
+        MstBarcode1.BarcodeTextAlign = BarcodeTextAlignEnum.TopCenter
         bt_TextAlign.Image = bt_TopCenter.Image
     End Sub
 
     Private Sub bt_TopRight_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bt_TopRight.Click
-        MstBarcode1.TextAlign = TextAlignEnum.TopRight
+        MstBarcode1.BarcodeTextAlign = BarcodeTextAlignEnum.TopRight
         bt_TextAlign.Image = bt_TopRight.Image
     End Sub
 
     Private Sub bt_TopExpand_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bt_TopExpand.Click
-        MstBarcode1.TextAlign = TextAlignEnum.TopJustify
+        MstBarcode1.BarcodeTextAlign = BarcodeTextAlignEnum.TopJustify
         bt_TextAlign.Image = bt_TopExpand.Image
     End Sub
 
     Private Sub bt_BottomLeft_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bt_BottomLeft.Click
-        MstBarcode1.TextAlign = TextAlignEnum.BottomLeft
+        MstBarcode1.BarcodeTextAlign = BarcodeTextAlignEnum.BottomLeft
         bt_TextAlign.Image = bt_BottomLeft.Image
     End Sub
 
     Private Sub bt_BottomCenter_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bt_BottomCenter.Click
-        MstBarcode1.TextAlign = TextAlignEnum.BottomCenter
+        MstBarcode1.BarcodeTextAlign = BarcodeTextAlignEnum.BottomCenter
         bt_TextAlign.Image = bt_BottomCenter.Image
     End Sub
 
     Private Sub bt_BottomRight_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bt_BottomRight.Click
-        MstBarcode1.TextAlign = TextAlignEnum.BottomRight
+        MstBarcode1.BarcodeTextAlign = BarcodeTextAlignEnum.BottomRight
         bt_TextAlign.Image = bt_BottomRight.Image
     End Sub
 
     Private Sub bt_BottomExpand_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bt_BottomExpand.Click
-        MstBarcode1.TextAlign = TextAlignEnum.BottomJustify
+        MstBarcode1.BarcodeTextAlign = BarcodeTextAlignEnum.BottomJustify
         bt_TextAlign.Image = bt_BottomExpand.Image
     End Sub
 
@@ -320,7 +320,7 @@ Friend Class frmDemo
     End Sub
 
     Private Sub mm_File_CopyToClipboard_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mm_File_CopyToClipboard.Click
-        Clipboard.SetImage(MstBarcode1.GetImage)
+        Clipboard.SetImage(MstBarcode1.Image)
     End Sub
 
     Private Sub mm_File_SaveToDisk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mm_File_SaveToDisk.Click
@@ -332,19 +332,19 @@ Friend Class frmDemo
             ' from the typed extension.
             Select Case Me.SaveFileDialog1.FilterIndex
                 Case 1
-                    MstBarcode1.GetImage.Save(Me.SaveFileDialog1.FileName, System.Drawing.Imaging.ImageFormat.Jpeg)
+                    MstBarcode1.Image.Save(Me.SaveFileDialog1.FileName, System.Drawing.Imaging.ImageFormat.Jpeg)
                 Case 2
-                    MstBarcode1.GetImage.Save(Me.SaveFileDialog1.FileName, System.Drawing.Imaging.ImageFormat.Bmp)
+                    MstBarcode1.Image.Save(Me.SaveFileDialog1.FileName, System.Drawing.Imaging.ImageFormat.Bmp)
                 Case 3
-                    MstBarcode1.GetImage.Save(Me.SaveFileDialog1.FileName, System.Drawing.Imaging.ImageFormat.Gif)
+                    MstBarcode1.Image.Save(Me.SaveFileDialog1.FileName, System.Drawing.Imaging.ImageFormat.Gif)
                 Case 4
-                    MstBarcode1.GetImage.Save(Me.SaveFileDialog1.FileName, System.Drawing.Imaging.ImageFormat.Png)
+                    MstBarcode1.Image.Save(Me.SaveFileDialog1.FileName, System.Drawing.Imaging.ImageFormat.Png)
                 Case 5
-                    MstBarcode1.GetImage.Save(Me.SaveFileDialog1.FileName, System.Drawing.Imaging.ImageFormat.Wmf)
+                    MstBarcode1.Image.Save(Me.SaveFileDialog1.FileName, System.Drawing.Imaging.ImageFormat.Wmf)
                 Case 6
-                    MstBarcode1.GetImage.Save(Me.SaveFileDialog1.FileName, System.Drawing.Imaging.ImageFormat.Emf)
+                    MstBarcode1.Image.Save(Me.SaveFileDialog1.FileName, System.Drawing.Imaging.ImageFormat.Emf)
                 Case 7
-                    MstBarcode1.GetImage.Save(Me.SaveFileDialog1.FileName, System.Drawing.Imaging.ImageFormat.Tiff)
+                    MstBarcode1.Image.Save(Me.SaveFileDialog1.FileName, System.Drawing.Imaging.ImageFormat.Tiff)
             End Select
         End If
     End Sub

@@ -17,15 +17,8 @@ Partial Public Class Barcode
 
 #Region " Public Declarations "
     ''' <summary>
-    ''' The draw routines read these fields. _font must be set before any of them runs, since each
-    ''' reads its name, size and style.
+    ''' Set by ShowStartStopChar: Code 39 prints its start and stop characters in the text.
     ''' </summary>
-    Private _text As String
-    Private _showtext As Boolean
-    Private _showchecksum As Boolean
-    Private _textalign As BarcodeTextAlignEnum
-    Private _forecolor As Color
-    Private _font As Font
     Private _showconvertedtext As Boolean
 #End Region
 
@@ -48,7 +41,7 @@ Partial Public Class Barcode
         tx = 1
         k = 2
 
-        ch = _text
+        ch = m_Text
 
         ' "*" is rejected here because ValidChars also holds it as the start and stop character
         ' added below. Without this check it would pass validation.
@@ -59,7 +52,7 @@ Partial Public Class Barcode
             ' what the text shows.
             ch = ch.ToUpper()
             For i = 0 To ch.Length - 1
-                If Code39.ValidChars.Contains(ch.Substring(i, 1)) = False Then
+                If Code39.dj.Contains(ch.Substring(i, 1)) = False Then
                     isValidBarcode = False
                     Exit For
                 End If
@@ -70,18 +63,18 @@ Partial Public Class Barcode
         ' FinishDrawing. A null value shows only the prefix.
         If isValidBarcode = False Then
             ' Shows what Code string contains barcode error
-            g.DrawString("Invalid Code:" & vbLf & ch, New Font(_font.Name, _font.SizeInPoints * imageScalePercent / 100, _font.Style), New SolidBrush(_forecolor), px, py)
+            g.DrawString("Invalid Code:" & vbLf & ch, New Font(m_Font.Name, m_Font.SizeInPoints * imageScalePercent / 100, m_Font.Style), New SolidBrush(m_BarsColor), px, py)
             Return
         End If
 
         ' The check value is the sum of the characters' positions in ValidChars mod 43, so it
         ' always picks one of the first 43 entries. A sum of 50 gives position 7.
-        If _showchecksum Then
+        If m_ShowCheckSum Then
             For i = 0 To ch.Length - 1
-                n += Code39.ValidChars.IndexOf(ch.Substring(i, 1))
+                n += Code39.dj.IndexOf(ch.Substring(i, 1))
             Next
             n = n Mod 43
-            shownText = Code39.ValidChars.Substring(n, 1)
+            shownText = Code39.dj.Substring(n, 1)
             barText = "*" & ch & shownText & "*"
         Else
             shownText = ""
@@ -90,7 +83,7 @@ Partial Public Class Barcode
 
         ' The font is scaled by imageScalePercent, so 10 pt at 150 gives 15 pt.
         bufsize = g.MeasureString("Z", _
-                New Font(_font.Name, _font.SizeInPoints * imageScalePercent / 100, _font.Style), _
+                New Font(m_Font.Name, m_Font.SizeInPoints * imageScalePercent / 100, m_Font.Style), _
                 New SizeF, _
                 New StringFormat)
 
@@ -99,14 +92,14 @@ Partial Public Class Barcode
         ' width of 204 gives tx = 4.
         tx = CInt(width / (7 * barText.Length + (3 * k * barText.Length) - 1))
         If tx <= 0 Then tx = 1
-        If _showtext = False Then
+        If m_ShowText = False Then
             q = height
         Else
             ' The bar height leaves room for one text line, measured as the height of "Z" in the
             ' scaled font. It never drops below 1.
             q = CInt(height - bufsize.Height)
             If q <= 0 Then q = 1
-            Select Case _textalign
+            Select Case m_TextAlign
                 Case BarcodeTextAlignEnum.TopLeft
                     r.X = 0 : r.Y = 0
                     ' Top alignments move the bars down by one text line. Bottom alignments
@@ -149,13 +142,13 @@ Partial Public Class Barcode
         End If
 
         For i = 0 To barText.Length - 1
-            n = Code39.ValidChars.IndexOf(barText.Substring(i, 1))
+            n = Code39.dj.IndexOf(barText.Substring(i, 1))
             ' Elements alternate bar and space, starting with a bar. Each must be a digit, and 1
             ' makes the element k times the narrow width.
-            For j = 0 To Code39.Encodings(n).Length - 1
+            For j = 0 To Code39.dk(n).Length - 1
                 If ((j + 1) Mod 2) <> 0 Then
                     ' bar
-                    If CInt(Code39.Encodings(n).Substring(j, 1)) = 1 Then
+                    If CInt(Code39.dk(n).Substring(j, 1)) = 1 Then
                         path.AddRectangle(New Rectangle(px, 0, tx * k, q))
                         px += tx * k
                     Else
@@ -164,7 +157,7 @@ Partial Public Class Barcode
                     End If
                 Else
                     ' space
-                    If CInt(Code39.Encodings(n).Substring(j, 1)) = 1 Then
+                    If CInt(Code39.dk(n).Substring(j, 1)) = 1 Then
                         px += tx * k
                     Else
                         px += tx
@@ -188,11 +181,11 @@ Partial Public Class Barcode
         path.Transform(New Drawing2D.Matrix(bounds, pts))
 
         g.SmoothingMode = SmoothingMode.Default
-        g.FillPath(New SolidBrush(_forecolor), path)
+        g.FillPath(New SolidBrush(m_BarsColor), path)
 
         path.Dispose()
 
-        If _showtext Then
+        If m_ShowText Then
             ' Shows the data plus the check character, if any. The start and stop stars appear
             ' only with _showconvertedtext.
             shownText = ch & shownText
@@ -201,8 +194,8 @@ Partial Public Class Barcode
             End If
             r.Width = width
             r.Height = bufsize.Height
-            If _textalign = BarcodeTextAlignEnum.TopJustify OrElse _
-                _textalign = BarcodeTextAlignEnum.BottomJustify Then
+            If m_TextAlign = BarcodeTextAlignEnum.TopJustify OrElse _
+                m_TextAlign = BarcodeTextAlignEnum.BottomJustify Then
                 ' Each character is drawn in a box one "Z" wide, stepped so the first box starts
                 ' at x 0 and the last ends at the right edge. A width of 200, a "Z" 10 wide and 5
                 ' characters give a step of 47.5.
@@ -212,18 +205,18 @@ Partial Public Class Barcode
                 ' r.X to make the string look justified relative to all of the other 
                 ' text elevements
                 For i = 0 To shownText.Length - 1
-                    g.DrawString(shownText.Substring(i, 1), New Font(_font.Name, _font.SizeInPoints * imageScalePercent / 100, _font.Style), New SolidBrush(_forecolor), r, sf)
+                    g.DrawString(shownText.Substring(i, 1), New Font(m_Font.Name, m_Font.SizeInPoints * imageScalePercent / 100, m_Font.Style), New SolidBrush(m_BarsColor), r, sf)
                     r.X += stretch
                 Next
             Else
                 g.DrawString(shownText, _
-                        New Font(_font.Name, _font.SizeInPoints * imageScalePercent / 100, _font.Style), _
-                        New SolidBrush(_forecolor), _
+                        New Font(m_Font.Name, m_Font.SizeInPoints * imageScalePercent / 100, m_Font.Style), _
+                        New SolidBrush(m_BarsColor), _
                         r, _
                         sf)
             End If
         End If
-        FinishDrawing(g, width, height, imageScalePercent, False)
+        DrawDemo(g, width, height, imageScalePercent, False)
 
     End Sub
 #End Region
@@ -248,7 +241,7 @@ Partial Public Class Barcode
         tx = 1
         k = 2
 
-        ch = _text
+        ch = m_Text
 
         If String.IsNullOrEmpty(ch) Then
             isValidBarcode = False
@@ -265,7 +258,7 @@ Partial Public Class Barcode
 
         If isValidBarcode = False Then
             ' Shows what Code string contains barcode error
-            g.DrawString("Invalid Code:" & vbLf & ch, New Font(_font.Name, _font.SizeInPoints * imageScalePercent / 100, _font.Style), New SolidBrush(_forecolor), px, py)
+            g.DrawString("Invalid Code:" & vbLf & ch, New Font(m_Font.Name, m_Font.SizeInPoints * imageScalePercent / 100, m_Font.Style), New SolidBrush(m_BarsColor), px, py)
             Return
         End If
 
@@ -279,12 +272,12 @@ Partial Public Class Barcode
 
         ' The check is taken over the expanded sequence, not the original text. q is only an
         ' accumulator here and is set again as the bar height below.
-        If _showchecksum Then
+        If m_ShowCheckSum Then
             For n = 0 To shownText.Length - 1
-                q = q + Code39.ValidChars.IndexOf(shownText.Substring(n, 1))
+                q = q + Code39.dj.IndexOf(shownText.Substring(n, 1))
             Next n
             q = q Mod 43
-            ch = Code39.ValidChars.Substring(q, 1)
+            ch = Code39.dj.Substring(q, 1)
             shownText = "*" & shownText & ch & "*"
         Else
             ch = ""
@@ -292,7 +285,7 @@ Partial Public Class Barcode
         End If
 
         bufsize = g.MeasureString("Z", _
-                New Font(_font.Name, _font.SizeInPoints * imageScalePercent / 100, _font.Style), _
+                New Font(m_Font.Name, m_Font.SizeInPoints * imageScalePercent / 100, m_Font.Style), _
                 New SizeF, _
                 New StringFormat)
 
@@ -300,12 +293,12 @@ Partial Public Class Barcode
         ' character, so its full length is used.
         tx = CInt(width / (7 * shownText.Length + (3 * k * shownText.Length) - 1))
         If tx <= 0 Then tx = 1
-        If _showtext = False Then
+        If m_ShowText = False Then
             q = height
         Else
             q = CInt(height - bufsize.Height)
             If q <= 0 Then q = 1
-            Select Case _textalign
+            Select Case m_TextAlign
                 Case BarcodeTextAlignEnum.TopLeft
                     r.X = 0 : r.Y = 0
                     py += CInt(bufsize.Height)
@@ -346,11 +339,11 @@ Partial Public Class Barcode
         End If
 
         For i = 0 To shownText.Length - 1
-            n = Code39.ValidChars.IndexOf(shownText.Substring(i, 1))
-            For j = 0 To Code39.Encodings(n).Length - 1
+            n = Code39.dj.IndexOf(shownText.Substring(i, 1))
+            For j = 0 To Code39.dk(n).Length - 1
                 If ((j + 1) Mod 2) <> 0 Then
                     ' bar
-                    If CInt(Code39.Encodings(n).Substring(j, 1)) = 1 Then
+                    If CInt(Code39.dk(n).Substring(j, 1)) = 1 Then
                         path.AddRectangle(New Rectangle(px, 0, tx * k, q))
                         px += tx * k
                     Else
@@ -359,7 +352,7 @@ Partial Public Class Barcode
                     End If
                 Else
                     ' space
-                    If CInt(Code39.Encodings(n).Substring(j, 1)) = 1 Then
+                    If CInt(Code39.dk(n).Substring(j, 1)) = 1 Then
                         px += tx * k
                     Else
                         px += tx
@@ -378,39 +371,39 @@ Partial Public Class Barcode
         path.Transform(New Drawing2D.Matrix(bounds, pts))
 
         g.SmoothingMode = SmoothingMode.Default
-        g.FillPath(New SolidBrush(_forecolor), path)
+        g.FillPath(New SolidBrush(m_BarsColor), path)
 
         path.Dispose()
 
-        If _showtext Then
+        If m_ShowText Then
             ' The text shows the original value, not expanded and not upper-cased, plus the check
             ' character, while the bars carry the expanded form.
-            shownText = _text & ch
+            shownText = m_Text & ch
             If _showconvertedtext Then
                 shownText = "*" & shownText & "*"
             End If
             r.Width = width
             r.Height = bufsize.Height
-            If _textalign = BarcodeTextAlignEnum.TopJustify OrElse _
-                _textalign = BarcodeTextAlignEnum.BottomJustify Then
+            If m_TextAlign = BarcodeTextAlignEnum.TopJustify OrElse _
+                m_TextAlign = BarcodeTextAlignEnum.BottomJustify Then
                 Dim stretch As Single = (r.Width - bufsize.Width) / (shownText.Length - 1)
                 r.Width = bufsize.Width
                 ' This function renders string characters individually by resizing 
                 ' r.X to make the string look justified relative to all of the other 
                 ' text elevements
                 For i = 0 To shownText.Length - 1
-                    g.DrawString(shownText.Substring(i, 1), New Font(_font.Name, _font.SizeInPoints * imageScalePercent / 100, _font.Style), New SolidBrush(_forecolor), r, sf)
+                    g.DrawString(shownText.Substring(i, 1), New Font(m_Font.Name, m_Font.SizeInPoints * imageScalePercent / 100, m_Font.Style), New SolidBrush(m_BarsColor), r, sf)
                     r.X += stretch
                 Next
             Else
                 g.DrawString(shownText, _
-                        New Font(_font.Name, _font.SizeInPoints * imageScalePercent / 100, _font.Style), _
-                        New SolidBrush(_forecolor), _
+                        New Font(m_Font.Name, m_Font.SizeInPoints * imageScalePercent / 100, m_Font.Style), _
+                        New SolidBrush(m_BarsColor), _
                         r, _
                         sf)
             End If
         End If
-        FinishDrawing(g, width, height, imageScalePercent, False)
+        DrawDemo(g, width, height, imageScalePercent, False)
 
     End Sub
 #End Region
@@ -433,14 +426,14 @@ Partial Public Class Barcode
         py = 0
         tx = 1
 
-        ch = _text
+        ch = m_Text
 
         If String.IsNullOrEmpty(ch) Then
             isValidBarcode = False
         Else
             ch = ch.ToUpper()
             For i = 0 To ch.Length - 1
-                If Code93.ValidChars.Contains(ch.Substring(i, 1)) = False Then
+                If Code93.dl.Contains(ch.Substring(i, 1)) = False Then
                     isValidBarcode = False
                     Exit For
                 End If
@@ -449,12 +442,12 @@ Partial Public Class Barcode
 
         If isValidBarcode = False Then
             ' Shows what Code string contains barcode error
-            g.DrawString("Invalid Code:" & vbLf & ch, New Font(_font.Name, _font.SizeInPoints * imageScalePercent / 100, _font.Style), New SolidBrush(_forecolor), px, py)
+            g.DrawString("Invalid Code:" & vbLf & ch, New Font(m_Font.Name, m_Font.SizeInPoints * imageScalePercent / 100, m_Font.Style), New SolidBrush(m_BarsColor), px, py)
             Return
         End If
 
         bufsize = g.MeasureString("Z", _
-                New Font(_font.Name, _font.SizeInPoints * imageScalePercent / 100, _font.Style), _
+                New Font(m_Font.Name, m_Font.SizeInPoints * imageScalePercent / 100, m_Font.Style), _
                 New SizeF, _
                 New StringFormat)
 
@@ -463,12 +456,12 @@ Partial Public Class Barcode
         ' modules, so a width of 320 gives tx = 5.
         tx = CInt(width / (9 * (ch.Length + 4) + 1))
         If tx <= 0 Then tx = 1
-        If _showtext = False Then
+        If m_ShowText = False Then
             l = height
         Else
             l = CInt(height - bufsize.Height)
             If l <= 0 Then l = 1
-            Select Case _textalign
+            Select Case m_TextAlign
                 Case BarcodeTextAlignEnum.TopLeft
                     r.X = 0 : r.Y = 0
                     py += CInt(bufsize.Height)
@@ -510,17 +503,17 @@ Partial Public Class Barcode
 
         ' Encodings(47) is the start and stop pattern. Each digit is one module, and 1 draws a bar
         ' module.
-        For i = 0 To Code93.Encodings(47).Length - 1
-            If CInt(Code93.Encodings(47).Substring(i, 1)) = 1 Then
+        For i = 0 To Code93.dm(47).Length - 1
+            If CInt(Code93.dm(47).Substring(i, 1)) = 1 Then
                 path.AddRectangle(New Rectangle(px, 0, tx, l))
             End If
             px += tx
         Next i
 
         For k = 0 To ch.Length - 1
-            m = Code93.ValidChars.IndexOf(ch.Substring(k, 1))
-            For i = 0 To Code93.Encodings(m).Length - 1
-                If CInt(Code93.Encodings(m).Substring(i, 1)) = 1 Then
+            m = Code93.dl.IndexOf(ch.Substring(k, 1))
+            For i = 0 To Code93.dm(m).Length - 1
+                If CInt(Code93.dm(m).Substring(i, 1)) = 1 Then
                     path.AddRectangle(New Rectangle(px, 0, tx, l))
                 End If
                 px += tx
@@ -534,14 +527,14 @@ Partial Public Class Barcode
         ' wrapping after 20 back to 1, then summed and reduced mod 47. For three characters the
         ' weights are 3, 2, 1 from left to right.
         For k = ch.Length - 1 To 0 Step -1
-            c += Code93.ValidChars.IndexOf(ch.Substring(k, 1)) * kk
+            c += Code93.dl.IndexOf(ch.Substring(k, 1)) * kk
             kk += 1
             If kk > 20 Then kk = 1
         Next k
         c = c Mod 47
 
-        For i = 0 To Code93.Encodings(c).Length - 1
-            If CInt(Code93.Encodings(c).Substring(i, 1)) = 1 Then
+        For i = 0 To Code93.dm(c).Length - 1
+            If CInt(Code93.dm(c).Substring(i, 1)) = 1 Then
                 path.AddRectangle(New Rectangle(px, 0, tx, l))
             End If
             px += tx
@@ -554,21 +547,21 @@ Partial Public Class Barcode
             ' weight 1. The K check thus weights the C check 1 and the data, from the right, 2 up
             ' to 15, then wraps to 1. For three data characters the weights are check 1, last 2,
             ' middle 3, first 4.
-            c += Code93.ValidChars.IndexOf(ch.Substring(k, 1)) * kk
+            c += Code93.dl.IndexOf(ch.Substring(k, 1)) * kk
             kk += 1
             If kk > 15 Then kk = 1
         Next k
         c = c Mod 47
 
-        For i = 0 To Code93.Encodings(c).Length - 1
-            If CInt(Code93.Encodings(c).Substring(i, 1)) = 1 Then
+        For i = 0 To Code93.dm(c).Length - 1
+            If CInt(Code93.dm(c).Substring(i, 1)) = 1 Then
                 path.AddRectangle(New Rectangle(px, 0, tx, l))
             End If
             px += tx
         Next i
 
-        For i = 0 To Code93.Encodings(47).Length - 1
-            If CInt(Code93.Encodings(47).Substring(i, 1)) = 1 Then
+        For i = 0 To Code93.dm(47).Length - 1
+            If CInt(Code93.dm(47).Substring(i, 1)) = 1 Then
                 path.AddRectangle(New Rectangle(px, 0, tx, l))
             End If
             px += tx
@@ -586,35 +579,35 @@ Partial Public Class Barcode
         path.Transform(New Drawing2D.Matrix(bounds, pts))
 
         g.SmoothingMode = SmoothingMode.Default
-        g.FillPath(New SolidBrush(_forecolor), path)
+        g.FillPath(New SolidBrush(m_BarsColor), path)
 
         path.Dispose()
 
         ' Only the data is shown. The two check characters are always drawn in the bars, whatever
-        ' _showchecksum says, but never appear in the text.
-        If _showtext Then
+        ' m_ShowCheckSum says, but never appear in the text.
+        If m_ShowText Then
             r.Width = width
             r.Height = bufsize.Height
-            If _textalign = BarcodeTextAlignEnum.TopJustify OrElse _
-                _textalign = BarcodeTextAlignEnum.BottomJustify Then
+            If m_TextAlign = BarcodeTextAlignEnum.TopJustify OrElse _
+                m_TextAlign = BarcodeTextAlignEnum.BottomJustify Then
                 Dim stretch As Single = (r.Width - bufsize.Width) / (ch.Length - 1)
                 r.Width = bufsize.Width
                 ' This function renders string characters individually by resizing 
                 ' r.X to make the string look justified relative to all of the other 
                 ' text elevements
                 For i = 0 To ch.Length - 1
-                    g.DrawString(ch.Substring(i, 1), New Font(_font.Name, _font.SizeInPoints * imageScalePercent / 100, _font.Style), New SolidBrush(_forecolor), r, sf)
+                    g.DrawString(ch.Substring(i, 1), New Font(m_Font.Name, m_Font.SizeInPoints * imageScalePercent / 100, m_Font.Style), New SolidBrush(m_BarsColor), r, sf)
                     r.X += stretch
                 Next
             Else
                 g.DrawString(ch, _
-                        New Font(_font.Name, _font.SizeInPoints * imageScalePercent / 100, _font.Style), _
-                        New SolidBrush(_forecolor), _
+                        New Font(m_Font.Name, m_Font.SizeInPoints * imageScalePercent / 100, m_Font.Style), _
+                        New SolidBrush(m_BarsColor), _
                         r, _
                         sf)
             End If
         End If
-        FinishDrawing(g, width, height, imageScalePercent, False)
+        DrawDemo(g, width, height, imageScalePercent, False)
 
     End Sub
 #End Region

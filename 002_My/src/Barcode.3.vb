@@ -1,14 +1,9 @@
 Partial Public Class Barcode
     Inherits System.Windows.Forms.UserControl
 
-    Private cw As String
-    Private eg As Boolean
-    Private cx As BarcodeTextAlignEnum
-    Private ds As System.Drawing.Color
-    Private dr As System.Drawing.Font
 
     ''' <summary>
-    ''' Draws a Code 93 symbol for cw into the width-by-height area of g, with fonts scaled by ff
+    ''' Draws a Code 93 symbol for m_Text into the width-by-height area of g, with fonts scaled by ff
     ''' percent. The drawn order is the index-47 pattern, one or two symbols per character, two
     ''' check symbols, the index-47 pattern again, and a termination bar.
     ''' </summary>
@@ -38,7 +33,7 @@ Partial Public Class Barcode
         realwidth = 1
 
         s = New System.Drawing.StringFormat
-        BarcodeText = Me.cw
+        BarcodeText = Me.m_Text
         MyBarcodeGraphics = New System.Drawing.Drawing2D.GraphicsPath
         Dim BarcodeIsGood As Boolean = True
         ' Only characters with codes 0 to 127 pass. Null or empty text, or any other character,
@@ -56,7 +51,7 @@ Partial Public Class Barcode
         ' This path returns before Draw_Border, so an invalid code is drawn without a border.
         If Not BarcodeIsGood Then
             ' The font size scales by ff percent, so 12 pt at ff 50 draws at 6 pt.
-            g.DrawString("Invalid Code:" & vbLf & BarcodeText, New System.Drawing.Font(Me.dr.Name, CType(Me.dr.SizeInPoints * ff / 100, Single), Me.dr.Style), New System.Drawing.SolidBrush(Me.ds), StartPoint, StartTop)
+            g.DrawString("Invalid Code:" & vbLf & BarcodeText, New System.Drawing.Font(Me.m_Font.Name, CType(Me.m_Font.SizeInPoints * ff / 100, Single), Me.m_Font.Style), New System.Drawing.SolidBrush(Me.m_BarsColor), StartPoint, StartTop)
             Exit Sub
         End If
         ' j counts drawn data symbols. A character whose BigCode comes back other than -1 takes
@@ -69,7 +64,7 @@ Partial Public Class Barcode
                 j = j + 1
             End If
         Next
-        TM = g.MeasureString("Z", New System.Drawing.Font(Me.dr.Name, CType(Me.dr.SizeInPoints * ff / 100, Single), Me.dr.Style), New System.Drawing.SizeF(0F, 0F), New System.Drawing.StringFormat)
+        TM = g.MeasureString("Z", New System.Drawing.Font(Me.m_Font.Name, CType(Me.m_Font.SizeInPoints * ff / 100, Single), Me.m_Font.Style), New System.Drawing.SizeF(0F, 0F), New System.Drawing.StringFormat)
         ' The formula counts nine modules per symbol, four extra symbols besides the data, and one
         ' termination module. Example: two one-symbol characters give (2+4)*9+1 = 55 modules, so a
         ' width of 220 gives 4. CInt rounds, and any result below 1 is forced to 1.
@@ -77,7 +72,7 @@ Partial Public Class Barcode
         If realwidth <= 0 Then
             realwidth = 1
         End If
-        If Me.eg = False Then
+        If Me.m_ShowText = False Then
             BarcodeHeight = height
         Else
             ' TM.Height, measured from "Z", reserves one text line. The bars keep at least 1 pixel
@@ -89,7 +84,7 @@ Partial Public Class Barcode
             ' Top alignments push the bars down by one text line, and bottom alignments place the
             ' text below the bars. An alignment not listed leaves the text rectangle at 0,0 with
             ' the default format.
-            Select Case Me.cx
+            Select Case Me.m_TextAlign
                 Case BarcodeTextAlignEnum.TopLeft
                     strTextRect.X = 0
                     strTextRect.Y = 0
@@ -140,8 +135,8 @@ Partial Public Class Barcode
         ' Patterns are read one module at a time. A "1" adds a dark bar realwidth wide, other
         ' digits leave a gap, and StartPoint advances either way. The pattern at index 47 is drawn
         ' both before the data and after the check symbols.
-        For i = 0 To Code93.Code93_Code(47).Length - 1
-            If CInt(Code93.Code93_Code(47).Substring(i, 1)) = 1 Then
+        For i = 0 To Code93.dm(47).Length - 1
+            If CInt(Code93.dm(47).Substring(i, 1)) = 1 Then
                 MyBarcodeGraphics.AddRectangle(New System.Drawing.Rectangle(StartPoint, 0, realwidth, BarcodeHeight))
             End If
             StartPoint = StartPoint + realwidth
@@ -149,15 +144,15 @@ Partial Public Class Barcode
 
         For i = 0 To BarcodeText.Length - 1
             Code93.Code93Extended_Split(Asc(BarcodeText.Substring(i, 1)), LittleCode, BigCode)
-            For j = 0 To Code93.Code93_Code(LittleCode).Length - 1
-                If CInt(Code93.Code93_Code(LittleCode).Substring(j, 1)) = 1 Then
+            For j = 0 To Code93.dm(LittleCode).Length - 1
+                If CInt(Code93.dm(LittleCode).Substring(j, 1)) = 1 Then
                     MyBarcodeGraphics.AddRectangle(New System.Drawing.Rectangle(StartPoint, 0, realwidth, BarcodeHeight))
                 End If
                 StartPoint = StartPoint + realwidth
             Next
             If BigCode <> (-1) Then
-                For j = 0 To Code93.Code93_Code(BigCode).Length - 1
-                    If CInt(Code93.Code93_Code(BigCode).Substring(j, 1)) = 1 Then
+                For j = 0 To Code93.dm(BigCode).Length - 1
+                    If CInt(Code93.dm(BigCode).Substring(j, 1)) = 1 Then
                         MyBarcodeGraphics.AddRectangle(New System.Drawing.Rectangle(StartPoint, 0, realwidth, BarcodeHeight))
                     End If
                     StartPoint = StartPoint + realwidth
@@ -180,8 +175,8 @@ Partial Public Class Barcode
             c += 1 : If c > 20 Then c = 1
         Next
         CheckSum = CheckSum Mod 47
-        For i = 0 To Code93.Code93_Code(CheckSum).Length - 1
-            If CInt(Code93.Code93_Code(CheckSum).Substring(i, 1)) = 1 Then
+        For i = 0 To Code93.dm(CheckSum).Length - 1
+            If CInt(Code93.dm(CheckSum).Substring(i, 1)) = 1 Then
                 MyBarcodeGraphics.AddRectangle(New System.Drawing.Rectangle(StartPoint, 0, realwidth, BarcodeHeight))
             End If
             StartPoint = StartPoint + realwidth
@@ -200,14 +195,14 @@ Partial Public Class Barcode
             c += 1 : If c > 15 Then c = 1
         Next
         CheckSum = CheckSum Mod 47
-        For i = 0 To Code93.Code93_Code(CheckSum).Length - 1
-            If CInt(Code93.Code93_Code(CheckSum).Substring(i, 1)) = 1 Then
+        For i = 0 To Code93.dm(CheckSum).Length - 1
+            If CInt(Code93.dm(CheckSum).Substring(i, 1)) = 1 Then
                 MyBarcodeGraphics.AddRectangle(New System.Drawing.Rectangle(StartPoint, 0, realwidth, BarcodeHeight))
             End If
             StartPoint = StartPoint + realwidth
         Next
-        For i = 0 To Code93.Code93_Code(47).Length - 1
-            If CInt(Code93.Code93_Code(47).Substring(i, 1)) = 1 Then
+        For i = 0 To Code93.dm(47).Length - 1
+            If CInt(Code93.dm(47).Substring(i, 1)) = 1 Then
                 MyBarcodeGraphics.AddRectangle(New System.Drawing.Rectangle(StartPoint, 0, realwidth, BarcodeHeight))
             End If
             StartPoint = StartPoint + realwidth
@@ -226,13 +221,13 @@ Partial Public Class Barcode
         PointArray(2) = New System.Drawing.PointF(0, StartTop + BarcodeHeight)
         MyBarcodeGraphics.Transform(New System.Drawing.Drawing2D.Matrix(rect, PointArray))
         g.SmoothingMode = System.Drawing.Drawing2D.SmoothingMode.Default
-        g.FillPath(New System.Drawing.SolidBrush(Me.ds), MyBarcodeGraphics)
+        g.FillPath(New System.Drawing.SolidBrush(Me.m_BarsColor), MyBarcodeGraphics)
         MyBarcodeGraphics.Dispose()
 
-        If Me.eg = True Then
+        If Me.m_ShowText = True Then
             strTextRect.Width = width
             strTextRect.Height = TM.Height
-            If Me.cx = BarcodeTextAlignEnum.TopJustify OrElse Me.cx = BarcodeTextAlignEnum.BottomJustify Then
+            If Me.m_TextAlign = BarcodeTextAlignEnum.TopJustify OrElse Me.m_TextAlign = BarcodeTextAlignEnum.BottomJustify Then
                 ' Each character gets a box one "Z" wide, stepped so the last box ends at the
                 ' right edge. Example: width 200, "Z" width 10 and five characters give a step of
                 ' 47.5, with the last box at 190. With one character the divisor is zero and
@@ -241,19 +236,19 @@ Partial Public Class Barcode
                 StringLengthInPixels = (strTextRect.Width - TM.Width) / (BarcodeText.Length - 1)
                 strTextRect.Width = TM.Width
                 For i_text = 0 To BarcodeText.Length - 1
-                    g.DrawString(BarcodeText.Substring(i_text, 1), New System.Drawing.Font(Me.dr.Name, CType(Me.dr.SizeInPoints * ff / 100, Single), Me.dr.Style), New System.Drawing.SolidBrush(Me.ds), strTextRect, s)
+                    g.DrawString(BarcodeText.Substring(i_text, 1), New System.Drawing.Font(Me.m_Font.Name, CType(Me.m_Font.SizeInPoints * ff / 100, Single), Me.m_Font.Style), New System.Drawing.SolidBrush(Me.m_BarsColor), strTextRect, s)
                     strTextRect.X = strTextRect.X + StringLengthInPixels
                 Next
             Else
-                g.DrawString(BarcodeText, New System.Drawing.Font(Me.dr.Name, CType(Me.dr.SizeInPoints * ff / 100, Single), Me.dr.Style), New System.Drawing.SolidBrush(Me.ds), strTextRect, s)
+                g.DrawString(BarcodeText, New System.Drawing.Font(Me.m_Font.Name, CType(Me.m_Font.SizeInPoints * ff / 100, Single), Me.m_Font.Style), New System.Drawing.SolidBrush(Me.m_BarsColor), strTextRect, s)
             End If
         End If
-        Draw_Border(g, width, height, ff, False)
+        DrawDemo(g, width, height, ff, False)
     End Sub
 
 
     ''' <summary>
-    ''' Draws a Codabar symbol for cw. The text is upper-cased before checking, so the error message
+    ''' Draws a Codabar symbol for m_Text. The text is upper-cased before checking, so the error message
     ''' also shows the upper-cased form.
     ''' </summary>
     Private Sub BC_Codabar(ByVal g As System.Drawing.Graphics, ByVal width As Integer, ByVal height As Integer, ByVal ff As Integer)
@@ -280,7 +275,7 @@ Partial Public Class Barcode
         realwidth = 1
 
         s = New System.Drawing.StringFormat
-        BarcodeText = Me.cw
+        BarcodeText = Me.m_Text
         MyBarcodeGraphics = New System.Drawing.Drawing2D.GraphicsPath
 
         Dim BarcodeIsGood As Boolean = True
@@ -292,17 +287,17 @@ Partial Public Class Barcode
             BarcodeText = BarcodeText.ToUpper
             For i = 0 To BarcodeText.Length - 1
                 If i = 0 Then
-                    If Not Codabar.dd.Contains(BarcodeText.Substring(i, 1)) Then
+                    If Not Codabar.Codabar_ABCDChars.Contains(BarcodeText.Substring(i, 1)) Then
                         BarcodeIsGood = False
                         Exit For
                     End If
                 ElseIf i = BarcodeText.Length - 1 Then
-                    If Not Codabar.dd.Contains(BarcodeText.Substring(i, 1)) Then
+                    If Not Codabar.Codabar_ABCDChars.Contains(BarcodeText.Substring(i, 1)) Then
                         BarcodeIsGood = False
                         Exit For
                     End If
                 Else
-                    If Not Codabar.de.Contains(BarcodeText.Substring(i, 1)) Then
+                    If Not Codabar.Codabar_NumsChars.Contains(BarcodeText.Substring(i, 1)) Then
                         BarcodeIsGood = False
                         Exit For
                     End If
@@ -311,7 +306,7 @@ Partial Public Class Barcode
         End If
         ' As in BC_Code93, this path returns before Draw_Border, so no border is drawn.
         If Not BarcodeIsGood Then
-            g.DrawString("Invalid Code:" & vbLf & BarcodeText, New System.Drawing.Font(Me.dr.Name, CType(Me.dr.SizeInPoints * ff / 100, Single), Me.dr.Style), New System.Drawing.SolidBrush(Me.ds), StartPoint, StartTop)
+            g.DrawString("Invalid Code:" & vbLf & BarcodeText, New System.Drawing.Font(Me.m_Font.Name, CType(Me.m_Font.SizeInPoints * ff / 100, Single), Me.m_Font.Style), New System.Drawing.SolidBrush(Me.m_BarsColor), StartPoint, StartTop)
             Exit Sub
         End If
 
@@ -323,21 +318,21 @@ Partial Public Class Barcode
             certain_width = certain_width + Codabar.Codabar_Width(BarcodeText.Substring(i, 1))
         Next
 
-        TM = g.MeasureString("Z", New System.Drawing.Font(Me.dr.Name, CType(Me.dr.SizeInPoints * ff / 100, Single), Me.dr.Style), New System.Drawing.SizeF(0F, 0F), New System.Drawing.StringFormat)
+        TM = g.MeasureString("Z", New System.Drawing.Font(Me.m_Font.Name, CType(Me.m_Font.SizeInPoints * ff / 100, Single), Me.m_Font.Style), New System.Drawing.SizeF(0F, 0F), New System.Drawing.StringFormat)
 
         realwidth = CInt(width / (certain_width + BarcodeText.Length - 1))
         If realwidth <= 0 Then
             realwidth = 1
         End If
 
-        If Me.eg = False Then
+        If Me.m_ShowText = False Then
             BarcodeHeight = height
         Else
             BarcodeHeight = height - TM.Height
             If BarcodeHeight <= 0 Then
                 BarcodeHeight = 1
             End If
-            Select Case Me.cx
+            Select Case Me.m_TextAlign
                 Case BarcodeTextAlignEnum.TopLeft
                     strTextRect.X = 0
                     strTextRect.Y = 0
@@ -388,10 +383,10 @@ Partial Public Class Barcode
         ' Pattern positions alternate bar, space, bar. A 1 marks a wide element two modules
         ' across, and any other digit marks a narrow one.
         For i = 0 To BarcodeText.Length - 1
-            start_ = Codabar.dc.IndexOf(BarcodeText.Substring(i, 1))
-            For j = 0 To Codabar.df(start_).Length - 1
+            start_ = Codabar.Codabar_Chars.IndexOf(BarcodeText.Substring(i, 1))
+            For j = 0 To Codabar.Codabar_Nums(start_).Length - 1
                 If (j + 1) Mod 2 <> 0 Then
-                    If CInt(Codabar.df(start_).Substring(j, 1)) = 1 Then
+                    If CInt(Codabar.Codabar_Nums(start_).Substring(j, 1)) = 1 Then
                         MyBarcodeGraphics.AddRectangle(New System.Drawing.Rectangle(StartPoint, 0, realwidth * 2, BarcodeHeight))
                         StartPoint = StartPoint + realwidth * 2
                     Else
@@ -399,7 +394,7 @@ Partial Public Class Barcode
                         StartPoint = StartPoint + realwidth
                     End If
                 Else
-                    If CInt(Codabar.df(start_).Substring(j, 1)) = 1 Then
+                    If CInt(Codabar.Codabar_Nums(start_).Substring(j, 1)) = 1 Then
                         StartPoint = StartPoint + realwidth * 2
                     Else
                         StartPoint = StartPoint + realwidth
@@ -419,25 +414,25 @@ Partial Public Class Barcode
         PointArray(2) = New System.Drawing.PointF(0, StartTop + BarcodeHeight)
         MyBarcodeGraphics.Transform(New System.Drawing.Drawing2D.Matrix(rect, PointArray))
         g.SmoothingMode = System.Drawing.Drawing2D.SmoothingMode.Default
-        g.FillPath(New System.Drawing.SolidBrush(Me.ds), MyBarcodeGraphics)
+        g.FillPath(New System.Drawing.SolidBrush(Me.m_BarsColor), MyBarcodeGraphics)
         MyBarcodeGraphics.Dispose()
 
-        If Me.eg = True Then
+        If Me.m_ShowText = True Then
             strTextRect.Width = width
             strTextRect.Height = TM.Height
-            If Me.cx = BarcodeTextAlignEnum.TopJustify OrElse Me.cx = BarcodeTextAlignEnum.BottomJustify Then
+            If Me.m_TextAlign = BarcodeTextAlignEnum.TopJustify OrElse Me.m_TextAlign = BarcodeTextAlignEnum.BottomJustify Then
                 ' Length is at least 3 here, so the divisor is never zero.
                 StringLengthInPixels = (strTextRect.Width - TM.Width) / (BarcodeText.Length - 1)
                 strTextRect.Width = TM.Width
                 For i_text = 0 To BarcodeText.Length - 1
-                    g.DrawString(BarcodeText.Substring(i_text, 1), New System.Drawing.Font(Me.dr.Name, CType(Me.dr.SizeInPoints * ff / 100, Single), Me.dr.Style), New System.Drawing.SolidBrush(Me.ds), strTextRect, s)
+                    g.DrawString(BarcodeText.Substring(i_text, 1), New System.Drawing.Font(Me.m_Font.Name, CType(Me.m_Font.SizeInPoints * ff / 100, Single), Me.m_Font.Style), New System.Drawing.SolidBrush(Me.m_BarsColor), strTextRect, s)
                     strTextRect.X = strTextRect.X + StringLengthInPixels
                 Next
             Else
-                g.DrawString(BarcodeText, New System.Drawing.Font(Me.dr.Name, CType(Me.dr.SizeInPoints * ff / 100, Single), Me.dr.Style), New System.Drawing.SolidBrush(Me.ds), strTextRect, s)
+                g.DrawString(BarcodeText, New System.Drawing.Font(Me.m_Font.Name, CType(Me.m_Font.SizeInPoints * ff / 100, Single), Me.m_Font.Style), New System.Drawing.SolidBrush(Me.m_BarsColor), strTextRect, s)
             End If
         End If
-        Draw_Border(g, width, height, ff, False)
+        DrawDemo(g, width, height, ff, False)
     End Sub
 
 End Class

@@ -7,15 +7,6 @@ Partial Public Class Barcode
 
     Inherits System.Windows.Forms.UserControl
 
-    Private _Text1 As String
-    ''' <summary>
-    ''' In this file, only Code 11 reads this flag. Code 128 and UPC-A always add their check digit.
-    ''' </summary>
-    Private _CalChkDigit As Boolean
-    Private _BarTextAlign As BarcodeTextAlignEnum
-    Private _ScaleMode As ScaleModeEnum
-    Private _BarTextGap As Single
-
 #Region "Private Functions"
     ''' <summary>
     ''' ff scales the font as a percentage: a 10 pt font with ff 50 is drawn at 5 pt. The same
@@ -38,7 +29,7 @@ Partial Public Class Barcode
         sf = New StringFormat
 
 
-        sDraw = _Text1
+        sDraw = m_Text
         sp = New Drawing2D.GraphicsPath
         Dim bOK As Boolean = True
 
@@ -57,8 +48,8 @@ Partial Public Class Barcode
         End If
 
         If bOK = False Then
-            g.DrawString("Invalid Code:" & vbLf & sDraw, New Font(Me._Font.Name, Me._Font.SizeInPoints * ff / 100, Me._Font.Style),
-                                    New SolidBrush(_ForeColor), iXPos, iYPos)
+            g.DrawString("Invalid Code:" & vbLf & sDraw, New Font(Me.m_Font.Name, Me.m_Font.SizeInPoints * ff / 100, Me.m_Font.Style),
+                                    New SolidBrush(m_BarsColor), iXPos, iYPos)
             Return
         End If
 
@@ -77,20 +68,20 @@ Partial Public Class Barcode
         ' each, plus 2 for the stop's final bar. For 5 characters: 8*11 + 2 = 90.
         l = (j + 2) * 11 + 2
 
-        sz = g.MeasureString("Z", New Font(Me._Font.Name, Me._Font.SizeInPoints * ff / 100, Me._Font.Style), New Drawing.SizeF, New StringFormat)
+        sz = g.MeasureString("Z", New Font(Me.m_Font.Name, Me.m_Font.SizeInPoints * ff / 100, Me.m_Font.Style), New Drawing.SizeF, New StringFormat)
 
         ' Assigning the Double result to an Integer rounds it. For width 200 and l 90, 2.22 gives
         ' 2. A floor of 1 keeps the path from collapsing when width is smaller than l.
         nW = width / l
         If nW <= 0 Then nW = 1
 
-        If Not _ShowText Then
+        If Not m_ShowText Then
             nH = height
         Else
             nH = height - sz.Height
             If nH <= 0 Then nH = 1
 
-            Select Case _BarTextAlign
+            Select Case m_TextAlign
                 Case BarcodeTextAlignEnum.TopLeft
                     rc.X = 0.0F
                     rc.Y = 0.0F
@@ -161,16 +152,16 @@ Partial Public Class Barcode
         sp.Transform(New Matrix(rcFull, listOfPoint))
 
         g.SmoothingMode = SmoothingMode.Default
-        g.FillPath((New SolidBrush(_ForeColor)), sp)
+        g.FillPath((New SolidBrush(m_BarsColor)), sp)
 
         sp.Dispose()
 
-        If _ShowText Then
+        If m_ShowText Then
             rc.Width = width
             rc.Height = sz.Height
 
-            If _BarTextAlign = BarcodeTextAlignEnum.TopJustify OrElse _
-                     _BarTextAlign = BarcodeTextAlignEnum.BottomJustify Then
+            If m_TextAlign = BarcodeTextAlignEnum.TopJustify OrElse _
+                     m_TextAlign = BarcodeTextAlignEnum.BottomJustify Then
 
                 ' The first character is drawn at the left edge and the last at width - sz.Width.
                 ' For width 200, glyph 10 and 5 characters, the step is 47.5. With one character
@@ -179,18 +170,18 @@ Partial Public Class Barcode
                 Dim fSingleSpaceWidth As Single = (rc.Width - sz.Width) / (sDraw.Length - 1)
                 rc.Width = sz.Width
                 For i = 0 To sDraw.Length - 1
-                    g.DrawString(sDraw.Substring(i, 1), New Font(Me._Font.Name, Me._Font.SizeInPoints * ff / 100, Me._Font.Style),
-                                 New SolidBrush(_ForeColor), rc, sf)
+                    g.DrawString(sDraw.Substring(i, 1), New Font(Me.m_Font.Name, Me.m_Font.SizeInPoints * ff / 100, Me.m_Font.Style),
+                                 New SolidBrush(m_BarsColor), rc, sf)
                     rc.X = rc.X + fSingleSpaceWidth
                 Next
 
             Else
-                g.DrawString(sDraw, New Font(Me._Font.Name, Me._Font.SizeInPoints * ff / 100, Me._Font.Style),
-                             New SolidBrush(_ForeColor), rc, sf)
+                g.DrawString(sDraw, New Font(Me.m_Font.Name, Me.m_Font.SizeInPoints * ff / 100, Me.m_Font.Style),
+                             New SolidBrush(m_BarsColor), rc, sf)
             End If
         End If
 
-        ShowBarCode(g, width, height, ff, False)
+        DrawDemo(g, width, height, ff, False)
 
     End Sub
 
@@ -212,7 +203,7 @@ Partial Public Class Barcode
         nW = 1
         sf = New StringFormat
 
-        sDraw = _Text1
+        sDraw = m_Text
         sp = New Drawing2D.GraphicsPath
 
         Dim bOK As Boolean = True
@@ -230,8 +221,8 @@ Partial Public Class Barcode
         End If
 
         If bOK = False Then
-            g.DrawString("Invalid Code:" & vbLf & sDraw, New Font(Me._Font.Name, Me._Font.SizeInPoints * ff / 100, Me._Font.Style), _
-                         New SolidBrush(_ForeColor), iXPos, iYPos)
+            g.DrawString("Invalid Code:" & vbLf & sDraw, New Font(Me.m_Font.Name, Me.m_Font.SizeInPoints * ff / 100, Me.m_Font.Style), _
+                         New SolidBrush(m_BarsColor), iXPos, iYPos)
             Exit Sub
         End If
 
@@ -252,18 +243,18 @@ Partial Public Class Barcode
         ' Here j is the pair count + 1. For "1234", l = (3+2)*11 + 2 = 57.
         l = (j + 2) * 11 + 2
 
-        sz = g.MeasureString("Z", New Font(Me._Font.Name, Me._Font.SizeInPoints * ff / 100, Me._Font.Style), New Drawing.SizeF, New StringFormat)
+        sz = g.MeasureString("Z", New Font(Me.m_Font.Name, Me.m_Font.SizeInPoints * ff / 100, Me.m_Font.Style), New Drawing.SizeF, New StringFormat)
 
         nW = width / l
         If nW <= 0 Then nW = 1
 
-        If Not _ShowText Then
+        If Not m_ShowText Then
             nH = height
         Else
             nH = height - sz.Height
             If nH <= 0 Then nH = 1
 
-            Select Case _BarTextAlign
+            Select Case m_TextAlign
                 Case BarcodeTextAlignEnum.TopLeft
                     rc.X = 0.0F
                     rc.Y = 0.0F
@@ -334,31 +325,31 @@ Partial Public Class Barcode
         sp.Transform(New Matrix(rcFull, listOfPoint))
 
         g.SmoothingMode = SmoothingMode.Default
-        g.FillPath((New SolidBrush(_ForeColor)), sp)
+        g.FillPath((New SolidBrush(m_BarsColor)), sp)
 
         sp.Dispose()
 
-        If _ShowText Then
+        If m_ShowText Then
             rc.Width = width
             rc.Height = sz.Height
 
-            If _BarTextAlign = BarcodeTextAlignEnum.TopJustify OrElse _
-                _BarTextAlign = BarcodeTextAlignEnum.BottomJustify Then
+            If m_TextAlign = BarcodeTextAlignEnum.TopJustify OrElse _
+                m_TextAlign = BarcodeTextAlignEnum.BottomJustify Then
 
                 Dim fSingleSpaceWidth As Single = (rc.Width - sz.Width) / (sDraw.Length - 1)
                 rc.Width = sz.Width
                 For i = 0 To sDraw.Length - 1
-                    g.DrawString(sDraw.Substring(i, 1), New Font(Me._Font.Name, Me._Font.SizeInPoints * ff / 100, Me._Font.Style), _
-                                 New SolidBrush(_ForeColor), rc, sf)
+                    g.DrawString(sDraw.Substring(i, 1), New Font(Me.m_Font.Name, Me.m_Font.SizeInPoints * ff / 100, Me.m_Font.Style), _
+                                 New SolidBrush(m_BarsColor), rc, sf)
                     rc.X = rc.X + fSingleSpaceWidth
                 Next
             Else
-                g.DrawString(sDraw, New Font(Me._Font.Name, Me._Font.SizeInPoints * ff / 100, Me._Font.Style), _
-                             New SolidBrush(_ForeColor), rc, sf)
+                g.DrawString(sDraw, New Font(Me.m_Font.Name, Me.m_Font.SizeInPoints * ff / 100, Me.m_Font.Style), _
+                             New SolidBrush(m_BarsColor), rc, sf)
             End If
         End If
 
-        ShowBarCode(g, width, height, ff, False)
+        DrawDemo(g, width, height, ff, False)
 
     End Sub
 
@@ -379,7 +370,7 @@ Partial Public Class Barcode
         nW = 1
         sf = New StringFormat
 
-        sDraw2 = _Text1
+        sDraw2 = m_Text
 
         sp = New Drawing2D.GraphicsPath
 
@@ -392,7 +383,7 @@ Partial Public Class Barcode
             bOK = False
         Else
             For i = 0 To sDraw2.Length - 1
-                If Not Code11.Code11DigitCHAR.Contains(sDraw2.Substring(i, 1)) Then
+                If Not Code11.Code11_Chars.Contains(sDraw2.Substring(i, 1)) Then
                     bOK = False
                     Exit For
                 End If
@@ -401,16 +392,16 @@ Partial Public Class Barcode
 
 
         If bOK = False Then
-            g.DrawString("Invalid Code:" & vbLf & sDraw2, New Font(Me._Font.Name, Me._Font.SizeInPoints * ff / 100, Me._Font.Style), _
-                         New SolidBrush(_ForeColor), iXPos, iYPos)
+            g.DrawString("Invalid Code:" & vbLf & sDraw2, New Font(Me.m_Font.Name, Me.m_Font.SizeInPoints * ff / 100, Me.m_Font.Style), _
+                         New SolidBrush(m_BarsColor), iXPos, iYPos)
             Exit Sub
         End If
 
 
-        ' -1 means no check digit is appended; both stay -1 when _CalChkDigit is off.
+        ' -1 means no check digit is appended; both stay -1 when m_ShowCheckSum is off.
         j = -1
         k = -1
-        If _CalChkDigit Then
+        If m_ShowCheckSum Then
             l = 0
             m = 1
             i = sDraw2.Length - 1
@@ -418,7 +409,7 @@ Partial Public Class Barcode
             ' from the rightmost, cycling after 10, then taken mod 11. For index values 1,2,3 this
             ' gives 3*1 + 2*2 + 1*3 = 10.
             Do While i >= 0
-                l += Code11.Code11DigitCHAR.IndexOf(sDraw2.Substring(i, 1)) * m
+                l += Code11.Code11_Chars.IndexOf(sDraw2.Substring(i, 1)) * m
                 m += 1
                 If m > 10 Then m = 1
                 i -= 1
@@ -433,7 +424,7 @@ Partial Public Class Barcode
                 m = 2
                 i = sDraw2.Length - 1
                 Do While i >= 0
-                    l += Code11.Code11DigitCHAR.IndexOf(sDraw2.Substring(i, 1)) * m
+                    l += Code11.Code11_Chars.IndexOf(sDraw2.Substring(i, 1)) * m
                     m += 1
                     If m > 9 Then m = 1
                     i -= 1
@@ -447,8 +438,8 @@ Partial Public Class Barcode
         If j > -1 Then
             ' A check value of 10 is looked up at index 10, so Code11DigitCHAR must have at least
             ' eleven entries.
-            sDraw = sDraw & Code11.Code11DigitCHAR.Substring(j, 1)
-            If k > -1 Then sDraw = sDraw & Code11.Code11DigitCHAR.Substring(k, 1)
+            sDraw = sDraw & Code11.Code11_Chars.Substring(j, 1)
+            If k > -1 Then sDraw = sDraw & Code11.Code11_Chars.Substring(k, 1)
         End If
 
         sDraw = "*" & sDraw & "*"
@@ -459,20 +450,20 @@ Partial Public Class Barcode
             l += Code11.Code11_Width(sDraw.Substring(i, 1))
         Next
 
-        sz = g.MeasureString("Z", New Font(Me._Font.Name, Me._Font.SizeInPoints * ff / 100, Me._Font.Style), New Drawing.SizeF, New StringFormat)
+        sz = g.MeasureString("Z", New Font(Me.m_Font.Name, Me.m_Font.SizeInPoints * ff / 100, Me.m_Font.Style), New Drawing.SizeF, New StringFormat)
 
         ' Adds one narrow gap module for each boundary between characters, matching the extra nW
         ' step after each pattern.
         nW = width / (l + sDraw.Length - 1)
         If nW <= 0 Then nW = 1
 
-        If Not _ShowText Then
+        If Not m_ShowText Then
             nH = height
         Else
             nH = height - sz.Height
             If nH <= 0 Then nH = 1
 
-            Select Case _BarTextAlign
+            Select Case m_TextAlign
                 Case BarcodeTextAlignEnum.TopLeft
                     rc.X = 0.0F
                     rc.Y = 0.0F
@@ -521,11 +512,11 @@ Partial Public Class Barcode
         End If
 
         For i = 0 To sDraw.Length - 1
-            m = Code11.Code11DigitCHAR.IndexOf(sDraw.Substring(i, 1))
-            For n = 0 To Code11.Code11DigitPatternASCII(m).Length - 1
+            m = Code11.Code11_Chars.IndexOf(sDraw.Substring(i, 1))
+            For n = 0 To Code11.Code11_Nums(m).Length - 1
                 ' A "1" in the pattern is a bar module and anything else is a space. Rectangles
                 ' are built at y 0 and moved to iYPos by the transform.
-                If CInt(Code11.Code11DigitPatternASCII(m).Substring(n, 1)) = 1 Then sp.AddRectangle(New Rectangle(iXPos, 0, nW, nH))
+                If CInt(Code11.Code11_Nums(m).Substring(n, 1)) = 1 Then sp.AddRectangle(New Rectangle(iXPos, 0, nW, nH))
                 iXPos = iXPos + nW
             Next
             iXPos = iXPos + nW
@@ -543,32 +534,32 @@ Partial Public Class Barcode
         sp.Transform(New Matrix(rcFull, listOfPoint))
 
         g.SmoothingMode = SmoothingMode.Default
-        g.FillPath((New SolidBrush(_ForeColor)), sp)
+        g.FillPath((New SolidBrush(m_BarsColor)), sp)
 
         sp.Dispose()
 
-        If _ShowText Then
+        If m_ShowText Then
             rc.Width = width
             rc.Height = sz.Height
 
-            If _BarTextAlign = BarcodeTextAlignEnum.TopJustify OrElse _
-                    _BarTextAlign = BarcodeTextAlignEnum.BottomJustify Then
+            If m_TextAlign = BarcodeTextAlignEnum.TopJustify OrElse _
+                    m_TextAlign = BarcodeTextAlignEnum.BottomJustify Then
 
                 ' The printed text is the input alone, without check digits or stars.
                 Dim fSingleSpaceWidth As Single = (rc.Width - sz.Width) / (sDraw2.Length - 1)
                 rc.Width = sz.Width
                 For i = 0 To sDraw2.Length - 1
-                    g.DrawString(sDraw2.Substring(i, 1), New Font(Me._Font.Name, Me._Font.SizeInPoints * ff / 100, Me._Font.Style), _
-                                 New SolidBrush(_ForeColor), rc, sf)
+                    g.DrawString(sDraw2.Substring(i, 1), New Font(Me.m_Font.Name, Me.m_Font.SizeInPoints * ff / 100, Me.m_Font.Style), _
+                                 New SolidBrush(m_BarsColor), rc, sf)
                     rc.X = rc.X + fSingleSpaceWidth
                 Next
             Else
-                g.DrawString(sDraw2, New Font(Me._Font.Name, Me._Font.SizeInPoints * ff / 100, Me._Font.Style), _
-                             New SolidBrush(_ForeColor), rc, sf)
+                g.DrawString(sDraw2, New Font(Me.m_Font.Name, Me.m_Font.SizeInPoints * ff / 100, Me.m_Font.Style), _
+                             New SolidBrush(m_BarsColor), rc, sf)
             End If
         End If
 
-        ShowBarCode(g, width, height, ff, False)
+        DrawDemo(g, width, height, ff, False)
 
     End Sub
 
@@ -591,7 +582,7 @@ Partial Public Class Barcode
 
         sp = New Drawing2D.GraphicsPath
 
-        sOri = _Text1
+        sOri = m_Text
 
         Dim bOK As Boolean = True
 
@@ -603,7 +594,7 @@ Partial Public Class Barcode
             sOri = sOri.Trim
             sDraw = sOri.Substring(0, 11)
             For i = 0 To sDraw.Length - 1
-                If Not UPC.EAN8_CHARA.Contains(sDraw.Substring(i, 1)) Then
+                If Not UPC.Digits.Contains(sDraw.Substring(i, 1)) Then
                     bOK = False
                     Exit For
                 End If
@@ -611,34 +602,34 @@ Partial Public Class Barcode
         End If
 
         If bOK = False Then
-            g.DrawString("Invalid Code:" & vbLf & sOri, New Font(Me._Font.Name, Me._Font.SizeInPoints * ff / 100, Me._Font.Style), _
-                         New SolidBrush(_ForeColor), iXPos, iYPos)
+            g.DrawString("Invalid Code:" & vbLf & sOri, New Font(Me.m_Font.Name, Me.m_Font.SizeInPoints * ff / 100, Me.m_Font.Style), _
+                         New SolidBrush(m_BarsColor), iXPos, iYPos)
             Exit Sub
         End If
 
         ' One digit's width is reserved at each side for the leading and trailing digits printed
         ' outside the bars.
-        sz = g.MeasureString("0", New Font(Me._Font.Name, Me._Font.SizeInPoints * ff / 100, Me._Font.Style), New Drawing.SizeF, New StringFormat)
+        sz = g.MeasureString("0", New Font(Me.m_Font.Name, Me.m_Font.SizeInPoints * ff / 100, Me.m_Font.Style), New Drawing.SizeF, New StringFormat)
 
         ' 95 modules = guard 3 + 6*7 + centre 5 + 6*7 + guard 3. For width 300 and a 10-wide
         ' digit, 280/95 = 2.95, which rounds to 3.
         nW = (width - sz.Width * 2) / 95
         If nW <= 0 Then nW = 1
 
-        ' UPC-A text is always placed below the bars; _BarTextAlign is not read here.
-        If Not _ShowText Then
+        ' UPC-A text is always placed below the bars; m_TextAlign is not read here.
+        If Not m_ShowText Then
             nH = height
             nDatalineHeight = height
         Else
             Dim num1 As Integer = height - sz.Height
-            Dim num2 As Integer = height - GetBarTextHeight(g, _BarTextGap, _ScaleMode, ff)
+            Dim num2 As Integer = height - ScaleHeight(g, m_AddOnDistance, m_ScaleMode, ff)
             ' Takes whichever text allowance is larger, so the data bars stop above both.
             nH = IIf(num1 < num2, num1, num2)
             If nH <= 0 Then nH = 1
 
             ' Guard bars and the first and last digits run down to nDatalineHeight, below the data
             ' bars and into the text zone.
-            nDatalineHeight = nH + GetBarTextHeight(g, _BarTextGap, _ScaleMode, ff)
+            nDatalineHeight = nH + ScaleHeight(g, m_AddOnDistance, m_ScaleMode, ff)
         End If
 
         sOri = sOri.Substring(0, 11) & UPC.UPC_CheckDigit(sOri.Substring(0, 11))
@@ -656,9 +647,9 @@ Partial Public Class Barcode
             ' The first six digits use the left-side (odd) patterns and the last six the
             ' right-side (even) patterns.
             If j < 6 Then
-                sDraw = UPC.UPCEANOddPattern(CInt(sOri.Substring(j, 1)))
+                sDraw = UPC.EncodeA(CInt(sOri.Substring(j, 1)))
             Else
-                sDraw = UPC.UPCEANEvenPattern(CInt(sOri.Substring(j, 1)))
+                sDraw = UPC.EncodeB(CInt(sOri.Substring(j, 1)))
             End If
 
             ' Centre guard: space, bar, space, bar, space, which is 5 modules before digit 7.
@@ -702,21 +693,21 @@ Partial Public Class Barcode
         sp.Transform(New Matrix(rcFull, listOfPoint))
 
         g.SmoothingMode = SmoothingMode.Default
-        g.FillPath((New SolidBrush(_ForeColor)), sp)
+        g.FillPath((New SolidBrush(m_BarsColor)), sp)
 
         sp.Dispose()
 
-        If _ShowText Then
-            g.DrawString(sOri.Substring(0, 1), New Font(Me._Font.Name, Me._Font.SizeInPoints * ff / 100, Me._Font.Style), _
-                         New SolidBrush(_ForeColor), 0, nH)
+        If m_ShowText Then
+            g.DrawString(sOri.Substring(0, 1), New Font(Me.m_Font.Name, Me.m_Font.SizeInPoints * ff / 100, Me.m_Font.Style), _
+                         New SolidBrush(m_BarsColor), 0, nH)
             ' Digits 2..6 start past the left margin, the first digit's 7 modules and 4 more.
             rc = New Rectangle(sz.Width + 7 * nW + 4 * nW, nH, sz.Width, sz.Height)
 
             ' Spreads the five left-hand digits over the left half with four equal steps.
             nLeftOrRight = (width / 2 - sz.Width * 2 - 7 * nW - 5 * nW) / 4
             For i = 1 To 5
-                g.DrawString(sOri.Substring(i, 1), New Font(Me._Font.Name, Me._Font.SizeInPoints * ff / 100, Me._Font.Style), _
-                             New SolidBrush(_ForeColor), rc)
+                g.DrawString(sOri.Substring(i, 1), New Font(Me.m_Font.Name, Me.m_Font.SizeInPoints * ff / 100, Me.m_Font.Style), _
+                             New SolidBrush(m_BarsColor), rc)
 
                 rc.X = rc.X + nLeftOrRight
             Next
@@ -724,17 +715,17 @@ Partial Public Class Barcode
             ' The right-hand digits start 2 modules past the centre line.
             rc.X = width / 2 + nW * 2
             For i = 6 To 10
-                g.DrawString(sOri.Substring(i, 1), New Font(Me._Font.Name, Me._Font.SizeInPoints * ff / 100, Me._Font.Style), _
-                             New SolidBrush(_ForeColor), rc)
+                g.DrawString(sOri.Substring(i, 1), New Font(Me.m_Font.Name, Me.m_Font.SizeInPoints * ff / 100, Me.m_Font.Style), _
+                             New SolidBrush(m_BarsColor), rc)
 
                 rc.X = rc.X + nLeftOrRight
             Next
 
-            g.DrawString(sOri.Substring(11, 1), New Font(Me._Font.Name, Me._Font.SizeInPoints * ff / 100, Me._Font.Style), _
-                         New SolidBrush(_ForeColor), width - sz.Width, nH)
+            g.DrawString(sOri.Substring(11, 1), New Font(Me.m_Font.Name, Me.m_Font.SizeInPoints * ff / 100, Me.m_Font.Style), _
+                         New SolidBrush(m_BarsColor), width - sz.Width, nH)
         End If
 
-        ShowBarCode(g, width, height, ff, False)
+        DrawDemo(g, width, height, ff, False)
     End Sub
 
 

@@ -6,16 +6,8 @@ Partial Public Class Barcode
     Inherits System.Windows.Forms.UserControl
 
 #Region "Lib variables"
-    Private mData As String
-    Private mShowText As Boolean
-    Private mAddCheckSum As Boolean
-    Private mAlign As BarcodeTextAlignEnum
 
-    Private mForeColor As Color
-    Private mTextFont As Font
-    Private mScaleMode As ScaleModeEnum
 
-    Private mMarginTop As Single
 #End Region
 
     ''' <summary>
@@ -29,7 +21,7 @@ Partial Public Class Barcode
         Dim barWidth As Integer = 1
         Dim i As Integer, j As Integer
         Dim binaryString As String = ""
-        Dim ansiString As String = mData
+        Dim ansiString As String = m_Text
 
         'Validation
         Dim Value As New Drawing2D.GraphicsPath
@@ -46,7 +38,7 @@ Partial Public Class Barcode
             Else
                 binaryString = ansiString.Substring(0, 6)
                 For i = 0 To binaryString.Length - 1
-                    If Not UPC.elements.Contains(binaryString.Substring(i, 1)) Then
+                    If Not UPC.Digits.Contains(binaryString.Substring(i, 1)) Then
                         bOk = False
                         Exit For
                     End If
@@ -54,12 +46,12 @@ Partial Public Class Barcode
             End If
         End If
         If Not bOk Then
-            g.DrawString("Invalid Code:" & vbLf & ansiString, New Font(mTextFont.Name, mTextFont.SizeInPoints * resolutionFactor / 100, mTextFont.Style), New SolidBrush(mForeColor), x, y)
+            g.DrawString("Invalid Code:" & vbLf & ansiString, New Font(m_Font.Name, m_Font.SizeInPoints * resolutionFactor / 100, m_Font.Style), New SolidBrush(m_BarsColor), x, y)
             Exit Sub
         End If
 
         'Resolution
-        Dim factor As SizeF = g.MeasureString("0", New Font(mTextFont.Name, mTextFont.SizeInPoints * resolutionFactor / 100, mTextFont.Style), New SizeF, New StringFormat)
+        Dim factor As SizeF = g.MeasureString("0", New Font(m_Font.Name, m_Font.SizeInPoints * resolutionFactor / 100, m_Font.Style), New SizeF, New StringFormat)
 
         ' 51 is the module count drawn below: 3 for the left guard, 42 for six 7-module digits and
         ' 6 for the centre and right guards. One digit width is kept free on each side for the "0"
@@ -67,15 +59,15 @@ Partial Public Class Barcode
         barWidth = CInt((width - (factor.Width * 2)) / 51)
         If barWidth <= 0 Then barWidth = 1
         Dim h0 As Integer, h1 As Integer, h As Integer
-        If mShowText Then
+        If m_ShowText Then
             h0 = CInt(height - factor.Height)
             ' The bars take the smaller of the room left by the text height and the room left by
             ' the text margins. h0 then adds the margin back, so guard bars reach down beside the
             ' digits while data bars stop at h.
-            h1 = height - GetTextMargins(g, mMarginTop, mScaleMode, resolutionFactor)
+            h1 = height - ScaleHeight(g, m_AddOnDistance, m_ScaleMode, resolutionFactor)
             h = IIf(h0 < h1, h0, h1)
             If h <= 0 Then h = 1
-            h0 = h + GetTextMargins(g, mMarginTop, mScaleMode, resolutionFactor)
+            h0 = h + ScaleHeight(g, m_AddOnDistance, m_ScaleMode, resolutionFactor)
         Else
             h = height
             h0 = height
@@ -100,7 +92,7 @@ Partial Public Class Barcode
                 binaryString = "0" & ansiString.Substring(0, 5) & "0000" & checknum
         End Select
 
-        ' The check digit of the expanded number picks the odd/even pattern in UPC.elementPairs
+        ' The check digit of the expanded number picks the odd/even pattern in UPC.EncodeMs
         ' for the six digits. It is printed at the right but never drawn as bars.
         checknum = UPC.UPC_CheckDigit(binaryString)
 
@@ -113,10 +105,10 @@ Partial Public Class Barcode
 
         'First group
         For i = 0 To 5
-            If UPC.elementPairs(checknum).Substring(i, 1) = "O" Then
-                binaryString = UPC.oddCoding(CInt(ansiString.Substring(i, 1)))
+            If UPC.EncodeMs(checknum).Substring(i, 1) = "O" Then
+                binaryString = UPC.EncodePms(CInt(ansiString.Substring(i, 1)))
             Else
-                binaryString = UPC.evenCoding(CInt(ansiString.Substring(i, 1)))
+                binaryString = UPC.EncodeDs(CInt(ansiString.Substring(i, 1)))
             End If
             For j = 0 To 6
                 If CInt(binaryString.Substring(j, 1)) = 1 Then
@@ -145,30 +137,30 @@ Partial Public Class Barcode
         Value.Transform(New Matrix(bound, New PointF() {New PointF(factor.Width, 0), New PointF(width - factor.Width, 0), New PointF(factor.Width, h0)}))
 
         g.SmoothingMode = Drawing2D.SmoothingMode.Default
-        g.FillPath(New SolidBrush(mForeColor), Value)
+        g.FillPath(New SolidBrush(m_BarsColor), Value)
         Value.Dispose()
 
         'Numerical text
-        If mShowText Then
+        If m_ShowText Then
             ' The leading "0" matches the "0" put in front of every expansion and sits in the left
             ' reserved column.
-            g.DrawString("0", New Font(mTextFont.Name, mTextFont.SizeInPoints * resolutionFactor / 100, mTextFont.Style), New SolidBrush(mForeColor), 0, h)
+            g.DrawString("0", New Font(m_Font.Name, m_Font.SizeInPoints * resolutionFactor / 100, m_Font.Style), New SolidBrush(m_BarsColor), 0, h)
             Dim r As New Rectangle(CType(factor.Width + 4 * barWidth, Integer), h, CType(factor.Width, Integer), CType(factor.Height, Integer))
             Dim rectSize As RectangleF = r
             For i = 0 To 5
-                g.DrawString(ansiString.Substring(i, 1), New Font(mTextFont.Name, mTextFont.SizeInPoints * resolutionFactor / 100, mTextFont.Style), New SolidBrush(mForeColor), rectSize)
+                g.DrawString(ansiString.Substring(i, 1), New Font(m_Font.Name, m_Font.SizeInPoints * resolutionFactor / 100, m_Font.Style), New SolidBrush(m_BarsColor), rectSize)
                 ' The step spreads the six digits between the left guard and the right digit
                 ' column.
                 rectSize.X += (width - (factor.Width * 3) - (9 * barWidth)) / 5
             Next
-            g.DrawString(checknum.ToString, New Font(mTextFont.Name, mTextFont.SizeInPoints * resolutionFactor / 100, mTextFont.Style), New SolidBrush(mForeColor), width - factor.Width, h)
+            g.DrawString(checknum.ToString, New Font(m_Font.Name, m_Font.SizeInPoints * resolutionFactor / 100, m_Font.Style), New SolidBrush(m_BarsColor), width - factor.Width, h)
         End If
 
-        ResetSmoothing(g, width, height, resolutionFactor, False)
+        DrawDemo(g, width, height, resolutionFactor, False)
     End Sub
 
     ''' <summary>
-    ''' Draws mData as Standard 2 of 5, optionally with a check digit, scaled to width by height.
+    ''' Draws m_Text as Standard 2 of 5, optionally with a check digit, scaled to width by height.
     ''' </summary>
     Private Sub Standard2of5ImageRender(ByVal g As Graphics, ByVal width As Integer, ByVal height As Integer, ByVal resolutionFactor As Integer)
         'Initialization
@@ -177,26 +169,26 @@ Partial Public Class Barcode
         Dim barWidth As Integer = 1
         Dim index As Integer, i As Integer, j As Integer
         Dim e As New StringFormat
-        Dim ansiString As String = mData
+        Dim ansiString As String = m_Text
 
         'Validation
         Dim Value As New Drawing2D.GraphicsPath
         Dim bOk As Boolean = True
         ' Empty input is invalid; otherwise any length is accepted as long as every character is
-        ' in Standard2of5.elements.
+        ' in Standard2of5.eh.
         If String.IsNullOrEmpty(ansiString) Then
             bOk = False
         Else
             index = CInt(ansiString.Length - 1)
             For i = 0 To index
-                If Not Standard2of5.elements.Contains(ansiString.Substring(i, 1)) Then
+                If Not Standard2of5.eh.Contains(ansiString.Substring(i, 1)) Then
                     bOk = False
                     Exit For
                 End If
             Next
         End If
         If Not bOk Then
-            g.DrawString("Invalid Code:" & vbLf & ansiString, New Font(mTextFont.Name, mTextFont.SizeInPoints * resolutionFactor / 100, mTextFont.Style), New SolidBrush(mForeColor), x, y)
+            g.DrawString("Invalid Code:" & vbLf & ansiString, New Font(m_Font.Name, m_Font.SizeInPoints * resolutionFactor / 100, m_Font.Style), New SolidBrush(m_BarsColor), x, y)
             Exit Sub
         End If
 
@@ -205,11 +197,11 @@ Partial Public Class Barcode
         ' The last digit and every second digit to its left get weight 3, the rest weight 1, and
         ' the sum Mod 10 is appended. For example, "123" gives 3*3 + 1*3 + 2 = 14, so the result
         ' is "1234".
-        If mAddCheckSum Then
+        If m_ShowCheckSum Then
             Dim checknum As Integer = 0
             i = CInt(ansiString.Length - 1)
             Do While i >= 0
-                ' CInt on each character expects Standard2of5.elements to hold only digits; any
+                ' CInt on each character expects Standard2of5.eh to hold only digits; any
                 ' other character would throw here.
                 checknum += CInt(ansiString.Substring(i, 1)) * 3
                 i += -2
@@ -224,7 +216,7 @@ Partial Public Class Barcode
         End If
 
         'Resolution
-        Dim factor As SizeF = g.MeasureString("Z", New Font(mTextFont.Name, mTextFont.SizeInPoints * resolutionFactor / 100, mTextFont.Style), New SizeF, New StringFormat)
+        Dim factor As SizeF = g.MeasureString("Z", New Font(m_Font.Name, m_Font.SizeInPoints * resolutionFactor / 100, m_Font.Style), New SizeF, New StringFormat)
         ' 15 covers the 8-module start and 7-module stop patterns, and each digit is taken as 14
         ' modules. For example, width 300 with 5 digits gives 300 / 85 = 3.53, which CInt rounds
         ' to 4. The later Transform rescales to the full width, so rounding only changes
@@ -233,10 +225,10 @@ Partial Public Class Barcode
         If barWidth <= 0 Then barWidth = 1
         Dim h As Integer
         Dim rectSize As New RectangleF
-        If mShowText Then
+        If m_ShowText Then
             h = CInt(height - factor.Height)
             If h <= 0 Then h = 1
-            Select Case mAlign
+            Select Case m_TextAlign
                 Case BarcodeTextAlignEnum.TopLeft
                     rectSize.X = 0
                     rectSize.Y = 0
@@ -300,9 +292,9 @@ Partial Public Class Barcode
         For i = 0 To data.Length - 1
             j = CInt(data.Substring(i, 1))
             ' An empty parity entry adds no modules for that digit.
-            If Standard2of5.elementParity(j).Length > 0 Then
-                For index = 0 To Standard2of5.elementParity(j).Length - 1
-                    If CInt(Standard2of5.elementParity(j).Substring(index, 1)) = 1 Then Value.AddRectangle(New Rectangle(x, 0, barWidth, h))
+            If Standard2of5.ei(j).Length > 0 Then
+                For index = 0 To Standard2of5.ei(j).Length - 1
+                    If CInt(Standard2of5.ei(j).Substring(index, 1)) = 1 Then Value.AddRectangle(New Rectangle(x, 0, barWidth, h))
                     x += barWidth
                 Next
             End If
@@ -321,32 +313,32 @@ Partial Public Class Barcode
         Value.Transform(New Matrix(bound, New PointF() {New PointF(0, y), New PointF(width + 1, y), New PointF(0, y + h)}))
 
         g.SmoothingMode = Drawing2D.SmoothingMode.Default
-        g.FillPath(New SolidBrush(mForeColor), Value)
+        g.FillPath(New SolidBrush(m_BarsColor), Value)
         Value.Dispose()
 
         'Numerical text
-        If mShowText Then
+        If m_ShowText Then
             rectSize.Width = CType(width, Single)
             rectSize.Height = factor.Height
-            If mAlign = BarcodeTextAlignEnum.TopJustify OrElse mAlign = BarcodeTextAlignEnum.BottomJustify Then
+            If m_TextAlign = BarcodeTextAlignEnum.TopJustify OrElse m_TextAlign = BarcodeTextAlignEnum.BottomJustify Then
                 ' With a single character the divisor is zero. The Single division gives infinity
                 ' instead of throwing, and only the first position is drawn.
                 Dim InterCharSpace As Single = (rectSize.Width - factor.Width) / (data.Length - 1)
                 rectSize.Width = factor.Width
                 For i = 0 To data.Length - 1
-                    g.DrawString(data.Substring(i, 1), New Font(mTextFont.Name, mTextFont.SizeInPoints * resolutionFactor / 100, mTextFont.Style), New SolidBrush(mForeColor), rectSize, e)
+                    g.DrawString(data.Substring(i, 1), New Font(m_Font.Name, m_Font.SizeInPoints * resolutionFactor / 100, m_Font.Style), New SolidBrush(m_BarsColor), rectSize, e)
                     rectSize.X += InterCharSpace
                 Next
             Else
-                g.DrawString(data, New Font(mTextFont.Name, mTextFont.SizeInPoints * resolutionFactor / 100, mTextFont.Style), New SolidBrush(mForeColor), rectSize, e)
+                g.DrawString(data, New Font(m_Font.Name, m_Font.SizeInPoints * resolutionFactor / 100, m_Font.Style), New SolidBrush(m_BarsColor), rectSize, e)
             End If
         End If
 
-        ResetSmoothing(g, width, height, resolutionFactor, False)
+        DrawDemo(g, width, height, resolutionFactor, False)
     End Sub
 
     ''' <summary>
-    ''' Draws mData as Interleaved 2 of 5, always with an even digit count, scaled to width by
+    ''' Draws m_Text as Interleaved 2 of 5, always with an even digit count, scaled to width by
     ''' height.
     ''' </summary>
     Private Sub Interleaved2of5ImageRender(ByVal g As Graphics, ByVal width As Integer, ByVal height As Integer, ByVal resolutionFactor As Integer)
@@ -356,7 +348,7 @@ Partial Public Class Barcode
         Dim barWidth As Integer = 1
         Dim newISBN As String, index As Integer, i As Integer, j As Integer
         Dim e As New StringFormat
-        Dim ansiString As String = mData
+        Dim ansiString As String = m_Text
 
         Dim Value As New Drawing2D.GraphicsPath
         Dim bOk As Boolean = True
@@ -365,20 +357,20 @@ Partial Public Class Barcode
         Else
             index = CInt(ansiString.Length - 1)
             For i = 0 To index
-                If Not Interleaved2of5.elements.Contains(ansiString.Substring(i, 1)) Then
+                If Not Interleaved2of5.du.Contains(ansiString.Substring(i, 1)) Then
                     bOk = False
                     Exit For
                 End If
             Next i
         End If
         If Not bOk Then
-            g.DrawString("Invalid Code:" & vbLf & ansiString, New Font(mTextFont.Name, mTextFont.SizeInPoints * resolutionFactor / 100, mTextFont.Style), New SolidBrush(mForeColor), x, y)
+            g.DrawString("Invalid Code:" & vbLf & ansiString, New Font(m_Font.Name, m_Font.SizeInPoints * resolutionFactor / 100, m_Font.Style), New SolidBrush(m_BarsColor), x, y)
             Exit Sub
         End If
 
         'Include checksum digit if requested
         Dim data As String = ansiString
-        If mAddCheckSum Then
+        If m_ShowCheckSum Then
             ' Digits are encoded in pairs, so data must end up with an even length. With a
             ' checksum, an even input is padded to odd before the digit is appended; without one,
             ' an odd input is padded. For example, "1234" with a checksum becomes "01234", then
@@ -402,16 +394,16 @@ Partial Public Class Barcode
         End If
 
         'Resolution
-        Dim factor As SizeF = g.MeasureString("Z", New Font(mTextFont.Name, mTextFont.SizeInPoints * resolutionFactor / 100, mTextFont.Style), New SizeF, New StringFormat)
+        Dim factor As SizeF = g.MeasureString("Z", New Font(m_Font.Name, m_Font.SizeInPoints * resolutionFactor / 100, m_Font.Style), New SizeF, New StringFormat)
         ' 8 covers the 4-module start and 4-module stop patterns, with 14 modules taken per digit.
         barWidth = CInt(width / ((14 * data.Length) + 8))
         If barWidth <= 0 Then barWidth = 1
         Dim h As Integer
         Dim rectSize As RectangleF
-        If mShowText Then
+        If m_ShowText Then
             h = CInt(height - factor.Height)
             If h <= 0 Then h = 1
-            Select Case mAlign
+            Select Case m_TextAlign
                 Case BarcodeTextAlignEnum.TopLeft
                     rectSize.X = 0
                     rectSize.Y = 0
@@ -472,9 +464,9 @@ Partial Public Class Barcode
             Dim first As Boolean = True
             ' Both digits of a pair use evenParity. The first digit supplies the bar widths and
             ' the second the space widths, merged element by element into ten.
-            Dim strA As String = Interleaved2of5.evenParity(CInt(data.Substring(i, 1)))
+            Dim strA As String = Interleaved2of5.dv(CInt(data.Substring(i, 1)))
             ' i + 1 always exists because data has an even length by this point.
-            Dim strB As String = Interleaved2of5.evenParity(CInt(data.Substring(i + 1, 1)))
+            Dim strB As String = Interleaved2of5.dv(CInt(data.Substring(i + 1, 1)))
             newISBN = ""
             ' Each evenParity entry must have at least five characters.
             For j = 0 To 4
@@ -515,26 +507,26 @@ Partial Public Class Barcode
         Value.Transform(New Matrix(bound, New PointF() {New PointF(0, y), New PointF(width + 1, y), New PointF(0, y + h)}))
 
         g.SmoothingMode = SmoothingMode.Default
-        g.FillPath(New SolidBrush(mForeColor), Value)
+        g.FillPath(New SolidBrush(m_BarsColor), Value)
         Value.Dispose()
 
         'Numerical text
-        If mShowText Then
+        If m_ShowText Then
             rectSize.Width = CType(width, Single)
             rectSize.Height = factor.Height
-            If mAlign = BarcodeTextAlignEnum.TopJustify OrElse mAlign = BarcodeTextAlignEnum.BottomJustify Then
+            If m_TextAlign = BarcodeTextAlignEnum.TopJustify OrElse m_TextAlign = BarcodeTextAlignEnum.BottomJustify Then
                 Dim InterCharSpace As Single = (rectSize.Width - factor.Width) / (data.Length - 1)
                 rectSize.Width = factor.Width
                 For i = 0 To data.Length - 1
-                    g.DrawString(data.Substring(i, 1), New Font(mTextFont.Name, mTextFont.SizeInPoints * resolutionFactor / 100, mTextFont.Style), New SolidBrush(mForeColor), rectSize, e)
+                    g.DrawString(data.Substring(i, 1), New Font(m_Font.Name, m_Font.SizeInPoints * resolutionFactor / 100, m_Font.Style), New SolidBrush(m_BarsColor), rectSize, e)
                     rectSize.X += InterCharSpace
                 Next
             Else
-                g.DrawString(data, New Font(mTextFont.Name, mTextFont.SizeInPoints * resolutionFactor / 100, mTextFont.Style), New SolidBrush(mForeColor), rectSize, e)
+                g.DrawString(data, New Font(m_Font.Name, m_Font.SizeInPoints * resolutionFactor / 100, m_Font.Style), New SolidBrush(m_BarsColor), rectSize, e)
             End If
         End If
 
-        ResetSmoothing(g, width, height, resolutionFactor, False)
+        DrawDemo(g, width, height, resolutionFactor, False)
     End Sub
 
 End Class

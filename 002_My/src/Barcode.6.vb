@@ -61,7 +61,7 @@ Partial Public Class Barcode : Inherits System.Windows.Forms.UserControl
    Next
   End If
   If ii = False Then
-   g.DrawString("Invalid Code:" & vbLf & x, New Font(Me.dr.Name, Me.dr.SizeInPoints * ff / 100, Me.dr.Style), New SolidBrush(Me.ds), cc, dd)
+   g.DrawString("Invalid Code:" & vbLf & x, New Font(Me.m_Font.Name, Me.m_Font.SizeInPoints * ff / 100, Me.m_Font.Style), New SolidBrush(Me.m_BarsColor), cc, dd)
    Exit Sub
   End If
 #End Region
@@ -268,17 +268,17 @@ Partial Public Class Barcode : Inherits System.Windows.Forms.UserControl
   ' Module count is u symbols, plus check and stop, at 11 modules each, plus 2 because stop is 13
   ' wide. For "12", u=3, so m = 5*11+2 = 57.
   m = (u + 2) * 11 + 2
-  aa = g.MeasureString("Z", New Font(Me.dr.Name, Me.dr.SizeInPoints * ff / 100, Me.dr.Style), New SizeF(0.0F, 0.0F), New StringFormat)
+  aa = g.MeasureString("Z", New Font(Me.m_Font.Name, Me.m_Font.SizeInPoints * ff / 100, Me.m_Font.Style), New SizeF(0.0F, 0.0F), New StringFormat)
   ' Module width in pixels, at least 1. Example: width 300 and m=57 give 5.
   gg1 = CInt(areaWidth / m)
   If gg1 <= 0 Then gg1 = 1
-  If Me.eg = False Then
+  If Me.m_ShowText = False Then
    hh1 = areaHeight
   Else
    ' Bar height leaves one text line free, and is at least 1.
    hh1 = CInt(areaHeight - aa.Height)
    If hh1 <= 0 Then hh1 = 1
-   Select Case Me.cx
+   Select Case Me.m_TextAlign
     Case BarcodeTextAlignEnum.TopLeft
      v.X = 0
      v.Y = 0
@@ -523,23 +523,23 @@ Partial Public Class Barcode : Inherits System.Windows.Forms.UserControl
   jj.Transform(ll)
   ' Default mode does not antialias, so bar edges are not blurred.
   g.SmoothingMode = SmoothingMode.Default
-  g.FillPath(New SolidBrush(Me.ds), jj)
+  g.FillPath(New SolidBrush(Me.m_BarsColor), jj)
   jj.Dispose()
 
-  If Me.eg = True Then
+  If Me.m_ShowText = True Then
    v.Width = areaWidth
    v.Height = aa.Height
-   If Me.cx = BarcodeTextAlignEnum.TopJustify OrElse Me.cx = BarcodeTextAlignEnum.BottomJustify Then
+   If Me.m_TextAlign = BarcodeTextAlignEnum.TopJustify OrElse Me.m_TextAlign = BarcodeTextAlignEnum.BottomJustify Then
     ' Gap between character starts, based on the width of "Z". Example: width 200, "Z" 10 wide and
     ' 11 characters give 19, so the last character ends at 200.
     nn = (v.Width - aa.Width) / (x.Length - 1)
     v.Width = aa.Width
     For i = 0 To x.Length - 1
-     g.DrawString(x.Substring(i, 1), New Font(Me.dr.Name, Me.dr.SizeInPoints * ff / 100, Me.dr.Style), New SolidBrush(Me.ds), v, mm)
+     g.DrawString(x.Substring(i, 1), New Font(Me.m_Font.Name, Me.m_Font.SizeInPoints * ff / 100, Me.m_Font.Style), New SolidBrush(Me.m_BarsColor), v, mm)
      v.X += nn
     Next
    Else
-    g.DrawString(x, New Font(Me.dr.Name, Me.dr.SizeInPoints * ff / 100, Me.dr.Style), New SolidBrush(Me.ds), v, mm)
+    g.DrawString(x, New Font(Me.m_Font.Name, Me.m_Font.SizeInPoints * ff / 100, Me.m_Font.Style), New SolidBrush(Me.m_BarsColor), v, mm)
    End If
   End If
 
@@ -549,9 +549,9 @@ Partial Public Class Barcode : Inherits System.Windows.Forms.UserControl
  Private Sub Other_DrawBarcode(ByVal g As Graphics, ByVal areaWidth As Integer, ByVal areaHeight As Integer, ByVal ff As Integer)
   Try
    ' Any encoder exception draws the "Invalid Code" text instead and skips the demo mark.
-   PDF417Writer.encode(g, Me.cw, areaWidth, areaHeight, Me.dz, Me.ds, Me.cu, Me.dy, Me.ea)
+   PDF417Writer.encode(g, Me.m_Text, areaWidth, areaHeight, Me.m_ErrorCorrection, Me.m_BarsColor, Me.m_BackgroundColor, Me.m_Columns, Me.m_Wrap)
   Catch ex As Exception
-   g.DrawString("Invalid Code:" & vbLf & Me.cw, New Font(Me.dr.Name, Me.dr.SizeInPoints * ff / 100, Me.dr.Style), New SolidBrush(Me.ds), 0, 0)
+   g.DrawString("Invalid Code:" & vbLf & Me.m_Text, New Font(Me.m_Font.Name, Me.m_Font.SizeInPoints * ff / 100, Me.m_Font.Style), New SolidBrush(Me.m_BarsColor), 0, 0)
    Exit Sub
   End Try
   DrawDemo(g, areaWidth, areaHeight, ff, True)
@@ -562,7 +562,7 @@ Partial Public Class Barcode : Inherits System.Windows.Forms.UserControl
   Dim s As Integer
 
   q1 = ErrorCorrectionLevel.M
-  Select Case Me.eb
+  Select Case Me.m_ErrorCorrectionLevel
    Case QRCodeErrorCorrectionLevelEnum.L
     q1 = ErrorCorrectionLevel.L
    Case QRCodeErrorCorrectionLevelEnum.M
@@ -576,9 +576,9 @@ Partial Public Class Barcode : Inherits System.Windows.Forms.UserControl
   ' The QR code is drawn square, using the smaller side of the area.
   s = CInt(IIf((areaWidth < areaHeight), areaWidth, areaHeight))
   Try
-   QRCodeWriter.encode(g, Me.cw, s, s, q1, Me.ds, Me.cu)
+   QRCodeWriter.encode(g, Me.m_Text, s, s, q1, Me.m_BarsColor, Me.m_BackgroundColor)
   Catch ex As Exception
-   g.DrawString("Invalid Code:" & vbLf & Me.cw, New Font(Me.dr.Name, Me.dr.SizeInPoints * ff / 100, Me.dr.Style), New SolidBrush(Me.ds), 0, 0)
+   g.DrawString("Invalid Code:" & vbLf & Me.m_Text, New Font(Me.m_Font.Name, Me.m_Font.SizeInPoints * ff / 100, Me.m_Font.Style), New SolidBrush(Me.m_BarsColor), 0, 0)
    Exit Sub
   End Try
   DrawDemo(g, areaWidth, areaHeight, ff, True)
@@ -642,21 +642,15 @@ Partial Public Class Barcode : Inherits System.Windows.Forms.UserControl
 
 #Region " Properties "
 
- Private cy As BarcodeTypeEnum
- Private cu As Color
- Private dz As PDF417ErrorCorrectionLevelEnum
- Private dy As PDF417ColumnsEnum
- Private ea As Boolean
- Private eb As QRCodeErrorCorrectionLevelEnum
 
  <Browsable(True), Category("Data"), DefaultValue(GetType(BarcodeTypeEnum), "Code39")> _
  Public Property BarcodeType() As BarcodeTypeEnum
   Get
-   Return Me.cy
+   Return Me.m_Barcode
   End Get
   Set(ByVal value As BarcodeTypeEnum)
    ' Each setter repaints at once, so property changes show immediately.
-   Me.cy = value
+   Me.m_Barcode = value
    Me.Refresh()
   End Set
  End Property
@@ -664,10 +658,10 @@ Partial Public Class Barcode : Inherits System.Windows.Forms.UserControl
  <Browsable(True), Category("Data"), DefaultValue("0123456789")> _
  Public Property BarcodeText() As String
   Get
-   Return Me.cw
+   Return Me.m_Text
   End Get
   Set(ByVal value As String)
-   Me.cw = value
+   Me.m_Text = value
    Me.Refresh()
   End Set
  End Property
@@ -675,10 +669,10 @@ Partial Public Class Barcode : Inherits System.Windows.Forms.UserControl
  <Browsable(True), Category("Appearance"), DefaultValue(True)> _
  Public Property ShowText() As Boolean
   Get
-   Return Me.eg
+   Return Me.m_ShowText
   End Get
   Set(ByVal value As Boolean)
-   Me.eg = value
+   Me.m_ShowText = value
    Me.Refresh()
   End Set
  End Property

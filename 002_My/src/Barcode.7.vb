@@ -131,6 +131,12 @@ Partial Public Class Barcode
         QRCode
     End Enum
 
+    Public Enum SupplementTypeEnum
+        None
+        Digits2
+        Digits5
+    End Enum
+
 #End Region
 
 #Region "Delegates"
@@ -144,17 +150,11 @@ Partial Public Class Barcode
 #End Region
 
 #Region "Fields"
-    Dim db As Boolean
-    Dim da As BorderStyleEnum
-    Dim ed As ScaleModeEnum
-    Dim cz As Single
-    Dim cv As Single
-    Dim dw As Single
-    Dim dx As Single
-    Dim ec As RotateEnum
-    Dim ee As Boolean
-    Dim dt As Single
-    Dim ef As Boolean
+    Dim m_SupplementType As SupplementTypeEnum
+    Dim m_SupplementText As String = ""
+    Dim m_SupplementLeftGap As Single
+    Dim m_SupplementTopGap As Single
+    Dim m_LicenseKey As String = ""
 
 #Region "PDF417"
 #End Region
@@ -165,15 +165,15 @@ Partial Public Class Barcode
 
     ''' <summary>
     ''' DefaultValue only tells the designer when to write the property into form code. It does not
-    ''' assign db, so the starting value and this attribute must agree.
+    ''' assign m_ShowCheckSum, so the starting value and this attribute must agree.
     ''' </summary>
     <System.ComponentModel.DefaultValue(False), System.ComponentModel.Browsable(True), System.ComponentModel.Category("Data")> _
     Public Property CheckSum() As Boolean
         Get
-            Return db
+            Return m_ShowCheckSum
         End Get
         Set(ByVal value As Boolean)
-            db = value
+            m_ShowCheckSum = value
             ' Refresh invalidates and repaints at once, so every setter redraws synchronously.
             ' Setting several properties in a row repaints once per property.
             Refresh()
@@ -183,33 +183,33 @@ Partial Public Class Barcode
     <System.ComponentModel.DefaultValue(GetType(BarcodeTextAlignEnum), "BottomCenter"), System.ComponentModel.Browsable(True), System.ComponentModel.Category("Appearance")> _
     Public Property BarcodeTextAlign() As BarcodeTextAlignEnum
         Get
-            Return cx
+            Return m_TextAlign
         End Get
         Set(ByVal value As BarcodeTextAlignEnum)
-            cx = value
+            m_TextAlign = value
             Refresh()
         End Set
     End Property
 
     Public Overrides Property BackColor() As Color
         Get
-            Return cu
+            Return m_BackgroundColor
         End Get
         Set(ByVal value As Color)
             ' The colour is kept in the field that clears the rendered image, not passed to the
             ' base control, so MyBase.BackColor keeps its own value.
-            cu = value
+            m_BackgroundColor = value
             Refresh()
         End Set
     End Property
 
     Public Overrides Property ForeColor() As Color
         Get
-            Return ds
+            Return m_BarsColor
         End Get
         Set(ByVal value As Color)
             ' The colour is kept in a field only; the base control's ForeColor is not updated.
-            ds = value
+            m_BarsColor = value
             Refresh()
         End Set
     End Property
@@ -217,11 +217,11 @@ Partial Public Class Barcode
     <System.ComponentModel.Browsable(True), System.ComponentModel.Category("Appearance")> _
     Public Overrides Property Font() As Font
         Get
-            Return dr
+            Return m_Font
         End Get
         Set(ByVal value As Font)
             ' The font is kept in a field only; the base control's Font is not updated.
-            dr = value
+            m_Font = value
             Refresh()
         End Set
     End Property
@@ -229,13 +229,13 @@ Partial Public Class Barcode
     <Browsable(True), Category("Appearance"), DefaultValue("Tahoma")> _
     Public Property FontName() As String
         Get
-            Return dr.Name
+            Return m_Font.Name
         End Get
         Set(ByVal value As String)
-            ' FontName, FontSize, FontBold and FontItalic all read dr, so a Font must be set
+            ' FontName, FontSize, FontBold and FontItalic all read m_Font, so a Font must be set
             ' before any of them is used. Each one builds a new Font that keeps the other
             ' attributes.
-            dr = New Font(value, dr.Size, dr.Style)
+            m_Font = New Font(value, m_Font.Size, m_Font.Style)
             Refresh()
         End Set
     End Property
@@ -243,10 +243,10 @@ Partial Public Class Barcode
     <DefaultValue(10), Browsable(True), Category("Appearance")> _
     Public Property FontSize() As Single
         Get
-            Return dr.Size
+            Return m_Font.Size
         End Get
         Set(ByVal value As Single)
-            dr = New Font(dr.Name, value, dr.Style)
+            m_Font = New Font(m_Font.Name, value, m_Font.Style)
             Refresh()
         End Set
     End Property
@@ -254,15 +254,15 @@ Partial Public Class Barcode
     <System.ComponentModel.Browsable(True), System.ComponentModel.DefaultValue(False), System.ComponentModel.Category("Appearance")> _
     Public Property FontBold() As Boolean
         Get
-            Return dr.Bold
+            Return m_Font.Bold
         End Get
         Set(ByVal value As Boolean)
             If value = True Then
                 ' Or adds bold without dropping italic, underline or strikeout.
-                dr = New Font(dr.Name, dr.Size, dr.Style Or FontStyle.Bold)
+                m_Font = New Font(m_Font.Name, m_Font.Size, m_Font.Style Or FontStyle.Bold)
             Else
                 ' And Not clears only the bold bit and leaves the other style flags as they were.
-                dr = New Font(dr.Name, dr.Size, dr.Style And Not FontStyle.Bold)
+                m_Font = New Font(m_Font.Name, m_Font.Size, m_Font.Style And Not FontStyle.Bold)
             End If
 
             Refresh()
@@ -272,13 +272,13 @@ Partial Public Class Barcode
     <System.ComponentModel.Category("Appearance"), System.ComponentModel.DefaultValue(False), System.ComponentModel.Browsable(True)> _
     Public Property FontItalic() As Boolean
         Get
-            Return dr.Italic
+            Return m_Font.Italic
         End Get
         Set(ByVal value As Boolean)
             If value = True Then
-                dr = New Font(dr.Name, dr.Size, dr.Style Or FontStyle.Italic)
+                m_Font = New Font(m_Font.Name, m_Font.Size, m_Font.Style Or FontStyle.Italic)
             Else
-                dr = New Font(dr.Name, dr.Size, dr.Style And Not FontStyle.Italic)
+                m_Font = New Font(m_Font.Name, m_Font.Size, m_Font.Style And Not FontStyle.Italic)
             End If
             Refresh()
         End Set
@@ -287,24 +287,24 @@ Partial Public Class Barcode
     <System.ComponentModel.DefaultValue(GetType(BorderStyleEnum), "None"), System.ComponentModel.Browsable(True), System.ComponentModel.Category("Appearance")> _
     Public Shadows Property BorderStyle() As BorderStyleEnum
         Get
-            Return da
+            Return m_BorderStyle
         End Get
         Set(ByVal value As BorderStyleEnum)
-            da = value
+            m_BorderStyle = value
             ' The cast relies on None and FixedSingle having the same numeric values, 0 and 1, as
             ' the Windows Forms BorderStyle enum. Reordering BorderStyleEnum, or adding a member
             ' before them, would map to a different frame.
-            MyBase.BorderStyle = CType(da, System.Windows.Forms.BorderStyle)
+            MyBase.BorderStyle = CType(m_BorderStyle, System.Windows.Forms.BorderStyle)
         End Set
     End Property
 
     <System.ComponentModel.Browsable(True), System.ComponentModel.DefaultValue(GetType(ScaleModeEnum), "Millimeters"), System.ComponentModel.Category("Appearance")> _
     Public Property ScaleMode() As ScaleModeEnum
         Get
-            Return ed
+            Return m_ScaleMode
         End Get
         Set(ByVal value As ScaleModeEnum)
-            ed = value
+            m_ScaleMode = value
             Refresh()
         End Set
     End Property
@@ -312,13 +312,13 @@ Partial Public Class Barcode
     <System.ComponentModel.Browsable(True), System.ComponentModel.DefaultValue(30), System.ComponentModel.Category("Appearance")> _
     Public Property BarcodeWidth() As Single
         Get
-            Return cz
+            Return m_BarcodeWidth
         End Get
         Set(ByVal value As Single)
             ' Zero or negative sizes are ignored without notice: the old value stays and no
             ' repaint happens.
             If value <= 0 Then Exit Property
-            cz = value
+            m_BarcodeWidth = value
             Refresh()
         End Set
     End Property
@@ -326,12 +326,12 @@ Partial Public Class Barcode
     <System.ComponentModel.DefaultValue(20), System.ComponentModel.Browsable(True), System.ComponentModel.Category("Appearance")> _
     Public Property BarcodeHeight() As Single
         Get
-            Return cv
+            Return m_BarcodeHeight
         End Get
         Set(ByVal value As Single)
             ' Same guard as BarcodeWidth: a non-positive height leaves the old value in place.
             If value <= 0 Then Exit Property
-            cv = value
+            m_BarcodeHeight = value
             Refresh()
         End Set
     End Property
@@ -339,11 +339,11 @@ Partial Public Class Barcode
     <System.ComponentModel.DefaultValue(1), System.ComponentModel.Browsable(True), System.ComponentModel.Category("Appearance")> _
     Public Property MarginLeft() As Single
         Get
-            Return dw
+            Return m_LeftPos
         End Get
         Set(ByVal value As Single)
             ' Unlike the sizes, margins accept zero and negative values.
-            dw = value
+            m_LeftPos = value
             Refresh()
         End Set
     End Property
@@ -351,10 +351,10 @@ Partial Public Class Barcode
     <System.ComponentModel.DefaultValue(1), System.ComponentModel.Browsable(True), System.ComponentModel.Category("Appearance")> _
     Public Property MarginTop() As Single
         Get
-            Return dx
+            Return m_TopPos
         End Get
         Set(ByVal value As Single)
-            dx = value
+            m_TopPos = value
             Refresh()
         End Set
     End Property
@@ -362,10 +362,10 @@ Partial Public Class Barcode
     <System.ComponentModel.DefaultValue(GetType(RotateEnum), "None"), System.ComponentModel.Browsable(True), System.ComponentModel.Category("Appearance")> _
     Public Property Rotate() As RotateEnum
         Get
-            Return ec
+            Return m_Rotate
         End Get
         Set(ByVal value As RotateEnum)
-            ec = value
+            m_Rotate = value
             Refresh()
         End Set
     End Property
@@ -382,7 +382,7 @@ Partial Public Class Barcode
             gr = Graphics.FromImage(bm)
             ' Clearing first makes BackColor the image background, so the bitmap does not keep
             ' transparent pixels.
-            gr.Clear(cu)
+            gr.Clear(m_BackgroundColor)
             PaintAt(gr, -1, -1, 100)
             ' The drawing surface is released before the bitmap is handed out.
             gr.Dispose()
@@ -393,7 +393,7 @@ Partial Public Class Barcode
     Public Sub AboutBox()
         ' Every exception raised while showing the dialog is swallowed, so a failure is silent.
         Try
-            frmAbout.ShowDialog()
+            About.ShowDialog()
         Catch
         End Try
     End Sub
@@ -420,10 +420,10 @@ Partial Public Class Barcode
     <System.ComponentModel.DefaultValue(False), System.ComponentModel.Browsable(True), System.ComponentModel.Category("Appearance")> _
     Public Property ShowIndicator() As Boolean
         Get
-            Return ee
+            Return m_AddOnMode
         End Get
         Set(ByVal value As Boolean)
-            ee = value
+            m_AddOnMode = value
             Refresh()
         End Set
     End Property
@@ -431,10 +431,10 @@ Partial Public Class Barcode
     <System.ComponentModel.DefaultValue(1.65), System.ComponentModel.Browsable(True), System.ComponentModel.Category("Appearance")> _
     Public Property GuardHeight() As Single
         Get
-            Return dt
+            Return m_AddOnDistance
         End Get
         Set(ByVal value As Single)
-            dt = value
+            m_AddOnDistance = value
             Refresh()
         End Set
     End Property
@@ -442,10 +442,10 @@ Partial Public Class Barcode
     <System.ComponentModel.DefaultValue(False), System.ComponentModel.Browsable(True), System.ComponentModel.Category("Appearance")> _
     Public Property ShowStartStopChar() As Boolean
         Get
-            Return ef
+            Return _showconvertedtext
         End Get
         Set(ByVal value As Boolean)
-            ef = value
+            _showconvertedtext = value
             Refresh()
         End Set
     End Property
@@ -453,10 +453,10 @@ Partial Public Class Barcode
     <System.ComponentModel.DefaultValue(GetType(PDF417ErrorCorrectionLevelEnum), "Level2"), System.ComponentModel.Browsable(True), System.ComponentModel.Category("Appearance")> _
     Public Property PDF417ErrorCorrectionLevel() As PDF417ErrorCorrectionLevelEnum
         Get
-            Return dz
+            Return m_ErrorCorrection
         End Get
         Set(ByVal value As PDF417ErrorCorrectionLevelEnum)
-            dz = value
+            m_ErrorCorrection = value
             Refresh()
         End Set
     End Property
@@ -464,10 +464,10 @@ Partial Public Class Barcode
     <System.ComponentModel.DefaultValue(GetType(PDF417ColumnsEnum), "Column0"), System.ComponentModel.Browsable(True), System.ComponentModel.Category("Appearance")> _
     Public Property PDF417Columns() As PDF417ColumnsEnum
         Get
-            Return dy
+            Return m_Columns
         End Get
         Set(ByVal value As PDF417ColumnsEnum)
-            dy = value
+            m_Columns = value
             Refresh()
         End Set
     End Property
@@ -475,10 +475,10 @@ Partial Public Class Barcode
     <System.ComponentModel.DefaultValue(False), System.ComponentModel.Browsable(True), System.ComponentModel.Category("Appearance")> _
     Public Property PDF417IsTruncated() As Boolean
         Get
-            Return ea
+            Return m_Wrap
         End Get
         Set(ByVal value As Boolean)
-            ea = value
+            m_Wrap = value
             Refresh()
         End Set
     End Property
@@ -486,11 +486,68 @@ Partial Public Class Barcode
     <System.ComponentModel.DefaultValue(GetType(QRCodeErrorCorrectionLevelEnum), "M"), System.ComponentModel.Browsable(True), System.ComponentModel.Category("Appearance")> _
     Public Property QRCodeErrorCorrectionLevel() As QRCodeErrorCorrectionLevelEnum
         Get
-            Return eb
+            Return m_ErrorCorrectionLevel
         End Get
         Set(ByVal value As QRCodeErrorCorrectionLevelEnum)
-            eb = value
+            m_ErrorCorrectionLevel = value
             Refresh()
+        End Set
+    End Property
+
+    <System.ComponentModel.DefaultValue(GetType(SupplementTypeEnum), "None"), System.ComponentModel.Browsable(True), System.ComponentModel.Category("Data")> _
+    Public Property SupplementType() As SupplementTypeEnum
+        Get
+            Return m_SupplementType
+        End Get
+        Set(ByVal value As SupplementTypeEnum)
+            m_SupplementType = value
+            Refresh()
+        End Set
+    End Property
+
+    <System.ComponentModel.DefaultValue(""), System.ComponentModel.Browsable(True), System.ComponentModel.Category("Data")> _
+    Public Property SupplementText() As String
+        Get
+            Return m_SupplementText
+        End Get
+        Set(ByVal value As String)
+            m_SupplementText = value
+            Refresh()
+        End Set
+    End Property
+
+    <System.ComponentModel.DefaultValue(0.0F), System.ComponentModel.Browsable(True), System.ComponentModel.Category("Appearance")> _
+    Public Property SupplementLeftGap() As Single
+        Get
+            Return m_SupplementLeftGap
+        End Get
+        Set(ByVal value As Single)
+            m_SupplementLeftGap = value
+            Refresh()
+        End Set
+    End Property
+
+    <System.ComponentModel.DefaultValue(0.0F), System.ComponentModel.Browsable(True), System.ComponentModel.Category("Appearance")> _
+    Public Property SupplementTopGap() As Single
+        Get
+            Return m_SupplementTopGap
+        End Get
+        Set(ByVal value As Single)
+            m_SupplementTopGap = value
+            Refresh()
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' Kept and returned only: no key unlocks anything, and the DEMO mark stays on every symbol.
+    ''' </summary>
+    <System.ComponentModel.DefaultValue(""), System.ComponentModel.Browsable(True), System.ComponentModel.Category("Data")> _
+    Public Property LicenseKey() As String
+        Get
+            Return m_LicenseKey
+        End Get
+        Set(ByVal value As String)
+            m_LicenseKey = value
         End Set
     End Property
 

@@ -83,8 +83,8 @@ Partial Public Class Barcode
         m_Font = New Font("Tahoma", 10, FontStyle.Regular)
         m_BorderStyle = BorderStyleEnum.None
         m_ScaleMode = ScaleModeEnum.Millimeters
-        m_BarcodeHeight = 30
-        m_BarcodeWidth = 20
+        m_BarcodeWidth = 30
+        m_BarcodeHeight = 20
         m_LeftPos = 1
         m_TopPos = 1
         m_Rotate = RotateEnum.None
@@ -118,14 +118,14 @@ Partial Public Class Barcode
         Array.Clear(Ean13.dp, 0, Ean13.dp.Length)
         Array.Clear(Code39.dk, 0, Code39.dk.Length)
         Array.Clear(Code93.dm, 0, Code93.dm.Length)
-        Array.Clear(Codabar.df, 0, Codabar.df.Length)
+        Array.Clear(Codabar.Codabar_Nums, 0, Codabar.Codabar_Nums.Length)
         Array.Clear(Code128.di, 0, Code128.di.Length)
-        Array.Clear(Code11.dh, 0, Code11.dh.Length)
-        Array.Clear(UPC.ej, 0, UPC.ej.Length)
-        Array.Clear(UPC.ek, 0, UPC.ek.Length)
-        Array.Clear(UPC.en, 0, UPC.en.Length)
-        Array.Clear(UPC.em, 0, UPC.em.Length)
-        Array.Clear(UPC.eo, 0, UPC.eo.Length)
+        Array.Clear(Code11.Code11_Nums, 0, Code11.Code11_Nums.Length)
+        Array.Clear(UPC.EncodeA, 0, UPC.EncodeA.Length)
+        Array.Clear(UPC.EncodeB, 0, UPC.EncodeB.Length)
+        Array.Clear(UPC.EncodePms, 0, UPC.EncodePms.Length)
+        Array.Clear(UPC.EncodeDs, 0, UPC.EncodeDs.Length)
+        Array.Clear(UPC.EncodeMs, 0, UPC.EncodeMs.Length)
         Array.Clear(Standard2of5.ei, 0, Standard2of5.ei.Length)
         Array.Clear(Interleaved2of5.dv, 0, Interleaved2of5.dv.Length)
     End Sub
@@ -145,21 +145,21 @@ Partial Public Class Barcode
     ''' <param name="y">Specify the top postion to draw on the graphics area, if top = -1 then paint at top = toppos.</param>
     ''' <param name="ff">Zoom the barcode through the percentage of control size.</param>
     Public Sub PaintAt(ByVal g As Graphics, ByVal x As Integer, ByVal y As Integer, ByVal ff As Integer)
-        ' The unrotated bitmap width (xBcWid) is converted from m_BarcodeHeight and the unrotated
-        ' height (xBcHei) from m_BarcodeWidth. Every Draw routine below receives them in this
+        ' The unrotated bitmap width (xBcWid) is converted from m_BarcodeWidth and the unrotated
+        ' height (xBcHei) from m_BarcodeHeight. Every Draw routine below receives them in this
         ' order.
         Dim xWid, xHei, xBcWid, xBcHei As Integer
-        xBcWid = BarcodeHeightPixel(g, m_BarcodeHeight, m_ScaleMode, ff)
-        xBcHei = BarcodeWidthPixel(g, m_BarcodeWidth, m_ScaleMode, ff)
+        xBcWid = ScaleWidth(g, m_BarcodeWidth, m_ScaleMode, ff)
+        xBcHei = ScaleHeight(g, m_BarcodeHeight, m_ScaleMode, ff)
         xWid = xBcWid
         xHei = xBcHei
         ' -1 is a sentinel meaning "use LeftPos/TopPos", so a caller cannot place the barcode at
         ' exactly -1.
         If x = -1 Then
-            x = BarcodeWidthPixel(g, m_LeftPos, m_ScaleMode, ff)
+            x = ScaleWidth(g, m_LeftPos, m_ScaleMode, ff)
         End If
         If y = -1 Then
-            y = BarcodeHeightPixel(g, m_TopPos, m_ScaleMode, ff)
+            y = ScaleHeight(g, m_TopPos, m_ScaleMode, ff)
         End If
         ' For quarter turns the bitmap takes swapped dimensions, but the Draw routines still get
         ' the unrotated xBcWid and xBcHei.
@@ -194,42 +194,42 @@ Partial Public Class Barcode
                 Case BarcodeTypeEnum.Ean8
                     DrawEan8(gr, xBcWid, xBcHei, ff)
                 Case BarcodeTypeEnum.Code39
-                    DrawCode39(gr, xBcWid, xBcHei, ff)
+                    Code_39_Draw(gr, xBcWid, xBcHei, ff)
                 Case BarcodeTypeEnum.Code39Extended
-                    DrawCode39e(gr, xBcWid, xBcHei, ff)
+                    Code_39_Extended_Draw(gr, xBcWid, xBcHei, ff)
                 Case BarcodeTypeEnum.Code93
-                    DrawCode93(gr, xBcWid, xBcHei, ff)
+                    Code_93_Draw(gr, xBcWid, xBcHei, ff)
                 Case BarcodeTypeEnum.Code93Extended
-                    DrawCode93e(gr, xBcWid, xBcHei, ff)
+                    BC_Code93(gr, xBcWid, xBcHei, ff)
                 Case BarcodeTypeEnum.Codabar
-                    DrawCodabar(gr, xBcWid, xBcHei, ff)
+                    BC_Codabar(gr, xBcWid, xBcHei, ff)
                 Case BarcodeTypeEnum.Code128
                     DrawCode128(gr, xBcWid, xBcHei, ff)
                 Case BarcodeTypeEnum.Code128A
                     DrawCode128A(gr, xBcWid, xBcHei, ff)
                 Case BarcodeTypeEnum.Code128B
-                    DrawCode128B(gr, xBcWid, xBcHei, ff)
+                    Code128Enc(gr, xBcWid, xBcHei, ff)
                 Case BarcodeTypeEnum.Code128C
-                    DrawCode128C(gr, xBcWid, xBcHei, ff)
+                    Code128CodeCEnc(gr, xBcWid, xBcHei, ff)
                 Case BarcodeTypeEnum.Code11
-                    DrawCode11(gr, xBcWid, xBcHei, ff)
+                    Code11Enc(gr, xBcWid, xBcHei, ff)
                 Case BarcodeTypeEnum.UPCA
-                    DrawUPCA(gr, xBcWid, xBcHei, ff)
+                    UPCA(gr, xBcWid, xBcHei, ff)
                 Case BarcodeTypeEnum.UPCE
-                    DrawUPCE(gr, xBcWid, xBcHei, ff)
+                    BarImageRender(gr, xBcWid, xBcHei, ff)
                 Case BarcodeTypeEnum.Standard2of5
-                    DrawStandard2of5(gr, xBcWid, xBcHei, ff)
+                    Standard2of5ImageRender(gr, xBcWid, xBcHei, ff)
                 Case BarcodeTypeEnum.Interleaved2of5
-                    DrawInterleaved2of5(gr, xBcWid, xBcHei, ff)
+                    Interleaved2of5ImageRender(gr, xBcWid, xBcHei, ff)
                 Case BarcodeTypeEnum.EAN128
-                    DrawEAN128(gr, xBcWid, xBcHei, ff)
+                    Code128_DrawBarcode(gr, xBcWid, xBcHei, ff)
                 ' UCC128 shares the EAN128 drawing routine.
                 Case BarcodeTypeEnum.UCC128
-                    DrawEAN128(gr, xBcWid, xBcHei, ff)
+                    Code128_DrawBarcode(gr, xBcWid, xBcHei, ff)
                 Case BarcodeTypeEnum.PDF417
-                    DrawPDF417(gr, xBcWid, xBcHei, ff)
+                    Other_DrawBarcode(gr, xBcWid, xBcHei, ff)
                 Case BarcodeTypeEnum.QRCode
-                    DrawQRCode(gr, xBcWid, xBcHei, ff)
+                    Matrix_DrawBarcode(gr, xBcWid, xBcHei, ff)
             End Select
             ' The bitmap's Graphics is released before the bitmap is copied onto g.
             gr.Dispose()
@@ -313,7 +313,7 @@ Partial Public Class Barcode
             ' Allow for text and padding
             Dim Tmp1, Tmp2 As Integer
             Tmp1 = CInt(height - letterwidth.Height)
-            Tmp2 = height - BarcodeHeightPixel(g, m_AddOnDistance, m_ScaleMode, ff)
+            Tmp2 = height - ScaleHeight(g, m_AddOnDistance, m_ScaleMode, ff)
 
             ' The bars are shortened by whichever is larger, the text height or the add-on
             ' distance.
@@ -323,7 +323,7 @@ Partial Public Class Barcode
             End If
             ' Guard bars use this taller height so they extend below the digit bars, into the text
             ' line.
-            intBarHeightPixel2 = intBarHeightPixel + BarcodeHeightPixel(g, m_AddOnDistance, m_ScaleMode, ff)
+            intBarHeightPixel2 = intBarHeightPixel + ScaleHeight(g, m_AddOnDistance, m_ScaleMode, ff)
         Else
             intBarHeightPixel = height
             intBarHeightPixel2 = height
@@ -429,7 +429,7 @@ Partial Public Class Barcode
                 g.DrawString(">", New Font(m_Font.Name, ((m_Font.SizeInPoints * ff) / 100), m_Font.Style), New SolidBrush(m_BarsColor), width - letterwidth.Width, intBarHeightPixel)
             End If
         End If
-        DrawBoarder(g, width, height, ff, False)
+        DrawDemo(g, width, height, ff, False)
     End Sub
 
     Private Sub DrawEan8(ByVal g As Graphics, ByVal width As Integer, ByVal height As Integer, ByVal ff As Integer)
@@ -481,13 +481,13 @@ Partial Public Class Barcode
             ' Allow for text and padding
             Dim Tmp1, Tmp2 As Integer
             Tmp1 = CInt(height - letterwidth.Height)
-            Tmp2 = height - BarcodeHeightPixel(g, m_AddOnDistance, m_ScaleMode, ff)
+            Tmp2 = height - ScaleHeight(g, m_AddOnDistance, m_ScaleMode, ff)
 
             intBarHeightPixel = CInt(IIf(Tmp1 < Tmp2, Tmp1, Tmp2))
             If intBarHeightPixel <= 0 Then
                 intBarHeightPixel = 1
             End If
-            intBarHeightPixel2 = intBarHeightPixel + BarcodeHeightPixel(g, m_AddOnDistance, m_ScaleMode, ff)
+            intBarHeightPixel2 = intBarHeightPixel + ScaleHeight(g, m_AddOnDistance, m_ScaleMode, ff)
         Else
             intBarHeightPixel = height
             intBarHeightPixel2 = height
@@ -585,7 +585,7 @@ Partial Public Class Barcode
                 g.DrawString(">", New Font(m_Font.Name, ((m_Font.SizeInPoints * ff) / 100), m_Font.Style), New SolidBrush(m_BarsColor), width - letterwidth.Width, intBarHeightPixel)
             End If
         End If
-        DrawBoarder(g, width, height, ff, False)
+        DrawDemo(g, width, height, ff, False)
     End Sub
 End Class
 

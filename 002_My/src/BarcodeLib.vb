@@ -5,12 +5,6 @@ Partial Public Class Barcode
 
 #Region "Variables"
 
-    ''' <summary>
-    ''' Both draw methods read these fields rather than parameters; _Code is the encoded text and
-    ''' also the printed label.
-    ''' </summary>
-    Private _Code As String
-    Private _IncludeLabel As Boolean
 
 #End Region
 
@@ -19,7 +13,7 @@ Partial Public Class Barcode
 #Region "Code 128"
 
     ''' <summary>
-    ''' Draws _Code as Code 128 into g, switching character sets as the text requires. ff scales the
+    ''' Draws m_Text as Code 128 into g, switching character sets as the text requires. ff scales the
     ''' label font in percent, so a 10 pt font with ff = 150 is drawn at 15 pt. The text is walked
     ''' twice with the same set-switching rules: the first pass only sums the weighted check value,
     ''' and the second pass draws the symbols. Any change to one pass must be made the same way in
@@ -43,7 +37,7 @@ Partial Public Class Barcode
         unit_width = 1
 
         sf = New StringFormat
-        nsLabel = _Code
+        nsLabel = m_Text
         path = New GraphicsPath
 
         Dim ValidCode As Boolean = True
@@ -63,7 +57,7 @@ Partial Public Class Barcode
 
         If Not ValidCode Then
             ' This path exits before DisposeGraphics is called at the end of the method.
-            g.DrawString("Invalid Code:" + vbLf + nsLabel, New Font(_Font.Name, (_Font.SizeInPoints * ff / 100), _Font.Style), New SolidBrush(_ForeColor), _leftMargin, _topMargin)
+            g.DrawString("Invalid Code:" + vbLf + nsLabel, New Font(m_Font.Name, (m_Font.SizeInPoints * ff / 100), m_Font.Style), New SolidBrush(m_BarsColor), _leftMargin, _topMargin)
             Exit Sub
         End If
 
@@ -297,7 +291,7 @@ Partial Public Class Barcode
 
         'Get text-area width
         'Will be used to position & draw label string
-        Dim tempF As New Font(_Font.Name, (_Font.SizeInPoints * ff / 100), _Font.Style)
+        Dim tempF As New Font(m_Font.Name, (m_Font.SizeInPoints * ff / 100), m_Font.Style)
         ' "Z" gives the height of one text line and the width of one character. The justify layout
         ' treats every character as that wide.
         siz = g.MeasureString("Z", tempF, New SizeF(), New StringFormat)
@@ -315,7 +309,7 @@ Partial Public Class Barcode
 
         'calculate height
         Dim nBarHeight As Integer
-        If _IncludeLabel = False Then
+        If m_ShowText = False Then
             nBarHeight = height
         Else
             'Verify & Adjust Bar Height To Fit Label
@@ -327,7 +321,7 @@ Partial Public Class Barcode
             End If
 
             'Set label position and string format according to TextAlign
-            Select Case _TextAlign
+            Select Case m_TextAlign
                 ' For bottom alignments the label box starts at nBarHeight, directly below the
                 ' bars.
                 Case BarcodeTextAlignEnum.BottomCenter
@@ -559,41 +553,41 @@ Partial Public Class Barcode
         path.Transform(matrix)
 
         g.SmoothingMode = SmoothingMode.Default
-        g.FillPath(New SolidBrush(_ForeColor), path)
+        g.FillPath(New SolidBrush(m_BarsColor), path)
         path.Dispose()
 
         'Draw label
-        If (_IncludeLabel = True) Then
+        If (m_ShowText = True) Then
 
             'use label width = barcode width for easy centering & positioning
             'coz' by default, graphics unit in pixels, so its ok!
             label_location.Width = width
             label_location.Height = siz.Height
 
-            If _TextAlign = BarcodeTextAlignEnum.TopJustify OrElse _TextAlign = BarcodeTextAlignEnum.BottomJustify Then
+            If m_TextAlign = BarcodeTextAlignEnum.TopJustify OrElse m_TextAlign = BarcodeTextAlignEnum.BottomJustify Then
                 Dim blankW As Single
                 ' Justify places each character in its own box, spaced blankW apart, so the first
                 ' starts at 0 and the last ends at the right edge. Width 200, character width 10
                 ' and five characters give blankW = 190 / 4 = 47.5 and boxes at 0, 47.5, 95, 142.5
                 ' and 190.
-                blankW = (label_location.Width - siz.Width) / (_Code.Length - 1)
+                blankW = (label_location.Width - siz.Width) / (m_Text.Length - 1)
                 label_location.Width = siz.Width
-                For i = 0 To _Code.Length - 1
-                    g.DrawString(_Code.Substring(i, 1), New Font(_Font.Name, (_Font.SizeInPoints * ff / 100), _Font.Style), New SolidBrush(_ForeColor), label_location, sf)
+                For i = 0 To m_Text.Length - 1
+                    g.DrawString(m_Text.Substring(i, 1), New Font(m_Font.Name, (m_Font.SizeInPoints * ff / 100), m_Font.Style), New SolidBrush(m_BarsColor), label_location, sf)
                     label_location.X += blankW
                 Next
             Else
-                g.DrawString(_Code, New Font(_Font.Name, (_Font.SizeInPoints * ff / 100), _Font.Style), New SolidBrush(_ForeColor), label_location, sf)
+                g.DrawString(m_Text, New Font(m_Font.Name, (m_Font.SizeInPoints * ff / 100), m_Font.Style), New SolidBrush(m_BarsColor), label_location, sf)
             End If
         End If
-        DisposeGraphics(g, width, height, ff, False)
+        DrawDemo(g, width, height, ff, False)
     End Sub
 
 #End Region
 #Region "Code 128-A"
 
     ''' <summary>
-    ''' Draws _Code using set A only, with start symbol 103 and no switching. Set A has no
+    ''' Draws m_Text using set A only, with start symbol 103 and no switching. Set A has no
     ''' lower-case letters, so the valid range is 0 to 95 and any other character draws the error
     ''' text.
     ''' </summary>
@@ -613,7 +607,7 @@ Partial Public Class Barcode
         _topMargin = 0
         unit_width = 1
         sf = New StringFormat
-        s = _Code
+        s = m_Text
         path = New GraphicsPath
         Dim ValidCode As Boolean = True
 
@@ -629,7 +623,7 @@ Partial Public Class Barcode
         End If
 
         If Not ValidCode Then
-            g.DrawString("Invalid Code:" + vbLf + s, New Font(_Font.Name, (_Font.SizeInPoints * ff / 100), _Font.Style), New SolidBrush(_ForeColor), _leftMargin, _topMargin)
+            g.DrawString("Invalid Code:" + vbLf + s, New Font(m_Font.Name, (m_Font.SizeInPoints * ff / 100), m_Font.Style), New SolidBrush(m_BarsColor), _leftMargin, _topMargin)
             Exit Sub
         End If
 
@@ -648,7 +642,7 @@ Partial Public Class Barcode
 
         'Get text-area width
         'Will be used to position & draw label string
-        Dim tempF As New Font(_Font.Name, (_Font.SizeInPoints * ff / 100), _Font.Style)
+        Dim tempF As New Font(m_Font.Name, (m_Font.SizeInPoints * ff / 100), m_Font.Style)
         siz = g.MeasureString("Z", tempF, New SizeF(), New StringFormat)
 
         'Calulate unit width
@@ -660,7 +654,7 @@ Partial Public Class Barcode
 
         'calculate height
         Dim nBarHeight As Integer
-        If _IncludeLabel = False Then
+        If m_ShowText = False Then
             nBarHeight = height
         Else
             'Verify & Adjust Bar Height To Fit Label
@@ -670,7 +664,7 @@ Partial Public Class Barcode
             End If
 
             'Set label position and string format according to TextAlign
-            Select Case _TextAlign
+            Select Case m_TextAlign
                 Case BarcodeTextAlignEnum.BottomCenter
                     label_location.X = 0
                     label_location.Y = nBarHeight
@@ -745,29 +739,29 @@ Partial Public Class Barcode
         path.Transform(matrix)
 
         g.SmoothingMode = SmoothingMode.Default
-        g.FillPath(New SolidBrush(_ForeColor), path)
+        g.FillPath(New SolidBrush(m_BarsColor), path)
         path.Dispose()
 
         'Draw label
-        If _IncludeLabel = True Then
+        If m_ShowText = True Then
             'use label width= barcode width for easy centering & positioning
             'coz' by default, graphics unit in pixels, so it's ok!
             label_location.Width = width
             label_location.Height = siz.Height
 
-            If _TextAlign = BarcodeTextAlignEnum.TopJustify OrElse _TextAlign = BarcodeTextAlignEnum.BottomJustify Then
+            If m_TextAlign = BarcodeTextAlignEnum.TopJustify OrElse m_TextAlign = BarcodeTextAlignEnum.BottomJustify Then
                 Dim blankW As Single
-                blankW = (label_location.Width - siz.Width) / (_Code.Length - 1)
+                blankW = (label_location.Width - siz.Width) / (m_Text.Length - 1)
                 label_location.Width = siz.Width
-                For i = 0 To _Code.Length - 1
-                    g.DrawString(_Code.Substring(i, 1), New Font(_Font.Name, (_Font.SizeInPoints * ff / 100), _Font.Style), New SolidBrush(_ForeColor), label_location, sf)
+                For i = 0 To m_Text.Length - 1
+                    g.DrawString(m_Text.Substring(i, 1), New Font(m_Font.Name, (m_Font.SizeInPoints * ff / 100), m_Font.Style), New SolidBrush(m_BarsColor), label_location, sf)
                     label_location.X += blankW
                 Next
             Else
-                g.DrawString(_Code, New Font(_Font.Name, (_Font.SizeInPoints * ff / 100), _Font.Style), New SolidBrush(_ForeColor), label_location, sf)
+                g.DrawString(m_Text, New Font(m_Font.Name, (m_Font.SizeInPoints * ff / 100), m_Font.Style), New SolidBrush(m_BarsColor), label_location, sf)
             End If
         End If
-        DisposeGraphics(g, width, height, ff, False)
+        DrawDemo(g, width, height, ff, False)
     End Sub
 
 #End Region
