@@ -72,7 +72,6 @@ Partial Public Class Barcode
     ''' <summary>Initializes a new instance of the Barcode control.</summary>
     Public Sub New()
         MyBase.New()
-        InitializeComponent()
         m_Barcode = BarcodeTypeEnum.Code39
         m_Text = "0123456789"
         m_ShowText = True
@@ -95,6 +94,8 @@ Partial Public Class Barcode
         m_Columns = PDF417ColumnsEnum.Column0
         m_Wrap = False
         m_ErrorCorrectionLevel = QRCodeErrorCorrectionLevelEnum.M
+        ' The Font property reads m_Font, which the designer's auto scaling asks for.
+        InitializeComponent()
         ' The enum is assigned to the base property by its numeric value.
         MyBase.BorderStyle = CType(m_BorderStyle, System.Windows.Forms.BorderStyle)
 
