@@ -588,7 +588,7 @@ Partial Public Class Barcode
 
         ' Only the first 11 characters are used. A supplied twelfth digit is ignored and replaced
         ' by the computed check digit.
-        If String.IsNullOrEmpty(sOri) OrElse sOri.Length < 11 Then
+        If String.IsNullOrEmpty(sOri) OrElse sOri.Trim.Length < 11 Then
             bOK = False
         Else
             sOri = sOri.Trim
