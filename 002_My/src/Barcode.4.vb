@@ -606,6 +606,7 @@ Partial Public Class Barcode
                          New SolidBrush(m_BarsColor), iXPos, iYPos)
             Exit Sub
         End If
+        If Not DrawSupplement(g, width, height, ff, 95) Then Exit Sub
 
         ' One digit's width is reserved at each side for the leading and trailing digits printed
         ' outside the bars.

@@ -49,6 +49,7 @@ Partial Public Class Barcode
             g.DrawString("Invalid Code:" & vbLf & ansiString, New Font(m_Font.Name, m_Font.SizeInPoints * resolutionFactor / 100, m_Font.Style), New SolidBrush(m_BarsColor), x, y)
             Exit Sub
         End If
+        If Not DrawSupplement(g, width, height, resolutionFactor, 51) Then Exit Sub
 
         'Resolution
         Dim factor As SizeF = g.MeasureString("0", New Font(m_Font.Name, m_Font.SizeInPoints * resolutionFactor / 100, m_Font.Style), New SizeF, New StringFormat)

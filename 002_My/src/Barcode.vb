@@ -299,6 +299,7 @@ Partial Public Class Barcode
             g.DrawString("Invalid Code:" & vbLf & text, New Font(m_Font.Name, ((m_Font.SizeInPoints * ff) / 100), m_Font.Style), New SolidBrush(m_BarsColor), xt, yt)
             Exit Sub
         End If
+        If Not DrawSupplement(g, width, height, ff, 95) Then Exit Sub
 
         letterwidth = g.MeasureString("0", New Font(m_Font.Name, ((m_Font.SizeInPoints * ff) / 100), m_Font.Style), New SizeF(), New StringFormat())
         ' EAN-13 has 95 modules: 3 start guard, 6x7 left, 5 centre guard, 6x7 right, 3 end guard.
@@ -468,6 +469,7 @@ Partial Public Class Barcode
             g.DrawString("Invalid Code:" & vbLf & text, New Font(m_Font.Name, ((m_Font.SizeInPoints * ff) / 100), m_Font.Style), New SolidBrush(m_BarsColor), xt, yt)
             Exit Sub
         End If
+        If Not DrawSupplement(g, width, height, ff, 67) Then Exit Sub
 
 
         letterwidth = g.MeasureString("0", New Font(m_Font.Name, ((m_Font.SizeInPoints * ff) / 100), m_Font.Style), New SizeF(), New StringFormat())
