@@ -1,0 +1,151 @@
+Imports ZXing
+
+''' <summary>The EAN/UPC add-on: the demo's supplement toolbar, its drawing and its refusal.</summary>
+Public Class SupplementTests
+
+    <Fact>
+    Public Sub ToolbarAddsA5DigitAddOnThatReadsBackWithTheEan13()
+        Using f As frmDemo = ShowDemo()
+            Enlarge(f.MstBarcode1)
+            f.cboBarcodeType.SelectedIndex = Barcode.BarcodeTypeEnum.Ean13
+            f.txtBarcodeText.Text = "978020137962"
+            f.cboSupplementType.SelectedIndex = 2
+            f.txtSupplement.Text = "52495"
+            f.txtLeftGap.Text = "60"
+            f.txtTopGap.Text = "20"
+            Assert.Equal(Barcode.SupplementTypeEnum.Digits5, f.MstBarcode1.SupplementType)
+            Assert.Equal("52495", f.MstBarcode1.SupplementText)
+            Assert.Equal(60.0F, f.MstBarcode1.SupplementLeftGap)
+            Assert.Equal(20.0F, f.MstBarcode1.SupplementTopGap)
+            Assert.Equal("9780201379624+52495", ReadWithAddOn(f.MstBarcode1, BarcodeFormat.EAN_13))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DemoLoadShowsTheControlsAddOnSettings()
+        Using f As New frmDemo()
+            f.MstBarcode1.SupplementType = Barcode.SupplementTypeEnum.Digits2
+            f.MstBarcode1.SupplementText = "12"
+            f.MstBarcode1.SupplementLeftGap = 7
+            f.MstBarcode1.SupplementTopGap = 3
+            f.Show()
+            Application.DoEvents()
+            Assert.Equal("Digits2", f.cboSupplementType.Text)
+            Assert.Equal("12", f.txtSupplement.Text)
+            Assert.Equal("7", f.txtLeftGap.Text)
+            Assert.Equal("3", f.txtTopGap.Text)
+            ' The list's handler wrote its index back: the enum's order must match the list.
+            Assert.Equal(Barcode.SupplementTypeEnum.Digits2, f.MstBarcode1.SupplementType)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' ZXing checks the 2 digit add-on's parity against the value Mod 4 and the 5 digit one's
+    ''' against its 3 and 9 weighted sum Mod 10, so each row tries one parity pattern.
+    ''' </summary>
+    <Theory>
+    <InlineData(Barcode.BarcodeTypeEnum.Ean13, BarcodeFormat.EAN_13, "978020137962", "12", "9780201379624+12")>
+    <InlineData(Barcode.BarcodeTypeEnum.Ean13, BarcodeFormat.EAN_13, "978020137962", "05", "9780201379624+05")>
+    <InlineData(Barcode.BarcodeTypeEnum.Ean8, BarcodeFormat.EAN_8, "9638507", "34", "96385074+34")>
+    <InlineData(Barcode.BarcodeTypeEnum.UPCE, BarcodeFormat.UPC_E, "123455", "99", "01234558+99")>
+    <InlineData(Barcode.BarcodeTypeEnum.UPCA, BarcodeFormat.UPC_A, "03600029145", "52495", "036000291452+52495")>
+    <InlineData(Barcode.BarcodeTypeEnum.UPCA, BarcodeFormat.UPC_A, "03600029145", "00000", "036000291452+00000")>
+    <InlineData(Barcode.BarcodeTypeEnum.Ean13, BarcodeFormat.EAN_13, "978020137962", "90000", "9780201379624+90000")>
+    <InlineData(Barcode.BarcodeTypeEnum.UPCE, BarcodeFormat.UPC_E, "123455", "24680", "01234558+24680")>
+    <InlineData(Barcode.BarcodeTypeEnum.Ean8, BarcodeFormat.EAN_8, "9638507", "00060", "96385074+00060")>
+    Public Sub AddOnReadsBackInItsParity(ByVal type As Barcode.BarcodeTypeEnum, ByVal format As BarcodeFormat, ByVal text As String, ByVal addOn As String, ByVal expected As String)
+        Using bc As Barcode = Draw(type, text, addOn)
+            Assert.Equal(expected, ReadWithAddOn(bc, format))
+        End Using
+    End Sub
+
+    ''' <summary>A bad add-on text draws what the same text as a bad main text draws.</summary>
+    <Theory>
+    <InlineData("124", 5)>
+    <InlineData("124567", 5)>
+    <InlineData("12a45", 5)>
+    <InlineData("", 2)>
+    Public Sub AddOnOfTheWrongDigitsIsRefusedLikeABadMainText(ByVal addOn As String, ByVal digits As Integer)
+        Using bc As Barcode = Draw(Barcode.BarcodeTypeEnum.Ean13, "978020137962", addOn), plain As Barcode = Draw(Barcode.BarcodeTypeEnum.Ean13, addOn, "")
+            If digits = 2 Then bc.SupplementType = Barcode.SupplementTypeEnum.Digits2
+            plain.SupplementType = Barcode.SupplementTypeEnum.None
+            Assert.True(SamePixels(bc, plain))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub OtherTypesDrawNoAddOn()
+        Using bc As Barcode = Draw(Barcode.BarcodeTypeEnum.Code39, "ABC123", "52495"), plain As Barcode = Draw(Barcode.BarcodeTypeEnum.Code39, "ABC123", "52495")
+            plain.SupplementType = Barcode.SupplementTypeEnum.None
+            Assert.True(SamePixels(bc, plain))
+        End Using
+    End Sub
+
+    ''' <summary>The widest space in a row is the left gap; the add-on's first bar starts the top gap down.</summary>
+    <Fact>
+    Public Sub AddOnStandsAtTheGapsGiven()
+        Using bc As Barcode = Draw(Barcode.BarcodeTypeEnum.UPCA, "03600029145", "12")
+            bc.ShowText = False
+            bc.MarginTop = 1
+            bc.SupplementLeftGap = 50
+            bc.SupplementTopGap = 30
+            Using img As Bitmap = CType(bc.Image, Bitmap)
+                Dim dark = Function(x As Integer, y As Integer) img.GetPixel(x, y).R < 128
+                Dim runStart, gap, addOnX As Integer
+                For x As Integer = 1 To img.Width - 1
+                    If dark(x - 1, 100) AndAlso Not dark(x, 100) Then runStart = x
+                    If dark(x, 100) AndAlso Not dark(x - 1, 100) AndAlso runStart > 0 AndAlso x - runStart > gap Then
+                        gap = x - runStart
+                        addOnX = x
+                    End If
+                Next
+                Assert.InRange(gap, 48, 52)
+                Dim top As Integer = 0
+                Do Until dark(addOnX + 1, top)
+                    top += 1
+                Loop
+                Assert.InRange(top, 30, 32)
+            End Using
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' A control drawing the symbol with a 5 digit add-on (2 digits for a two-character text), its
+    ''' modules 5 px or more, its gap wider than the quiet zone ZXing wants after the main symbol.
+    ''' </summary>
+    Private Function Draw(ByVal type As Barcode.BarcodeTypeEnum, ByVal text As String, ByVal addOn As String) As Barcode
+        Dim bc As New Barcode()
+        bc.ScaleMode = Barcode.ScaleModeEnum.Pixels
+        bc.Size = New Size(820, 420)
+        bc.BarcodeWidth = 780
+        bc.BarcodeHeight = 400
+        bc.MarginLeft = 20
+        bc.BarcodeType = type
+        bc.BarcodeText = text
+        bc.SupplementType = If(addOn.Length = 2, Barcode.SupplementTypeEnum.Digits2, Barcode.SupplementTypeEnum.Digits5)
+        bc.SupplementText = addOn
+        bc.SupplementLeftGap = 80
+        bc.SupplementTopGap = 20
+        Return bc
+    End Function
+
+    ''' <summary>The main text and the add-on's digits read back, as "main+add-on", or Nothing.</summary>
+    Private Function ReadWithAddOn(ByVal bc As Barcode, ByVal format As BarcodeFormat) As String
+        Using img As Image = bc.Image
+            Dim r As Result = Decode(img, format, Sub(reader) reader.Options.AllowedEANExtensions = New Integer() {2, 5})
+            Return If(r Is Nothing, Nothing, r.Text & "+" & r.ResultMetadata(ResultMetadataType.UPC_EAN_EXTENSION))
+        End Using
+    End Function
+
+    Private Function SamePixels(ByVal a As Barcode, ByVal b As Barcode) As Boolean
+        Using x As Bitmap = CType(a.Image, Bitmap), y As Bitmap = CType(b.Image, Bitmap)
+            For j As Integer = 0 To x.Height - 1 Step 2
+                For i As Integer = 0 To x.Width - 1
+                    If x.GetPixel(i, j) <> y.GetPixel(i, j) Then Return False
+                Next
+            Next
+        End Using
+        Return True
+    End Function
+
+End Class
