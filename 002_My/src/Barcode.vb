@@ -59,15 +59,15 @@ Partial Public Class Barcode
         ResumeLayout(False)
     End Sub
 
-    Public Event Click As ClickEventHandler
+    Public Shadows Event Click As ClickEventHandler
 
     Public Event DblClick As DblClickEventHandler
 
-    Public Event MouseDown As MouseDownEventHandler
+    Public Shadows Event MouseDown As MouseDownEventHandler
 
-    Public Event MouseUp As MouseUpEventHandler
+    Public Shadows Event MouseUp As MouseUpEventHandler
 
-    Public Event MouseMove As MouseMoveEventHandler
+    Public Shadows Event MouseMove As MouseMoveEventHandler
 
     ''' <summary>Initializes a new instance of the Barcode control.</summary>
     Public Sub New()
@@ -114,7 +114,9 @@ Partial Public Class Barcode
         Refresh()
     End Sub
 
-    Private Sub Barcode_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
+    ' Nothing calls this: every Barcode shares these tables, filled in New, so one control's
+    ' Dispose must leave them to the others.
+    Private Sub Barcode_Disposed(ByVal sender As Object, ByVal e As System.EventArgs)
         Array.Clear(Ean13.dq, 0, Ean13.dq.Length)
         Array.Clear(Ean13.dp, 0, Ean13.dp.Length)
         Array.Clear(Code39.dk, 0, Code39.dk.Length)
@@ -239,26 +241,27 @@ Partial Public Class Barcode
     End Sub
 
     ''' <summary>
-    ''' Handles Me.Click binds to the base UserControl event and re-raises it through this class's
+    ''' Handles MyBase.Click binds to the base UserControl event and re-raises it through this class's
     ''' own Click event. The mouse handlers below work the same way.
+    ''' DblClick re-raises the base DoubleClick.
     ''' </summary>
-    Private Sub Barcode_Click(ByVal Sender As Object, ByVal e As System.EventArgs) Handles Me.Click
+    Private Sub Barcode_Click(ByVal Sender As Object, ByVal e As System.EventArgs) Handles MyBase.Click
         RaiseEvent Click(Sender, e)
     End Sub
 
-    Private Sub Barcode_DblClick(ByVal Sender As Object, ByVal e As System.EventArgs) Handles Me.DblClick
+    Private Sub Barcode_DblClick(ByVal Sender As Object, ByVal e As System.EventArgs) Handles MyBase.DoubleClick
         RaiseEvent DblClick(Sender, e)
     End Sub
 
-    Private Sub Barcode_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown
+    Private Sub Barcode_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseDown
         RaiseEvent MouseDown(sender, e)
     End Sub
 
-    Private Sub Barcode_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove
+    Private Sub Barcode_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseMove
         RaiseEvent MouseMove(sender, e)
     End Sub
 
-    Private Sub Barcode_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseUp
+    Private Sub Barcode_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseUp
         RaiseEvent MouseUp(sender, e)
     End Sub
 
