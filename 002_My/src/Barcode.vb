@@ -114,25 +114,6 @@ Partial Public Class Barcode
         Refresh()
     End Sub
 
-    ' Nothing calls this: every Barcode shares these tables, filled in New, so one control's
-    ' Dispose must leave them to the others.
-    Private Sub Barcode_Disposed(ByVal sender As Object, ByVal e As System.EventArgs)
-        Array.Clear(Ean13.dq, 0, Ean13.dq.Length)
-        Array.Clear(Ean13.dp, 0, Ean13.dp.Length)
-        Array.Clear(Code39.dk, 0, Code39.dk.Length)
-        Array.Clear(Code93.dm, 0, Code93.dm.Length)
-        Array.Clear(Codabar.Codabar_Nums, 0, Codabar.Codabar_Nums.Length)
-        Array.Clear(Code128.di, 0, Code128.di.Length)
-        Array.Clear(Code11.Code11_Nums, 0, Code11.Code11_Nums.Length)
-        Array.Clear(UPC.EncodeA, 0, UPC.EncodeA.Length)
-        Array.Clear(UPC.EncodeB, 0, UPC.EncodeB.Length)
-        Array.Clear(UPC.EncodePms, 0, UPC.EncodePms.Length)
-        Array.Clear(UPC.EncodeDs, 0, UPC.EncodeDs.Length)
-        Array.Clear(UPC.EncodeMs, 0, UPC.EncodeMs.Length)
-        Array.Clear(Standard2of5.ei, 0, Standard2of5.ei.Length)
-        Array.Clear(Interleaved2of5.dv, 0, Interleaved2of5.dv.Length)
-    End Sub
-
     ''' <summary>Paint the control.</summary>
     ''' <param name="e">An Object that contains the event data.</param>
     Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
