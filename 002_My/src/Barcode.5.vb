@@ -195,8 +195,8 @@ Partial Public Class Barcode
         'Include checksum digit if requested
         Dim data As String = ansiString
         ' The last digit and every second digit to its left get weight 3, the rest weight 1, and
-        ' the sum Mod 10 is appended. For example, "123" gives 3*3 + 1*3 + 2 = 14, so the result
-        ' is "1234".
+        ' (10 - sum Mod 10) Mod 10 is appended. For example, "123" gives 3*3 + 1*3 + 2 = 14, so
+        ' the result is "1236".
         If m_ShowCheckSum Then
             Dim checknum As Integer = 0
             i = CInt(ansiString.Length - 1)
@@ -211,7 +211,7 @@ Partial Public Class Barcode
                 checknum += CInt(ansiString.Substring(i, 1))
                 i += -2
             Loop
-            checknum = checknum Mod 10
+            checknum = (10 - checknum Mod 10) Mod 10
             data = ansiString & checknum.ToString()
         End If
 
@@ -374,7 +374,7 @@ Partial Public Class Barcode
             ' Digits are encoded in pairs, so data must end up with an even length. With a
             ' checksum, an even input is padded to odd before the digit is appended; without one,
             ' an odd input is padded. For example, "1234" with a checksum becomes "01234", then
-            ' 4*3 + 2*3 + 0*3 + 3 + 1 = 22 gives "012342". The padded zero is printed as well.
+            ' 4*3 + 2*3 + 0*3 + 3 + 1 = 22 gives 10 - 2 = 8 and "012348". The padded zero is printed.
             If data.Length Mod 2 = 0 Then data = "0" & data
             Dim checknum As Integer = 0
             index = CInt(data.Length - 1)
@@ -387,7 +387,7 @@ Partial Public Class Barcode
                 checknum += CInt(data.Substring(index, 1))
                 index += -2
             Loop
-            checknum = checknum Mod 10
+            checknum = (10 - checknum Mod 10) Mod 10
             data = data & checknum.ToString
         Else
             If data.Length Mod 2 = 1 Then data = "0" & data
