@@ -585,6 +585,29 @@ Partial Public Class Barcode : Inherits System.Windows.Forms.UserControl
  End Sub
 
  ''' <summary>
+ ''' Draws the text as an Aztec or a Data Matrix symbol (format), encoded by ZXing.Net and painted
+ ''' as the QR Code is, in the smaller side of the area; an encoder error draws the "Invalid Code"
+ ''' text instead and skips the demo mark.
+ ''' </summary>
+ Private Sub Matrix_DrawBarcode(ByVal g As Graphics, ByVal areaWidth As Integer, ByVal areaHeight As Integer, ByVal ff As Integer, ByVal format As ZXing.BarcodeFormat)
+  Dim hints As New Dictionary(Of ZXing.EncodeHintType, Object)
+  Dim s As Integer
+
+  ' Data Matrix is made square, as the area is. The one-module quiet zone that Data Matrix needs
+  ' keeps the demo mark off the corner of its finder pattern.
+  hints(ZXing.EncodeHintType.DATA_MATRIX_SHAPE) = ZXing.Datamatrix.Encoder.SymbolShapeHint.FORCE_SQUARE
+  hints(ZXing.EncodeHintType.MARGIN) = 1
+  s = CInt(IIf((areaWidth < areaHeight), areaWidth, areaHeight))
+  Try
+   QRCodeWriter.Paint(g, New ZXing.MultiFormatWriter().encode(Me.m_Text, format, 0, 0, hints), s, s, Me.m_BarsColor, Me.m_BackgroundColor)
+  Catch ex As Exception
+   g.DrawString("Invalid Code:" & vbLf & Me.m_Text, New Font(Me.m_Font.Name, Me.m_Font.SizeInPoints * ff / 100, Me.m_Font.Style), New SolidBrush(Me.m_BarsColor), 0, 0)
+   Exit Sub
+  End Try
+  DrawDemo(g, areaWidth, areaHeight, ff, True)
+ End Sub
+
+ ''' <summary>
  ''' Converts a length to device pixels, then scales by ff percent. Example: 2 mm at 300 dpi and ff
  ''' 100 gives 2/25.4*300, which rounds to 24. Other modes take x as pixels.
  ''' </summary>

@@ -129,6 +129,8 @@ Partial Public Class Barcode
         UCC128
         PDF417
         QRCode
+        Aztec
+        DataMatrix
     End Enum
 
     Public Enum SupplementTypeEnum

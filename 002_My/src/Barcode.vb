@@ -231,6 +231,10 @@ Partial Public Class Barcode
                     Other_DrawBarcode(gr, xBcWid, xBcHei, ff)
                 Case BarcodeTypeEnum.QRCode
                     Matrix_DrawBarcode(gr, xBcWid, xBcHei, ff)
+                Case BarcodeTypeEnum.Aztec
+                    Matrix_DrawBarcode(gr, xBcWid, xBcHei, ff, ZXing.BarcodeFormat.AZTEC)
+                Case BarcodeTypeEnum.DataMatrix
+                    Matrix_DrawBarcode(gr, xBcWid, xBcHei, ff, ZXing.BarcodeFormat.DATA_MATRIX)
             End Select
             ' The bitmap's Graphics is released before the bitmap is copied onto g.
             gr.Dispose()
