@@ -176,34 +176,6 @@ Public Class Symbology2Tests
         End Using
     End Sub
 
-    ''' <summary>A text that a routine can't hold draws "Invalid Code:" and the text, and nothing else.</summary>
-    <Theory>
-    <InlineData(Barcode.BarcodeTypeEnum.Code128, "a€")>
-    <InlineData(Barcode.BarcodeTypeEnum.Code128A, "abc")>
-    <InlineData(Barcode.BarcodeTypeEnum.UPCE, "12a456")>
-    <InlineData(Barcode.BarcodeTypeEnum.Standard2of5, "12A")>
-    <InlineData(Barcode.BarcodeTypeEnum.Interleaved2of5, "1 2")>
-    <InlineData(Barcode.BarcodeTypeEnum.EAN128, "(10)é")>
-    <InlineData(Barcode.BarcodeTypeEnum.PDF417, "€")>
-    <InlineData(Barcode.BarcodeTypeEnum.QRCode, "")>
-    <InlineData(Barcode.BarcodeTypeEnum.DataMatrix, "")>
-    Public Sub RefusedTextDrawsInvalidCodeAndNoBars(ByVal type As Barcode.BarcodeTypeEnum, ByVal text As String)
-        Using bc As Barcode = Fit(New Barcode(), type), expected As New Bitmap(bc.Width, bc.Height)
-            bc.BarcodeText = text
-            Using g As Graphics = Graphics.FromImage(expected)
-                g.Clear(Color.White)
-                g.DrawString("Invalid Code:" & vbLf & text, New Font(bc.Font.Name, bc.Font.SizeInPoints, bc.Font.Style), Brushes.Black, bc.MarginLeft, bc.MarginTop)
-            End Using
-            Using img As Bitmap = CType(bc.Image, Bitmap)
-                For y As Integer = 0 To img.Height - 1
-                    For x As Integer = 0 To img.Width - 1
-                        If img.GetPixel(x, y).ToArgb() <> expected.GetPixel(x, y).ToArgb() Then Assert.True(False, "differs at " & x & "," & y)
-                    Next
-                Next
-            End Using
-        End Using
-    End Sub
-
     ''' <summary>
     ''' Gives the control pixel units, an 800 by 400 symbol with room for UPC-E's quiet zone of six
     ''' modules, or a 400 square for the square 2-D symbols, which the Aztec and Data Matrix

@@ -1,8 +1,9 @@
 Imports ZXing
 
 ''' <summary>
-''' The demo's type list from Ean13 to UPCA: each entry reads back as its text, the check
-''' characters follow their symbology's rule, and a refused text draws only "Invalid Code:".
+''' The demo's type list from Ean13 to UPCA: each entry reads back as its text and the check
+''' characters follow their symbology's rule; for every routine, a refused text draws only
+''' "Invalid Code:".
 ''' </summary>
 Public Class SymbologyTests
 
@@ -93,6 +94,15 @@ Public Class SymbologyTests
     <InlineData(Barcode.BarcodeTypeEnum.Code128C, "12A4")>
     <InlineData(Barcode.BarcodeTypeEnum.Code11, "12A")>
     <InlineData(Barcode.BarcodeTypeEnum.UPCA, "1234567890 ")>
+    <InlineData(Barcode.BarcodeTypeEnum.Code128, "a€")>
+    <InlineData(Barcode.BarcodeTypeEnum.Code128A, "abc")>
+    <InlineData(Barcode.BarcodeTypeEnum.UPCE, "12a456")>
+    <InlineData(Barcode.BarcodeTypeEnum.Standard2of5, "12A")>
+    <InlineData(Barcode.BarcodeTypeEnum.Interleaved2of5, "1 2")>
+    <InlineData(Barcode.BarcodeTypeEnum.EAN128, "(10)é")>
+    <InlineData(Barcode.BarcodeTypeEnum.PDF417, "€")>
+    <InlineData(Barcode.BarcodeTypeEnum.QRCode, "")>
+    <InlineData(Barcode.BarcodeTypeEnum.DataMatrix, "")>
     Public Sub RefusedTextDrawsInvalidCodeAndNoBars(ByVal type As Barcode.BarcodeTypeEnum, ByVal text As String)
         Using f As frmDemo = ShowDemo()
             f.cboBarcodeType.SelectedIndex = type
