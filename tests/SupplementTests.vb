@@ -139,13 +139,8 @@ Public Class SupplementTests
 
     Private Function SamePixels(ByVal a As Barcode, ByVal b As Barcode) As Boolean
         Using x As Bitmap = CType(a.Image, Bitmap), y As Bitmap = CType(b.Image, Bitmap)
-            For j As Integer = 0 To x.Height - 1 Step 2
-                For i As Integer = 0 To x.Width - 1
-                    If x.GetPixel(i, j) <> y.GetPixel(i, j) Then Return False
-                Next
-            Next
+            Return Pixels(x).SequenceEqual(Pixels(y))
         End Using
-        Return True
     End Function
 
 End Class

@@ -124,14 +124,6 @@ Public Class SymbologyTests
                End Sub
     End Function
 
-    Private Shared Function Pixels(ByVal bmp As Bitmap) As Integer()
-        Dim data As Imaging.BitmapData = bmp.LockBits(New Rectangle(0, 0, bmp.Width, bmp.Height), Imaging.ImageLockMode.ReadOnly, Imaging.PixelFormat.Format32bppArgb)
-        Dim values(bmp.Width * bmp.Height - 1) As Integer
-        Runtime.InteropServices.Marshal.Copy(data.Scan0, values, 0, values.Length)
-        bmp.UnlockBits(data)
-        Return values
-    End Function
-
     ''' <summary>
     ''' Reads a row above the DEMO mark: each bar and space is narrow or wide by the midpoint of
     ''' its kind (the edges blur bars wider and spaces narrower), five elements and a gap a

@@ -55,4 +55,13 @@ Module TestHelpers
         End Using
     End Function
 
+    ''' <summary>A drawing's pixels as 32-bit ARGB values, row by row, to compare drawings.</summary>
+    Function Pixels(ByVal bmp As Bitmap) As Integer()
+        Dim data As Imaging.BitmapData = bmp.LockBits(New Rectangle(0, 0, bmp.Width, bmp.Height), Imaging.ImageLockMode.ReadOnly, Imaging.PixelFormat.Format32bppArgb)
+        Dim values(bmp.Width * bmp.Height - 1) As Integer
+        Runtime.InteropServices.Marshal.Copy(data.Scan0, values, 0, values.Length)
+        bmp.UnlockBits(data)
+        Return values
+    End Function
+
 End Module
