@@ -73,17 +73,20 @@ Partial Public Class Barcode
         letterwidth = g.MeasureString("0", font, New SizeF, New StringFormat)
         gap = ScaleWidth(g, m_SupplementLeftGap, m_ScaleMode, ff)
         top = ScaleHeight(g, m_SupplementTopGap, m_ScaleMode, ff)
-        ' The add-on's bars end where the main symbol's guard bars end, worked out as the main
-        ' routines do.
+        ' SupplementTopGap below the top of the main bars, the add-on's digits stand in a band of
+        ' the text's height, and its bars start under that band (with ShowText off, at the gap).
+        ' They end where the main symbol's guard bars end, worked out as the main routines do.
         bottom = height
         If m_ShowText Then
+            top += CInt(letterwidth.Height)
             bottom = Math.Min(CInt(height - letterwidth.Height), height - ScaleHeight(g, m_AddOnDistance, m_ScaleMode, ff))
             If bottom <= 0 Then bottom = 1
             bottom += ScaleHeight(g, m_AddOnDistance, m_ScaleMode, ff)
         End If
 
-        ' Both symbols take one module width: a letter wide margin, the main symbol's bars, its
-        ' right margin and the gap, the add-on, a letter wide margin.
+        ' Both symbols take one module width: a letter wide margin, the main symbol's bars, the gap
+        ' from its last bar (the main symbol's right margin lies in it), the add-on, a letter wide
+        ' margin.
         m = CSng((width - letterwidth.Width * 2 - gap) / (modules + pattern.Length))
         width = CInt(letterwidth.Width * 2 + modules * m)
         ' The main routines stretch modules * nW + 1 pixels of path over their bars, so the last bar
@@ -103,10 +106,10 @@ Partial Public Class Barcode
         If m_ShowText Then
             Dim sf As New StringFormat
             sf.Alignment = StringAlignment.Center
-            ' Each digit stands centred above its 7 modules: the start takes 4, each digit and its
-            ' separator 9.
+            ' Each digit stands centred above its 7 modules, in the band over the bars: the start
+            ' takes 4, each digit and its separator 9.
             For i = 0 To digits - 1
-                g.DrawString(text.Substring(i, 1), font, New SolidBrush(m_BarsColor), x + (7.5F + 9 * i) * m, top - letterwidth.Height, sf)
+                g.DrawString(text.Substring(i, 1), font, New SolidBrush(m_BarsColor), x + (7.5F + 9 * i) * m, top - CInt(letterwidth.Height), sf)
             Next
         End If
         Return True
