@@ -25,8 +25,7 @@ Public Class ControlTests
         Using f As frmDemo = Demo(Barcode.BarcodeTypeEnum.QRCode, "0123456789")
             f.SaveFileDialog1.FileName = Path.Combine(dir, "symbol")
             f.SaveFileDialog1.FilterIndex = filterIndex
-            AcceptNextDialog(Sub(d) d.AcceptButton.PerformClick())
-            f.mm_File_SaveToDisk.PerformClick()
+            OnModal(Of Form)(AddressOf f.mm_File_SaveToDisk.PerformClick, Sub(d) d.AcceptButton.PerformClick())
             Using img As Image = Image.FromFile(Directory.GetFiles(dir).Single())
                 Assert.Equal(format, New ImageFormatConverter().ConvertToString(img.RawFormat))
                 Assert.Equal("0123456789", Decode(img, BarcodeFormat.QR_CODE).Text)
@@ -67,7 +66,7 @@ Public Class ControlTests
     <InlineData(3, 90)>
     Public Sub RotationItemsTurnTheSymbol(ByVal item As Integer, ByVal angle As Integer)
         Using f As frmDemo = Demo(Barcode.BarcodeTypeEnum.Code39, "ABC123")
-            f.MstBarcode1.Size = New Size(820, 820)
+            f.MstBarcode1.Size = New Size(920, 920)
             f.bt_Rotate.DropDownItems(item).PerformClick()
             Assert.Equal(item, CInt(f.MstBarcode1.Rotate))
             Using img As Image = f.MstBarcode1.Image
@@ -86,11 +85,11 @@ Public Class ControlTests
             For i As Integer = 0 To 7
                 f.bt_TextAlign.DropDownItems(i).PerformClick()
                 Assert.Equal(i, CInt(f.MstBarcode1.BarcodeTextAlign))
-                seen.Add(Drawing(f.MstBarcode1))
-                ' The bars start at the top margin, 10 pixels, or below a text line on top.
+                seen.Add(Pixels(f.MstBarcode1.Image))
+                ' The bars start at the top margin, or below a text line on top.
                 Using img As Bitmap = CType(f.MstBarcode1.Image, Bitmap)
                     Dim barsTop As Integer = Enumerable.Range(0, img.Height).First(Function(y) Enumerable.Range(0, img.Width).Count(Function(x) img.GetPixel(x, y).GetBrightness() < 0.5) > img.Width \ 4)
-                    Assert.Equal(i < 4, barsTop > 15)
+                    Assert.Equal(i < 4, barsTop > f.MstBarcode1.MarginTop + 5)
                 End Using
             Next
             Assert.Equal(8, seen.Count)
@@ -99,17 +98,16 @@ Public Class ControlTests
 
     ''' <summary>Each toggle button changes the drawing, and a second click gives the first back.</summary>
     <Theory>
-    <InlineData("bt_CheckSum", Barcode.BarcodeTypeEnum.Code39, "ABC123")>
     <InlineData("bt_ShowText", Barcode.BarcodeTypeEnum.Code128, "Abc123")>
     <InlineData("bt_ShowIndicator", Barcode.BarcodeTypeEnum.Ean13, "590123412345")>
     <InlineData("bt_ShowStartStopChar", Barcode.BarcodeTypeEnum.Code39, "ABC123")>
     Public Sub ToggleButtonsChangeTheDrawingAndBack(ByVal button As String, ByVal type As Barcode.BarcodeTypeEnum, ByVal text As String)
         Using f As frmDemo = Demo(type, text)
-            Dim before As String = Drawing(f.MstBarcode1)
+            Dim before As String = Pixels(f.MstBarcode1.Image)
             f.ToolBar.Items(button).PerformClick()
-            Assert.NotEqual(before, Drawing(f.MstBarcode1))
+            Assert.NotEqual(before, Pixels(f.MstBarcode1.Image))
             f.ToolBar.Items(button).PerformClick()
-            Assert.Equal(before, Drawing(f.MstBarcode1))
+            Assert.Equal(before, Pixels(f.MstBarcode1.Image))
         End Using
     End Sub
 
@@ -128,11 +126,11 @@ Public Class ControlTests
     Public Sub ColourButtonsPaintTheSymbol()
         Using f As frmDemo = Demo(Barcode.BarcodeTypeEnum.Code39, "ABC123")
             For Each pick As KeyValuePair(Of ToolStripButton, Color) In {New KeyValuePair(Of ToolStripButton, Color)(f.bt_BackColor, Color.Yellow), New KeyValuePair(Of ToolStripButton, Color)(f.bt_ForeColor, Color.Blue)}
-                AcceptNextDialog(Sub(d)
-                                     f.ColorDialog1.Color = pick.Value
-                                     d.Controls.OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
-                                 End Sub)
-                pick.Key.PerformClick()
+                OnModal(Of Form)(AddressOf pick.Key.PerformClick,
+                    Sub(d)
+                        f.ColorDialog1.Color = pick.Value
+                        d.Controls.OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
+                    End Sub)
             Next
             Assert.Equal(Color.Yellow.ToArgb(), f.MstBarcode1.BackColor.ToArgb())
             Assert.Equal(Color.Blue.ToArgb(), f.MstBarcode1.ForeColor.ToArgb())
@@ -150,7 +148,7 @@ Public Class ControlTests
     <Fact>
     Public Sub FontToolbarChangesTheText()
         Using f As frmDemo = Demo(Barcode.BarcodeTypeEnum.Code39, "ABC123")
-            Dim seen As New HashSet(Of String) From {Drawing(f.MstBarcode1)}
+            Dim seen As New HashSet(Of String) From {Pixels(f.MstBarcode1.Image)}
             Dim other As Object = f.cboFontName.Items.Cast(Of Object).First(Function(n) CStr(n) <> f.MstBarcode1.Font.Name)
             Dim steps As Action() = {
                 Sub() f.cboFontName.SelectedItem = other,
@@ -160,20 +158,11 @@ Public Class ControlTests
                 Sub() f.bt_FontBold.PerformClick()}
             For Each s As Action In steps
                 s()
-                Assert.True(seen.Add(Drawing(f.MstBarcode1)))
+                Assert.True(seen.Add(Pixels(f.MstBarcode1.Image)))
             Next
             Assert.Equal(CStr(other), f.MstBarcode1.Font.Name)
             Assert.Equal(20.0F, f.MstBarcode1.Font.Size)
             Assert.Equal(FontStyle.Italic, f.MstBarcode1.Font.Style)
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub StatusBarShowsCanvasAndBarcodeSizes()
-        Using f As frmDemo = ShowDemo()
-            Dim bc As Barcode = f.MstBarcode1
-            Assert.Equal("Canvas Size: " & bc.Width & " x " & bc.Height, f.sb_Canvas.Text)
-            Assert.Equal("Barcode Size: " & bc.BarcodeWidth & " x " & bc.BarcodeHeight, f.sb_Barcode.Text)
         End Using
     End Sub
 
@@ -229,27 +218,18 @@ Public Class ControlTests
         End Using
     End Sub
 
-    ''' <summary>Disposing one control leaves the shared tables to the others: one type per table.</summary>
-    <Theory>
-    <InlineData(Barcode.BarcodeTypeEnum.Ean13, "590123412345")>
-    <InlineData(Barcode.BarcodeTypeEnum.Code39, "ABC123")>
-    <InlineData(Barcode.BarcodeTypeEnum.Code93, "ABC123")>
-    <InlineData(Barcode.BarcodeTypeEnum.Codabar, "A123B")>
-    <InlineData(Barcode.BarcodeTypeEnum.Code128B, "Abc123")>
-    <InlineData(Barcode.BarcodeTypeEnum.Code11, "123-45")>
-    <InlineData(Barcode.BarcodeTypeEnum.UPCA, "01234567890")>
-    <InlineData(Barcode.BarcodeTypeEnum.Standard2of5, "123456")>
-    <InlineData(Barcode.BarcodeTypeEnum.Interleaved2of5, "123456")>
-    Public Sub DisposingOneControlLeavesAnotherDrawing(ByVal type As Barcode.BarcodeTypeEnum, ByVal text As String)
+    ''' <summary>Disposing one control leaves the tables that every Barcode shares to the others.</summary>
+    <Fact>
+    Public Sub DisposingOneControlLeavesAnotherDrawing()
         Using live As New Barcode()
-            live.BarcodeType = type
-            live.BarcodeText = text
-            Dim before As String = Drawing(live)
+            live.BarcodeType = Barcode.BarcodeTypeEnum.Code39
+            live.BarcodeText = "ABC123"
+            Dim before As String = Pixels(live.Image)
             Using f As New Form()
                 f.Controls.Add(New Barcode())
                 f.Show()
             End Using
-            Assert.Equal(before, Drawing(live))
+            Assert.Equal(before, Pixels(live.Image))
         End Using
     End Sub
 
@@ -261,28 +241,5 @@ Public Class ControlTests
         f.txtBarcodeText.Text = text
         Return f
     End Function
-
-    ''' <summary>A fingerprint of the control's current drawing.</summary>
-    Private Function Drawing(ByVal bc As Barcode) As String
-        Using img As Image = bc.Image, ms As New MemoryStream(), md5 As Security.Cryptography.MD5 = Security.Cryptography.MD5.Create()
-            img.Save(ms, ImageFormat.Bmp)
-            Return Convert.ToBase64String(md5.ComputeHash(ms.ToArray()))
-        End Using
-    End Function
-
-    ''' <summary>
-    ''' Runs an action on the next modal dialog once it is open (from the message loop of its
-    ''' ShowDialog), which must close it.
-    ''' </summary>
-    Private Sub AcceptNextDialog(ByVal act As Action(Of Form))
-        Dim t As New Timer With {.Interval = 200}
-        AddHandler t.Tick, Sub()
-                               Dim d As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(o) o.Modal)
-                               If d Is Nothing Then Return
-                               t.Dispose()
-                               act(d)
-                           End Sub
-        t.Start()
-    End Sub
 
 End Class

@@ -53,6 +53,20 @@ Public Class DemoTests
         End Using
     End Sub
 
+    ''' <summary>LicenseKey unlocks nothing: with a key of the caller's own, a valid symbol still carries the red DEMO mark.</summary>
+    <Fact>
+    Public Sub ALicenseKeyLeavesTheDemoMarkOn()
+        Using bc As Barcode = Enlarge(New Barcode(), 400, 400)
+            bc.BarcodeType = Barcode.BarcodeTypeEnum.QRCode
+            bc.BarcodeText = "licensed?"
+            bc.LicenseKey = "MY-OWN-KEY-1234"
+            Using img As Bitmap = CType(bc.Image, Bitmap)
+                Assert.Equal("licensed?", Decode(img, BarcodeFormat.QR_CODE).Text)
+                Assert.True(CountPixels(img, Color.Red) > 20, "no red DEMO mark")
+            End Using
+        End Using
+    End Sub
+
     Private Function CountPixels(ByVal bmp As Bitmap, ByVal c As Color) As Integer
         Dim n As Integer = 0
         For y As Integer = 0 To bmp.Height - 1

@@ -15,33 +15,6 @@ Public Class DialogTests
         Return f
     End Function
 
-    ''' <summary>
-    ''' Runs open, which shows a modal T, and runs act on the dialog once it is up. A failure in act
-    ''' closes the dialog, so that open returns, and is thrown again here.
-    ''' </summary>
-    Private Sub OnModal(Of T As Form)(ByVal open As Action, ByVal act As Action(Of T))
-        Dim failure As Exception = Nothing
-        Dim tick As New Timer With {.Interval = 50}
-        AddHandler tick.Tick, Sub()
-                                  For Each f As Form In Application.OpenForms
-                                      If TypeOf f Is T AndAlso f.Visible Then
-                                          tick.Stop()
-                                          Try
-                                              act(CType(f, T))
-                                          Catch ex As Exception
-                                              failure = ex
-                                              f.Close()
-                                          End Try
-                                          Exit For
-                                      End If
-                                  Next
-                              End Sub
-        tick.Start()
-        open()
-        tick.Dispose()
-        If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
-    End Sub
-
     <Fact>
     Public Sub LayoutAppliesOnOKAndTheStatusBarShowsTheNewSizes()
         Using f As frmDemo = DefaultDemo()
@@ -170,30 +143,6 @@ Public Class DialogTests
         End Using
         Assert.False(String.IsNullOrEmpty(version))
         Assert.Equal("Version: " & version, shown)
-    End Sub
-
-    ''' <summary>
-    ''' The addresses go to Process.Start, which should hand them to the desktop's opener,
-    ''' stubs/xdg-open. Skipped: this machine's Mono (6.8, Debian) finds xdg-open on PATH but
-    ''' never runs it, and Process.Start throws Win32Exception "Cannot find the specified file".
-    ''' </summary>
-    <Fact(Skip:="Mono 6.8 finds stubs/xdg-open on PATH but never runs it: Process.Start(url) throws")>
-    Public Sub AHelpItemAndAnAboutLinkHandTheirAddressesToTheOpener()
-        Dim log As String = IO.Path.Combine(IO.Path.GetTempPath(), "xdg-open.log")
-        IO.File.Delete(log)
-        Using f As frmDemo = DefaultDemo()
-            f.mm_Help_HelpOnline.PerformClick()
-            OnModal(Of About)(AddressOf f.mm_Help_About.PerformClick,
-                Sub(d)
-                    GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(d.wsite2, {EventArgs.Empty})
-                    d.OK.PerformClick()
-                End Sub)
-        End Using
-        For i As Integer = 1 To 50
-            If IO.File.Exists(log) AndAlso IO.File.ReadAllLines(log).Length = 2 Then Exit For
-            Threading.Thread.Sleep(100)
-        Next
-        Assert.Equal({"http://www.vendor.example/help/mstbarcode/index.htm", "http://www.solvotro.com"}, IO.File.ReadAllLines(log))
     End Sub
 
 End Class

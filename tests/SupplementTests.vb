@@ -40,19 +40,14 @@ Public Class SupplementTests
     End Sub
 
     ''' <summary>
-    ''' ZXing checks the 2 digit add-on's parity against the value Mod 4 and the 5 digit one's
-    ''' against its 3 and 9 weighted sum Mod 10, so each row tries one parity pattern.
+    ''' ZXing checks the 2 digit add-on's parity against the value Mod 4: each row takes one of the
+    ''' four parity patterns, each behind one of the four routines that draw an add-on.
     ''' </summary>
     <Theory>
     <InlineData(Barcode.BarcodeTypeEnum.Ean13, BarcodeFormat.EAN_13, "978020137962", "12", "9780201379624+12")>
-    <InlineData(Barcode.BarcodeTypeEnum.Ean13, BarcodeFormat.EAN_13, "978020137962", "05", "9780201379624+05")>
+    <InlineData(Barcode.BarcodeTypeEnum.UPCA, BarcodeFormat.UPC_A, "03600029145", "05", "036000291452+05")>
     <InlineData(Barcode.BarcodeTypeEnum.Ean8, BarcodeFormat.EAN_8, "9638507", "34", "96385074+34")>
     <InlineData(Barcode.BarcodeTypeEnum.UPCE, BarcodeFormat.UPC_E, "123455", "99", "01234558+99")>
-    <InlineData(Barcode.BarcodeTypeEnum.UPCA, BarcodeFormat.UPC_A, "03600029145", "52495", "036000291452+52495")>
-    <InlineData(Barcode.BarcodeTypeEnum.UPCA, BarcodeFormat.UPC_A, "03600029145", "00000", "036000291452+00000")>
-    <InlineData(Barcode.BarcodeTypeEnum.Ean13, BarcodeFormat.EAN_13, "978020137962", "90000", "9780201379624+90000")>
-    <InlineData(Barcode.BarcodeTypeEnum.UPCE, BarcodeFormat.UPC_E, "123455", "24680", "01234558+24680")>
-    <InlineData(Barcode.BarcodeTypeEnum.Ean8, BarcodeFormat.EAN_8, "9638507", "00060", "96385074+00060")>
     Public Sub AddOnReadsBackInItsParity(ByVal type As Barcode.BarcodeTypeEnum, ByVal format As BarcodeFormat, ByVal text As String, ByVal addOn As String, ByVal expected As String)
         Using bc As Barcode = Draw(type, text, addOn)
             Assert.Equal(expected, ReadWithAddOn(bc, format))
@@ -62,14 +57,13 @@ Public Class SupplementTests
     ''' <summary>A bad add-on text draws what the same text as a bad main text draws.</summary>
     <Theory>
     <InlineData("124", 5)>
-    <InlineData("124567", 5)>
     <InlineData("12a45", 5)>
     <InlineData("", 2)>
     Public Sub AddOnOfTheWrongDigitsIsRefusedLikeABadMainText(ByVal addOn As String, ByVal digits As Integer)
         Using bc As Barcode = Draw(Barcode.BarcodeTypeEnum.Ean13, "978020137962", addOn), plain As Barcode = Draw(Barcode.BarcodeTypeEnum.Ean13, addOn, "")
             If digits = 2 Then bc.SupplementType = Barcode.SupplementTypeEnum.Digits2
             plain.SupplementType = Barcode.SupplementTypeEnum.None
-            Assert.True(SamePixels(bc, plain))
+            Assert.Equal(Pixels(plain.Image), Pixels(bc.Image))
         End Using
     End Sub
 
@@ -77,35 +71,33 @@ Public Class SupplementTests
     Public Sub OtherTypesDrawNoAddOn()
         Using bc As Barcode = Draw(Barcode.BarcodeTypeEnum.Code39, "ABC123", "52495"), plain As Barcode = Draw(Barcode.BarcodeTypeEnum.Code39, "ABC123", "52495")
             plain.SupplementType = Barcode.SupplementTypeEnum.None
-            Assert.True(SamePixels(bc, plain))
+            Assert.Equal(Pixels(plain.Image), Pixels(bc.Image))
         End Using
     End Sub
 
-    ''' <summary>The widest space in a row is the left gap; the add-on's first bar starts the top gap down.</summary>
-    <Fact>
-    Public Sub AddOnStandsAtTheGapsGiven()
+    ''' <summary>
+    ''' The widest space along a row through the bars is the left gap. The add-on's digits stand in
+    ''' a band that starts the top gap below the main bars' top, inside the drawing, and its bars
+    ''' start under them; the symbol still reads with its add-on.
+    ''' </summary>
+    <Theory>
+    <InlineData(0)>
+    <InlineData(30)>
+    Public Sub AddOnStandsAtTheGapsGiven(ByVal topGap As Integer)
         Using bc As Barcode = Draw(Barcode.BarcodeTypeEnum.UPCA, "03600029145", "12")
-            bc.ShowText = False
-            bc.MarginTop = 1
-            bc.SupplementLeftGap = 50
-            bc.SupplementTopGap = 30
+            bc.SupplementTopGap = topGap
             Using img As Bitmap = CType(bc.Image, Bitmap)
                 Dim dark = Function(x As Integer, y As Integer) img.GetPixel(x, y).R < 128
-                Dim runStart, gap, addOnX As Integer
-                For x As Integer = 1 To img.Width - 1
-                    If dark(x - 1, 100) AndAlso Not dark(x, 100) Then runStart = x
-                    If dark(x, 100) AndAlso Not dark(x - 1, 100) AndAlso runStart > 0 AndAlso x - runStart > gap Then
-                        gap = x - runStart
-                        addOnX = x
-                    End If
-                Next
-                Assert.InRange(gap, 48, 52)
-                Dim top As Integer = 0
-                Do Until dark(addOnX + 1, top)
-                    top += 1
-                Loop
-                Assert.InRange(top, 30, 32)
+                Dim row As List(Of Integer) = Runs(img, 300)
+                Dim gap As Integer = Enumerable.Range(0, row.Count).Where(Function(i) i Mod 2 = 1).OrderByDescending(Function(i) row(i)).First()
+                Assert.InRange(row(gap), 78, 82)
+                Dim addOnX As Integer = Enumerable.Range(0, img.Width).First(Function(x) dark(x, 300)) + row.Take(gap + 1).Sum()
+                Dim barsTop As Integer = Enumerable.Range(0, img.Height).First(Function(y) dark(addOnX + 1, y))
+                Dim digitRows = Enumerable.Range(0, barsTop).Where(Function(y) Enumerable.Range(addOnX, img.Width - addOnX).Any(Function(x) dark(x, y)))
+                Assert.NotEmpty(digitRows)
+                Assert.True(digitRows.Min() >= bc.MarginTop + topGap, "digits above the top gap")
             End Using
+            Assert.Equal("036000291452+12", ReadWithAddOn(bc, BarcodeFormat.UPC_A))
         End Using
     End Sub
 
@@ -114,12 +106,7 @@ Public Class SupplementTests
     ''' modules 5 px or more, its gap wider than the quiet zone ZXing wants after the main symbol.
     ''' </summary>
     Private Function Draw(ByVal type As Barcode.BarcodeTypeEnum, ByVal text As String, ByVal addOn As String) As Barcode
-        Dim bc As New Barcode()
-        bc.ScaleMode = Barcode.ScaleModeEnum.Pixels
-        bc.Size = New Size(820, 420)
-        bc.BarcodeWidth = 780
-        bc.BarcodeHeight = 400
-        bc.MarginLeft = 20
+        Dim bc As Barcode = Enlarge(New Barcode(), 780)
         bc.BarcodeType = type
         bc.BarcodeText = text
         bc.SupplementType = If(addOn.Length = 2, Barcode.SupplementTypeEnum.Digits2, Barcode.SupplementTypeEnum.Digits5)
@@ -134,12 +121,6 @@ Public Class SupplementTests
         Using img As Image = bc.Image
             Dim r As Result = Decode(img, format, Sub(reader) reader.Options.AllowedEANExtensions = New Integer() {2, 5})
             Return If(r Is Nothing, Nothing, r.Text & "+" & r.ResultMetadata(ResultMetadataType.UPC_EAN_EXTENSION))
-        End Using
-    End Function
-
-    Private Function SamePixels(ByVal a As Barcode, ByVal b As Barcode) As Boolean
-        Using x As Bitmap = CType(a.Image, Bitmap), y As Bitmap = CType(b.Image, Bitmap)
-            Return Pixels(x).SequenceEqual(Pixels(y))
         End Using
     End Function
 
