@@ -24,7 +24,7 @@ Friend Class frmDemo
     Private Sub frmDemo_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' These entries are matched by position, not by name. Some labels such as "EAN-128" and
         ' "PDF 417" are not identifier spellings, so insert new types only at the position of
-        ' their CodeType value.
+        ' their BarcodeTypeEnum value.
         cboBarcodeType.Items.Add("Ean13")
         cboBarcodeType.Items.Add("Ean8")
         cboBarcodeType.Items.Add("Code39")

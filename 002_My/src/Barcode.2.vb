@@ -43,7 +43,7 @@ Partial Public Class Barcode
 
         ch = m_Text
 
-        ' "*" is rejected here because ValidChars also holds it as the start and stop character
+        ' "*" is rejected here because Code39.dj also holds it as the start and stop character
         ' added below. Without this check it would pass validation.
         If String.IsNullOrEmpty(ch) OrElse ch.Contains("*") Then
             isValidBarcode = False
@@ -60,14 +60,14 @@ Partial Public Class Barcode
         End If
 
         ' Invalid input draws this message in place of the barcode and returns before
-        ' FinishDrawing. A null value shows only the prefix.
+        ' DrawDemo. A null value shows only the prefix.
         If isValidBarcode = False Then
             ' Shows what Code string contains barcode error
             g.DrawString("Invalid Code:" & vbLf & ch, New Font(m_Font.Name, m_Font.SizeInPoints * imageScalePercent / 100, m_Font.Style), New SolidBrush(m_BarsColor), px, py)
             Return
         End If
 
-        ' The check value is the sum of the characters' positions in ValidChars mod 43, so it
+        ' The check value is the sum of the characters' positions in Code39.dj mod 43, so it
         ' always picks one of the first 43 entries. A sum of 50 gives position 7.
         If m_ShowCheckSum Then
             For i = 0 To ch.Length - 1
@@ -501,7 +501,7 @@ Partial Public Class Barcode
             End Select
         End If
 
-        ' Encodings(47) is the start and stop pattern. Each digit is one module, and 1 draws a bar
+        ' Code93.dm(47) is the start and stop pattern. Each digit is one module, and 1 draws a bar
         ' module.
         For i = 0 To Code93.dm(47).Length - 1
             If CInt(Code93.dm(47).Substring(i, 1)) = 1 Then

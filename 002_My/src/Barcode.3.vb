@@ -48,7 +48,7 @@ Partial Public Class Barcode
                 End If
             Next
         End If
-        ' This path returns before Draw_Border, so an invalid code is drawn without a border.
+        ' This path returns before DrawDemo, so an invalid code is drawn without the DEMO mark.
         If Not BarcodeIsGood Then
             ' The font size scales by ff percent, so 12 pt at ff 50 draws at 6 pt.
             g.DrawString("Invalid Code:" & vbLf & BarcodeText, New System.Drawing.Font(Me.m_Font.Name, CType(Me.m_Font.SizeInPoints * ff / 100, Single), Me.m_Font.Style), New System.Drawing.SolidBrush(Me.m_BarsColor), StartPoint, StartTop)
@@ -304,7 +304,7 @@ Partial Public Class Barcode
                 End If
             Next
         End If
-        ' As in BC_Code93, this path returns before Draw_Border, so no border is drawn.
+        ' As in BC_Code93, this path returns before DrawDemo, so no DEMO mark is drawn.
         If Not BarcodeIsGood Then
             g.DrawString("Invalid Code:" & vbLf & BarcodeText, New System.Drawing.Font(Me.m_Font.Name, CType(Me.m_Font.SizeInPoints * ff / 100, Single), Me.m_Font.Style), New System.Drawing.SolidBrush(Me.m_BarsColor), StartPoint, StartTop)
             Exit Sub

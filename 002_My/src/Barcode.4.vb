@@ -405,7 +405,7 @@ Partial Public Class Barcode
             l = 0
             m = 1
             i = sDraw2.Length - 1
-            ' C check digit: each character's index in Code11DigitCHAR is weighted 1, 2, ... 10
+            ' C check digit: each character's index in Code11.Code11_Chars is weighted 1, 2, ... 10
             ' from the rightmost, cycling after 10, then taken mod 11. For index values 1,2,3 this
             ' gives 3*1 + 2*2 + 1*3 = 10.
             Do While i >= 0
@@ -436,7 +436,7 @@ Partial Public Class Barcode
 
         sDraw = sDraw2
         If j > -1 Then
-            ' A check value of 10 is looked up at index 10, so Code11DigitCHAR must have at least
+            ' A check value of 10 is looked up at index 10, so Code11.Code11_Chars must have at least
             ' eleven entries.
             sDraw = sDraw & Code11.Code11_Chars.Substring(j, 1)
             If k > -1 Then sDraw = sDraw & Code11.Code11_Chars.Substring(k, 1)

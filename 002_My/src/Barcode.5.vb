@@ -463,13 +463,13 @@ Partial Public Class Barcode
         'Converting to binary UPC
         For i = 0 To data.Length - 1 Step 2
             Dim first As Boolean = True
-            ' Both digits of a pair use evenParity. The first digit supplies the bar widths and
+            ' Both digits of a pair use Interleaved2of5.dv. The first digit supplies the bar widths and
             ' the second the space widths, merged element by element into ten.
             Dim strA As String = Interleaved2of5.dv(CInt(data.Substring(i, 1)))
             ' i + 1 always exists because data has an even length by this point.
             Dim strB As String = Interleaved2of5.dv(CInt(data.Substring(i + 1, 1)))
             newISBN = ""
-            ' Each evenParity entry must have at least five characters.
+            ' Each Interleaved2of5.dv entry must have at least five characters.
             For j = 0 To 4
                 newISBN += strA.Substring(j, 1) & strB.Substring(j, 1)
             Next j

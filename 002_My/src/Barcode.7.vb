@@ -234,9 +234,8 @@ Partial Public Class Barcode
             Return m_Font.Name
         End Get
         Set(ByVal value As String)
-            ' FontName, FontSize, FontBold and FontItalic all read m_Font, so a Font must be set
-            ' before any of them is used. Each one builds a new Font that keeps the other
-            ' attributes.
+            ' FontName, FontSize, FontBold and FontItalic all read m_Font. Each one builds a new
+            ' Font that keeps the other attributes.
             m_Font = New Font(value, m_Font.Size, m_Font.Style)
             Refresh()
         End Set

@@ -282,7 +282,7 @@ Partial Public Class Barcode
             Next k
         End If
 
-        ' An invalid value is shown as text and the routine returns before the border is drawn.
+        ' An invalid value is shown as text and the routine returns before the DEMO mark is drawn.
         If Not (retval) Then
             g.DrawString("Invalid Code:" & vbLf & text, New Font(m_Font.Name, ((m_Font.SizeInPoints * ff) / 100), m_Font.Style), New SolidBrush(m_BarsColor), xt, yt)
             Exit Sub

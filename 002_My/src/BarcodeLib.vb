@@ -56,7 +56,7 @@ Partial Public Class Barcode
         End If
 
         If Not ValidCode Then
-            ' This path exits before DisposeGraphics is called at the end of the method.
+            ' This path exits before DrawDemo is called at the end of the method.
             g.DrawString("Invalid Code:" + vbLf + nsLabel, New Font(m_Font.Name, (m_Font.SizeInPoints * ff / 100), m_Font.Style), New SolidBrush(m_BarsColor), _leftMargin, _topMargin)
             Exit Sub
         End If
