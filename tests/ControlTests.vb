@@ -233,13 +233,4 @@ Public Class ControlTests
         End Using
     End Sub
 
-    ''' <summary>The demo with a type and text entered in its toolbar, and room for the symbol.</summary>
-    Private Function Demo(ByVal type As Barcode.BarcodeTypeEnum, ByVal text As String) As frmDemo
-        Dim f As frmDemo = ShowDemo()
-        Enlarge(f.MstBarcode1)
-        f.cboBarcodeType.SelectedIndex = type
-        f.txtBarcodeText.Text = text
-        Return f
-    End Function
-
 End Class

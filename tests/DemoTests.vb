@@ -23,6 +23,7 @@ Public Class DemoTests
             Assert.Equal("HELLO 42", ReadBack(f.MstBarcode1, BarcodeFormat.QR_CODE))
             f.cboBarcodeType.SelectedIndex = Barcode.BarcodeTypeEnum.Code39
             Assert.Equal(Barcode.BarcodeTypeEnum.Code39, f.MstBarcode1.BarcodeType)
+            Enlarge(f.MstBarcode1)
             Assert.Equal("HELLO 42", ReadBack(f.MstBarcode1, BarcodeFormat.CODE_39))
         End Using
     End Sub
@@ -56,8 +57,7 @@ Public Class DemoTests
     ''' <summary>LicenseKey unlocks nothing: with a key of the caller's own, a valid symbol still carries the red DEMO mark.</summary>
     <Fact>
     Public Sub ALicenseKeyLeavesTheDemoMarkOn()
-        Using bc As Barcode = Enlarge(New Barcode(), 400, 400)
-            bc.BarcodeType = Barcode.BarcodeTypeEnum.QRCode
+        Using bc As Barcode = Enlarge(New Barcode With {.BarcodeType = Barcode.BarcodeTypeEnum.QRCode})
             bc.BarcodeText = "licensed?"
             bc.LicenseKey = "MY-OWN-KEY-1234"
             Using img As Bitmap = CType(bc.Image, Bitmap)

@@ -5,10 +5,7 @@ Public Class SupplementTests
 
     <Fact>
     Public Sub ToolbarAddsA5DigitAddOnThatReadsBackWithTheEan13()
-        Using f As frmDemo = ShowDemo()
-            Enlarge(f.MstBarcode1)
-            f.cboBarcodeType.SelectedIndex = Barcode.BarcodeTypeEnum.Ean13
-            f.txtBarcodeText.Text = "978020137962"
+        Using f As frmDemo = Demo(Barcode.BarcodeTypeEnum.Ean13, "978020137962")
             f.cboSupplementType.SelectedIndex = 2
             f.txtSupplement.Text = "52495"
             f.txtLeftGap.Text = "60"
@@ -106,8 +103,7 @@ Public Class SupplementTests
     ''' modules 5 px or more, its gap wider than the quiet zone ZXing wants after the main symbol.
     ''' </summary>
     Private Function Draw(ByVal type As Barcode.BarcodeTypeEnum, ByVal text As String, ByVal addOn As String) As Barcode
-        Dim bc As Barcode = Enlarge(New Barcode(), 780)
-        bc.BarcodeType = type
+        Dim bc As Barcode = Enlarge(New Barcode With {.BarcodeType = type}, 780)
         bc.BarcodeText = text
         bc.SupplementType = If(addOn.Length = 2, Barcode.SupplementTypeEnum.Digits2, Barcode.SupplementTypeEnum.Digits5)
         bc.SupplementText = addOn

@@ -52,10 +52,7 @@ Public Class SymbologyTests
     <InlineData(Barcode.BarcodeTypeEnum.Aztec, "Aztec 12345", "Aztec 12345")>
     <InlineData(Barcode.BarcodeTypeEnum.DataMatrix, "Data Matrix 2024", "Data Matrix 2024")>
     Public Sub EachEntryReadsBackAsItsText(ByVal type As Barcode.BarcodeTypeEnum, ByVal text As String, ByVal expected As String)
-        Using f As frmDemo = ShowDemo()
-            Enlarge(f.MstBarcode1, If(type >= Barcode.BarcodeTypeEnum.QRCode, 400, 800))
-            f.cboBarcodeType.SelectedIndex = type
-            f.txtBarcodeText.Text = text
+        Using f As frmDemo = Demo(type, text)
             Assert.Equal(type, f.MstBarcode1.BarcodeType)
             Assert.Equal(expected, ReadSymbol(f.MstBarcode1))
         End Using
@@ -69,10 +66,7 @@ Public Class SymbologyTests
     <InlineData("50", "50-")>
     <InlineData("0123456789", "012345678903")>
     Public Sub Code11CheckButtonAddsCAndK(ByVal text As String, ByVal expected As String)
-        Using f As frmDemo = ShowDemo()
-            Enlarge(f.MstBarcode1)
-            f.cboBarcodeType.SelectedIndex = Barcode.BarcodeTypeEnum.Code11
-            f.txtBarcodeText.Text = text
+        Using f As frmDemo = Demo(Barcode.BarcodeTypeEnum.Code11, text)
             f.bt_CheckSum.PerformClick()
             Assert.Equal(expected, ReadSymbol(f.MstBarcode1))
         End Using
@@ -90,7 +84,7 @@ Public Class SymbologyTests
     <InlineData(Barcode.BarcodeTypeEnum.Code93, "CODE 93 CHECKS WRAP AT 20", "CODE 93 CHECKS WRAP AT 20")>
     <InlineData(Barcode.BarcodeTypeEnum.Code93Extended, "Code 93 checks wrap at 20", "Code 93 checks wrap at 20")>
     Public Sub CheckCharactersFollowTheSymbologysRule(ByVal type As Barcode.BarcodeTypeEnum, ByVal text As String, ByVal expected As String)
-        Using bc As Barcode = Symbol(type, 2000, 20)
+        Using bc As Barcode = Enlarge(New Barcode With {.BarcodeType = type}, 2000, 20)
             bc.BarcodeText = text
             bc.CheckSum = True
             Assert.Equal(expected, ReadSymbol(bc))
@@ -104,10 +98,7 @@ Public Class SymbologyTests
     <InlineData(Barcode.BarcodeTypeEnum.Interleaved2of5, "12345", "123457")>
     <InlineData(Barcode.BarcodeTypeEnum.Interleaved2of5, "1234", "012348")>
     Public Sub TwoOf5CheckDigitMakesTheWeightedSumAMultipleOfTen(ByVal type As Barcode.BarcodeTypeEnum, ByVal text As String, ByVal expected As String)
-        Using f As frmDemo = ShowDemo()
-            Enlarge(f.MstBarcode1)
-            f.cboBarcodeType.SelectedIndex = type
-            f.txtBarcodeText.Text = text
+        Using f As frmDemo = Demo(type, text)
             f.bt_CheckSum.PerformClick()
             Assert.True(f.MstBarcode1.CheckSum)
             Assert.Equal(expected, ReadSymbol(f.MstBarcode1))
@@ -132,7 +123,7 @@ Public Class SymbologyTests
     <InlineData(Barcode.BarcodeTypeEnum.EAN128, "(10)1234567<FNC1>(21)12", "]C1101234567" & ChrW(29) & "2112")>
     <InlineData(Barcode.BarcodeTypeEnum.EAN128, "(21)ab12<FNC1>(10)1", "]C121ab12" & ChrW(29) & "101")>
     Public Sub Code128SetSwitchingReadsBackExactly(ByVal type As Barcode.BarcodeTypeEnum, ByVal text As String, ByVal expected As String)
-        Using bc As Barcode = Symbol(type)
+        Using bc As Barcode = Enlarge(New Barcode With {.BarcodeType = type})
             bc.BarcodeText = text
             Assert.Equal(expected, ReadSymbol(bc))
         End Using
@@ -148,7 +139,7 @@ Public Class SymbologyTests
     <InlineData("123454", "01234543")>
     <InlineData("123459", "01234596")>
     Public Sub UPCEExpandsBySixthDigit(ByVal text As String, ByVal expected As String)
-        Using bc As Barcode = Symbol(Barcode.BarcodeTypeEnum.UPCE)
+        Using bc As Barcode = Enlarge(New Barcode With {.BarcodeType = Barcode.BarcodeTypeEnum.UPCE})
             bc.BarcodeText = text
             Assert.Equal(expected, ReadSymbol(bc))
         End Using
@@ -162,7 +153,7 @@ Public Class SymbologyTests
     <InlineData(Barcode.PDF417ErrorCorrectionLevelEnum.Level1, Barcode.PDF417ColumnsEnum.Column4, False)>
     <InlineData(Barcode.PDF417ErrorCorrectionLevelEnum.Level5, Barcode.PDF417ColumnsEnum.Column9, True)>
     Public Sub PDF417PropertiesReachTheEncoder(ByVal level As Barcode.PDF417ErrorCorrectionLevelEnum, ByVal columns As Barcode.PDF417ColumnsEnum, ByVal truncated As Boolean)
-        Using bc As Barcode = Symbol(Barcode.BarcodeTypeEnum.PDF417)
+        Using bc As Barcode = Enlarge(New Barcode With {.BarcodeType = Barcode.BarcodeTypeEnum.PDF417})
             bc.BarcodeText = "PDF417 properties"
             bc.PDF417ErrorCorrectionLevel = level
             bc.PDF417Columns = columns
@@ -190,7 +181,7 @@ Public Class SymbologyTests
     <InlineData(Barcode.QRCodeErrorCorrectionLevelEnum.Q, "Q")>
     <InlineData(Barcode.QRCodeErrorCorrectionLevelEnum.H, "H")>
     Public Sub QRCodeLevelReachesTheEncoder(ByVal level As Barcode.QRCodeErrorCorrectionLevelEnum, ByVal name As String)
-        Using bc As Barcode = Symbol(Barcode.BarcodeTypeEnum.QRCode)
+        Using bc As Barcode = Enlarge(New Barcode With {.BarcodeType = Barcode.BarcodeTypeEnum.QRCode})
             bc.BarcodeText = "QR level"
             bc.QRCodeErrorCorrectionLevel = level
             Using img As Image = bc.Image
@@ -234,16 +225,6 @@ Public Class SymbologyTests
             End Using
         End Using
     End Sub
-
-    ''' <summary>
-    ''' A control of the given type with a symbol of width by height pixels, or a 400 square for the
-    ''' square 2-D symbols.
-    ''' </summary>
-    Private Shared Function Symbol(ByVal type As Barcode.BarcodeTypeEnum, Optional ByVal width As Integer = 800, Optional ByVal height As Integer = 400) As Barcode
-        Dim bc As Barcode = Enlarge(New Barcode(), If(type >= Barcode.BarcodeTypeEnum.QRCode, 400, width), height)
-        bc.BarcodeType = type
-        Return bc
-    End Function
 
     ''' <summary>Reads the control's drawing with ZXing.Net, or Code 11 and Standard 2 of 5 from their widths along a row.</summary>
     Private Shared Function ReadSymbol(ByVal bc As Barcode) As String

@@ -40,9 +40,11 @@ Module TestHelpers
     ''' Gives the control pixel units and a symbol of width by height pixels, larger than the DEMO
     ''' mark's letters over a 2-D symbol's top-left corner, and with bars wide enough that a pixel
     ''' of edge doesn't blur narrow and wide apart; the margins leave UPC-E its quiet zone of six
-    ''' modules.
+    ''' modules. A square 2-D type, already set, gets a square of height, which the Aztec and Data
+    ''' Matrix detectors look for in the picture's centre.
     ''' </summary>
     Function Enlarge(ByVal bc As Barcode, Optional ByVal width As Integer = 800, Optional ByVal height As Integer = 400) As Barcode
+        If bc.BarcodeType >= Barcode.BarcodeTypeEnum.QRCode Then width = height
         bc.ScaleMode = Barcode.ScaleModeEnum.Pixels
         bc.MarginLeft = 60
         bc.MarginTop = 30
@@ -50,6 +52,15 @@ Module TestHelpers
         bc.BarcodeHeight = height
         bc.Size = New Size(width + 200, height + 60)
         Return bc
+    End Function
+
+    ''' <summary>The demo with the type picked and the text typed in its toolbar, and room for the symbol.</summary>
+    Function Demo(ByVal type As Barcode.BarcodeTypeEnum, ByVal text As String) As frmDemo
+        Dim f As frmDemo = ShowDemo()
+        f.cboBarcodeType.SelectedIndex = type
+        Enlarge(f.MstBarcode1)
+        f.txtBarcodeText.Text = text
+        Return f
     End Function
 
     ''' <summary>Reads the control's current drawing back as text, or Nothing.</summary>
