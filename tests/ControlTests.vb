@@ -160,6 +160,8 @@ Public Class ControlTests
                 s()
                 Assert.True(seen.Add(Pixels(f.MstBarcode1.Image)))
             Next
+            ' A size that is no number leaves the font alone.
+            f.cboFontSize.Text = "2x"
             Assert.Equal(CStr(other), f.MstBarcode1.Font.Name)
             Assert.Equal(20.0F, f.MstBarcode1.Font.Size)
             Assert.Equal(FontStyle.Italic, f.MstBarcode1.Font.Style)

@@ -104,10 +104,11 @@ Friend Class frmDemo
                 bt_TextAlign.Image = bt_BottomExpand.Image
         End Select
 
-        cboFontName.Text = MstBarcode1.FontName
-        cboFontSize.Text = MstBarcode1.FontSize
+        ' The style buttons are set first: the name and size boxes rebuild the font from them.
         bt_FontBold.Checked = MstBarcode1.FontBold
         bt_FontItalic.Checked = MstBarcode1.FontItalic
+        cboFontName.Text = MstBarcode1.FontName
+        cboFontSize.Text = MstBarcode1.FontSize
         ' The handler for this box writes SelectedIndex back as SupplementType, so "None",
         ' "Digits2" and "Digits5" must stay in the control's enum order.
         cboSupplementType.Text = MstBarcode1.SupplementType.ToString
@@ -139,9 +140,9 @@ Friend Class frmDemo
     End Sub
 
     Private Sub cboFontSize_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboFontSize.SelectedIndexChanged
-        ' AndAlso stops Convert.ToSingle from running on an empty size. The size must be above
-        ' zero because Font rejects a size of zero or less.
-        If cboFontName.Text.Length > 0 AndAlso cboFontSize.Text.Length > 0 AndAlso Convert.ToSingle(cboFontSize.Text) > 0 Then
+        ' AndAlso stops Convert.ToSingle from running on an empty size or one that is no number.
+        ' The size must be above zero because Font rejects a size of zero or less.
+        If cboFontName.Text.Length > 0 AndAlso Single.TryParse(cboFontSize.Text, Nothing) AndAlso Convert.ToSingle(cboFontSize.Text) > 0 Then
             Dim s As FontStyle
             s = FontStyle.Regular
             ' The style is rebuilt from both toggles each time, so clearing Bold keeps Italic.
@@ -157,7 +158,7 @@ Friend Class frmDemo
     ''' twice. Typing a size raises only TextChanged.
     ''' </summary>
     Private Sub cboFontSize_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboFontSize.TextChanged
-        If cboFontName.Text.Length > 0 AndAlso cboFontSize.Text.Length > 0 AndAlso Convert.ToSingle(cboFontSize.Text) > 0 Then
+        If cboFontName.Text.Length > 0 AndAlso Single.TryParse(cboFontSize.Text, Nothing) AndAlso Convert.ToSingle(cboFontSize.Text) > 0 Then
             Dim s As FontStyle
             s = FontStyle.Regular
             If bt_FontBold.Checked Then s = s Or FontStyle.Bold
@@ -167,7 +168,7 @@ Friend Class frmDemo
     End Sub
 
     Private Sub cboFontName_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboFontName.SelectedIndexChanged
-        If cboFontName.Text.Length > 0 AndAlso cboFontSize.Text.Length > 0 AndAlso Convert.ToSingle(cboFontSize.Text) > 0 Then
+        If cboFontName.Text.Length > 0 AndAlso Single.TryParse(cboFontSize.Text, Nothing) AndAlso Convert.ToSingle(cboFontSize.Text) > 0 Then
             Dim s As FontStyle
             s = FontStyle.Regular
             If bt_FontBold.Checked Then s = s Or FontStyle.Bold
@@ -177,7 +178,7 @@ Friend Class frmDemo
     End Sub
 
     Private Sub cboFontName_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboFontName.TextChanged
-        If cboFontName.Text.Length > 0 AndAlso cboFontSize.Text.Length > 0 AndAlso Convert.ToSingle(cboFontSize.Text) > 0 Then
+        If cboFontName.Text.Length > 0 AndAlso Single.TryParse(cboFontSize.Text, Nothing) AndAlso Convert.ToSingle(cboFontSize.Text) > 0 Then
             Dim s As FontStyle
             s = FontStyle.Regular
             If bt_FontBold.Checked Then s = s Or FontStyle.Bold
@@ -199,7 +200,7 @@ Friend Class frmDemo
     End Sub
 
     Private Sub bt_FontBold_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bt_FontBold.Click
-        If cboFontName.Text.Length > 0 AndAlso cboFontSize.Text.Length > 0 AndAlso Convert.ToSingle(cboFontSize.Text) > 0 Then
+        If cboFontName.Text.Length > 0 AndAlso Single.TryParse(cboFontSize.Text, Nothing) AndAlso Convert.ToSingle(cboFontSize.Text) > 0 Then
             Dim s As FontStyle
             s = FontStyle.Regular
             If bt_FontBold.Checked Then s = s Or FontStyle.Bold
@@ -209,7 +210,7 @@ Friend Class frmDemo
     End Sub
 
     Private Sub bt_FontItalic_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bt_FontItalic.Click
-        If cboFontName.Text.Length > 0 AndAlso cboFontSize.Text.Length > 0 AndAlso Convert.ToSingle(cboFontSize.Text) > 0 Then
+        If cboFontName.Text.Length > 0 AndAlso Single.TryParse(cboFontSize.Text, Nothing) AndAlso Convert.ToSingle(cboFontSize.Text) > 0 Then
             Dim s As FontStyle
             s = FontStyle.Regular
             If bt_FontBold.Checked Then s = s Or FontStyle.Bold
