@@ -97,7 +97,7 @@ Partial Public Class Barcode : Inherits System.Windows.Forms.UserControl
   ' With one or three leading digits, starting in C would leave a digit unpaired, so the code
   ' starts in A or B.
   If q <= 1 OrElse q = 3 Then
-   If n = 104 AndAlso Asc(z(0).Substring(0, 1)) >= 32 AndAlso Asc(z(0).Substring(0, 1)) <= 127 Then
+   If n = 104 AndAlso (z(0).Length = 0 OrElse Asc(z(0).Substring(0, 1)) >= 32 AndAlso Asc(z(0).Substring(0, 1)) <= 127) Then
     o = 104
    Else
     o = 103
@@ -334,7 +334,7 @@ Partial Public Class Barcode : Inherits System.Windows.Forms.UserControl
    q += 1
   Next
   If q <= 1 OrElse q = 3 Then
-   If n = 104 AndAlso Asc(z(0).Substring(0, 1)) >= 32 AndAlso Asc(z(0).Substring(0, 1)) <= 127 Then
+   If n = 104 AndAlso (z(0).Length = 0 OrElse Asc(z(0).Substring(0, 1)) >= 32 AndAlso Asc(z(0).Substring(0, 1)) <= 127) Then
     o = 104
    Else
     o = 103

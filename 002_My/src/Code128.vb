@@ -409,7 +409,7 @@ Module Code128
             If CInt(di(index).Substring(I, 1)) = 1 Then
                 ' Only the drawn rectangle is rounded; x keeps the unrounded running sum, so
                 ' rounding does not accumulate from module to module.
-                path.AddRectangle(New Rectangle(CInt(x), 0, CInt(width), CInt(height)))
+                path.AddRectangle(New Rectangle(CInt(x), CInt(y), CInt(width), CInt(height)))
             End If
             ' Spaces advance x too; that is what leaves the gap between bars.
             x += width
