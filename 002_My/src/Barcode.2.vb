@@ -64,6 +64,7 @@ Partial Public Class Barcode
         If isValidBarcode = False Then
             ' Shows what Code string contains barcode error
             g.DrawString("Invalid Code:" & vbLf & ch, New Font(m_Font.Name, m_Font.SizeInPoints * imageScalePercent / 100, m_Font.Style), New SolidBrush(m_BarsColor), px, py)
+            sf.Dispose()
             Return
         End If
 
@@ -178,10 +179,12 @@ Partial Public Class Barcode
         ' Maps the path bounds onto the target: the left edge to x 0, the right edge to width + 1,
         ' the top to py and the bottom to py + q. The bars are stretched to the full width
         ' whatever tx was, so tx only fixes the integer widths and their ratio before scaling.
-        path.Transform(New Drawing2D.Matrix(bounds, pts))
+        Using mtx As New Drawing2D.Matrix(bounds, pts), br As New SolidBrush(m_BarsColor)
+        path.Transform(mtx)
 
         g.SmoothingMode = SmoothingMode.Default
-        g.FillPath(New SolidBrush(m_BarsColor), path)
+        g.FillPath(br, path)
+        End Using
 
         path.Dispose()
 
@@ -194,6 +197,7 @@ Partial Public Class Barcode
             End If
             r.Width = width
             r.Height = bufsize.Height
+            Using fnt As New Font(m_Font.Name, m_Font.SizeInPoints * imageScalePercent / 100, m_Font.Style), br As New SolidBrush(m_BarsColor)
             If m_TextAlign = BarcodeTextAlignEnum.TopJustify OrElse _
                 m_TextAlign = BarcodeTextAlignEnum.BottomJustify Then
                 ' Each character is drawn in a box one "Z" wide, stepped so the first box starts
@@ -205,17 +209,19 @@ Partial Public Class Barcode
                 ' r.X to make the string look justified relative to all of the other 
                 ' text elevements
                 For i = 0 To shownText.Length - 1
-                    g.DrawString(shownText.Substring(i, 1), New Font(m_Font.Name, m_Font.SizeInPoints * imageScalePercent / 100, m_Font.Style), New SolidBrush(m_BarsColor), r, sf)
+                    g.DrawString(shownText.Substring(i, 1), fnt, br, r, sf)
                     r.X += stretch
                 Next
             Else
                 g.DrawString(shownText, _
-                        New Font(m_Font.Name, m_Font.SizeInPoints * imageScalePercent / 100, m_Font.Style), _
-                        New SolidBrush(m_BarsColor), _
+                        fnt, _
+                        br, _
                         r, _
                         sf)
             End If
+            End Using
         End If
+        sf.Dispose()
         DrawDemo(g, width, height, imageScalePercent, False)
 
     End Sub
@@ -384,6 +390,7 @@ Partial Public Class Barcode
             End If
             r.Width = width
             r.Height = bufsize.Height
+            Using fnt As New Font(m_Font.Name, m_Font.SizeInPoints * imageScalePercent / 100, m_Font.Style), br As New SolidBrush(m_BarsColor)
             If m_TextAlign = BarcodeTextAlignEnum.TopJustify OrElse _
                 m_TextAlign = BarcodeTextAlignEnum.BottomJustify Then
                 Dim stretch As Single = (r.Width - bufsize.Width) / (shownText.Length - 1)
@@ -392,16 +399,17 @@ Partial Public Class Barcode
                 ' r.X to make the string look justified relative to all of the other 
                 ' text elevements
                 For i = 0 To shownText.Length - 1
-                    g.DrawString(shownText.Substring(i, 1), New Font(m_Font.Name, m_Font.SizeInPoints * imageScalePercent / 100, m_Font.Style), New SolidBrush(m_BarsColor), r, sf)
+                    g.DrawString(shownText.Substring(i, 1), fnt, br, r, sf)
                     r.X += stretch
                 Next
             Else
                 g.DrawString(shownText, _
-                        New Font(m_Font.Name, m_Font.SizeInPoints * imageScalePercent / 100, m_Font.Style), _
-                        New SolidBrush(m_BarsColor), _
+                        fnt, _
+                        br, _
                         r, _
                         sf)
             End If
+            End Using
         End If
         DrawDemo(g, width, height, imageScalePercent, False)
 
@@ -588,6 +596,7 @@ Partial Public Class Barcode
         If m_ShowText Then
             r.Width = width
             r.Height = bufsize.Height
+            Using fnt As New Font(m_Font.Name, m_Font.SizeInPoints * imageScalePercent / 100, m_Font.Style), br As New SolidBrush(m_BarsColor)
             If m_TextAlign = BarcodeTextAlignEnum.TopJustify OrElse _
                 m_TextAlign = BarcodeTextAlignEnum.BottomJustify Then
                 Dim stretch As Single = (r.Width - bufsize.Width) / (ch.Length - 1)
@@ -596,16 +605,17 @@ Partial Public Class Barcode
                 ' r.X to make the string look justified relative to all of the other 
                 ' text elevements
                 For i = 0 To ch.Length - 1
-                    g.DrawString(ch.Substring(i, 1), New Font(m_Font.Name, m_Font.SizeInPoints * imageScalePercent / 100, m_Font.Style), New SolidBrush(m_BarsColor), r, sf)
+                    g.DrawString(ch.Substring(i, 1), fnt, br, r, sf)
                     r.X += stretch
                 Next
             Else
                 g.DrawString(ch, _
-                        New Font(m_Font.Name, m_Font.SizeInPoints * imageScalePercent / 100, m_Font.Style), _
-                        New SolidBrush(m_BarsColor), _
+                        fnt, _
+                        br, _
                         r, _
                         sf)
             End If
+            End Using
         End If
         DrawDemo(g, width, height, imageScalePercent, False)
 
