@@ -51,7 +51,11 @@ Partial Public Class Barcode
         ' This path returns before DrawDemo, so an invalid code is drawn without the DEMO mark.
         If Not BarcodeIsGood Then
             ' The font size scales by ff percent, so 12 pt at ff 50 draws at 6 pt.
-            g.DrawString("Invalid Code:" & vbLf & BarcodeText, New System.Drawing.Font(Me.m_Font.Name, CType(Me.m_Font.SizeInPoints * ff / 100, Single), Me.m_Font.Style), New System.Drawing.SolidBrush(Me.m_BarsColor), StartPoint, StartTop)
+            Using fnt As New System.Drawing.Font(Me.m_Font.Name, CType(Me.m_Font.SizeInPoints * ff / 100, Single), Me.m_Font.Style), br As New System.Drawing.SolidBrush(Me.m_BarsColor)
+            g.DrawString("Invalid Code:" & vbLf & BarcodeText, fnt, br, StartPoint, StartTop)
+            End Using
+            MyBarcodeGraphics.Dispose()
+            s.Dispose()
             Exit Sub
         End If
         ' j counts drawn data symbols. A character whose BigCode comes back other than -1 takes
@@ -64,7 +68,9 @@ Partial Public Class Barcode
                 j = j + 1
             End If
         Next
-        TM = g.MeasureString("Z", New System.Drawing.Font(Me.m_Font.Name, CType(Me.m_Font.SizeInPoints * ff / 100, Single), Me.m_Font.Style), New System.Drawing.SizeF(0F, 0F), New System.Drawing.StringFormat)
+        Using fnt As New System.Drawing.Font(Me.m_Font.Name, CType(Me.m_Font.SizeInPoints * ff / 100, Single), Me.m_Font.Style), sf As New System.Drawing.StringFormat
+        TM = g.MeasureString("Z", fnt, New System.Drawing.SizeF(0F, 0F), sf)
+        End Using
         ' The formula counts nine modules per symbol, four extra symbols besides the data, and one
         ' termination module. Example: two one-symbol characters give (2+4)*9+1 = 55 modules, so a
         ' width of 220 gives 4. CInt rounds, and any result below 1 is forced to 1.
@@ -219,14 +225,17 @@ Partial Public Class Barcode
         PointArray(0) = New System.Drawing.PointF(0, StartTop)
         PointArray(1) = New System.Drawing.PointF(width + 1, StartTop)
         PointArray(2) = New System.Drawing.PointF(0, StartTop + BarcodeHeight)
-        MyBarcodeGraphics.Transform(New System.Drawing.Drawing2D.Matrix(rect, PointArray))
+        Using mtx As New System.Drawing.Drawing2D.Matrix(rect, PointArray), br As New System.Drawing.SolidBrush(Me.m_BarsColor)
+        MyBarcodeGraphics.Transform(mtx)
         g.SmoothingMode = System.Drawing.Drawing2D.SmoothingMode.Default
-        g.FillPath(New System.Drawing.SolidBrush(Me.m_BarsColor), MyBarcodeGraphics)
+        g.FillPath(br, MyBarcodeGraphics)
+        End Using
         MyBarcodeGraphics.Dispose()
 
         If Me.m_ShowText = True Then
             strTextRect.Width = width
             strTextRect.Height = TM.Height
+            Using fnt As New System.Drawing.Font(Me.m_Font.Name, CType(Me.m_Font.SizeInPoints * ff / 100, Single), Me.m_Font.Style), br As New System.Drawing.SolidBrush(Me.m_BarsColor)
             If Me.m_TextAlign = BarcodeTextAlignEnum.TopJustify OrElse Me.m_TextAlign = BarcodeTextAlignEnum.BottomJustify Then
                 ' Each character gets a box one "Z" wide, stepped so the last box ends at the
                 ' right edge. Example: width 200, "Z" width 10 and five characters give a step of
@@ -236,13 +245,15 @@ Partial Public Class Barcode
                 StringLengthInPixels = (strTextRect.Width - TM.Width) / (BarcodeText.Length - 1)
                 strTextRect.Width = TM.Width
                 For i_text = 0 To BarcodeText.Length - 1
-                    g.DrawString(BarcodeText.Substring(i_text, 1), New System.Drawing.Font(Me.m_Font.Name, CType(Me.m_Font.SizeInPoints * ff / 100, Single), Me.m_Font.Style), New System.Drawing.SolidBrush(Me.m_BarsColor), strTextRect, s)
+                    g.DrawString(BarcodeText.Substring(i_text, 1), fnt, br, strTextRect, s)
                     strTextRect.X = strTextRect.X + StringLengthInPixels
                 Next
             Else
-                g.DrawString(BarcodeText, New System.Drawing.Font(Me.m_Font.Name, CType(Me.m_Font.SizeInPoints * ff / 100, Single), Me.m_Font.Style), New System.Drawing.SolidBrush(Me.m_BarsColor), strTextRect, s)
+                g.DrawString(BarcodeText, fnt, br, strTextRect, s)
             End If
+            End Using
         End If
+        s.Dispose()
         DrawDemo(g, width, height, ff, False)
     End Sub
 
@@ -306,7 +317,11 @@ Partial Public Class Barcode
         End If
         ' As in BC_Code93, this path returns before DrawDemo, so no DEMO mark is drawn.
         If Not BarcodeIsGood Then
-            g.DrawString("Invalid Code:" & vbLf & BarcodeText, New System.Drawing.Font(Me.m_Font.Name, CType(Me.m_Font.SizeInPoints * ff / 100, Single), Me.m_Font.Style), New System.Drawing.SolidBrush(Me.m_BarsColor), StartPoint, StartTop)
+            Using fnt As New System.Drawing.Font(Me.m_Font.Name, CType(Me.m_Font.SizeInPoints * ff / 100, Single), Me.m_Font.Style), br As New System.Drawing.SolidBrush(Me.m_BarsColor)
+            g.DrawString("Invalid Code:" & vbLf & BarcodeText, fnt, br, StartPoint, StartTop)
+            End Using
+            MyBarcodeGraphics.Dispose()
+            s.Dispose()
             Exit Sub
         End If
 
@@ -318,7 +333,9 @@ Partial Public Class Barcode
             certain_width = certain_width + Codabar.Codabar_Width(BarcodeText.Substring(i, 1))
         Next
 
-        TM = g.MeasureString("Z", New System.Drawing.Font(Me.m_Font.Name, CType(Me.m_Font.SizeInPoints * ff / 100, Single), Me.m_Font.Style), New System.Drawing.SizeF(0F, 0F), New System.Drawing.StringFormat)
+        Using fnt As New System.Drawing.Font(Me.m_Font.Name, CType(Me.m_Font.SizeInPoints * ff / 100, Single), Me.m_Font.Style), sf As New System.Drawing.StringFormat
+        TM = g.MeasureString("Z", fnt, New System.Drawing.SizeF(0F, 0F), sf)
+        End Using
 
         realwidth = CInt(width / (certain_width + BarcodeText.Length - 1))
         If realwidth <= 0 Then
@@ -412,26 +429,31 @@ Partial Public Class Barcode
         PointArray(0) = New System.Drawing.PointF(0, StartTop)
         PointArray(1) = New System.Drawing.PointF(width + 1, StartTop)
         PointArray(2) = New System.Drawing.PointF(0, StartTop + BarcodeHeight)
-        MyBarcodeGraphics.Transform(New System.Drawing.Drawing2D.Matrix(rect, PointArray))
+        Using mtx As New System.Drawing.Drawing2D.Matrix(rect, PointArray), br As New System.Drawing.SolidBrush(Me.m_BarsColor)
+        MyBarcodeGraphics.Transform(mtx)
         g.SmoothingMode = System.Drawing.Drawing2D.SmoothingMode.Default
-        g.FillPath(New System.Drawing.SolidBrush(Me.m_BarsColor), MyBarcodeGraphics)
+        g.FillPath(br, MyBarcodeGraphics)
+        End Using
         MyBarcodeGraphics.Dispose()
 
         If Me.m_ShowText = True Then
             strTextRect.Width = width
             strTextRect.Height = TM.Height
+            Using fnt As New System.Drawing.Font(Me.m_Font.Name, CType(Me.m_Font.SizeInPoints * ff / 100, Single), Me.m_Font.Style), br As New System.Drawing.SolidBrush(Me.m_BarsColor)
             If Me.m_TextAlign = BarcodeTextAlignEnum.TopJustify OrElse Me.m_TextAlign = BarcodeTextAlignEnum.BottomJustify Then
                 ' Length is at least 3 here, so the divisor is never zero.
                 StringLengthInPixels = (strTextRect.Width - TM.Width) / (BarcodeText.Length - 1)
                 strTextRect.Width = TM.Width
                 For i_text = 0 To BarcodeText.Length - 1
-                    g.DrawString(BarcodeText.Substring(i_text, 1), New System.Drawing.Font(Me.m_Font.Name, CType(Me.m_Font.SizeInPoints * ff / 100, Single), Me.m_Font.Style), New System.Drawing.SolidBrush(Me.m_BarsColor), strTextRect, s)
+                    g.DrawString(BarcodeText.Substring(i_text, 1), fnt, br, strTextRect, s)
                     strTextRect.X = strTextRect.X + StringLengthInPixels
                 Next
             Else
-                g.DrawString(BarcodeText, New System.Drawing.Font(Me.m_Font.Name, CType(Me.m_Font.SizeInPoints * ff / 100, Single), Me.m_Font.Style), New System.Drawing.SolidBrush(Me.m_BarsColor), strTextRect, s)
+                g.DrawString(BarcodeText, fnt, br, strTextRect, s)
             End If
+            End Using
         End If
+        s.Dispose()
         DrawDemo(g, width, height, ff, False)
     End Sub
 
