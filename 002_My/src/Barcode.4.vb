@@ -48,8 +48,11 @@ Partial Public Class Barcode
         End If
 
         If bOK = False Then
-            g.DrawString("Invalid Code:" & vbLf & sDraw, New Font(Me.m_Font.Name, Me.m_Font.SizeInPoints * ff / 100, Me.m_Font.Style),
-                                    New SolidBrush(m_BarsColor), iXPos, iYPos)
+            Using fnt As New Font(Me.m_Font.Name, Me.m_Font.SizeInPoints * ff / 100, Me.m_Font.Style), br As New SolidBrush(m_BarsColor)
+            g.DrawString("Invalid Code:" & vbLf & sDraw, fnt,
+                                    br, iXPos, iYPos)
+            End Using
+            sp.Dispose()
             Return
         End If
 
@@ -68,7 +71,9 @@ Partial Public Class Barcode
         ' each, plus 2 for the stop's final bar. For 5 characters: 8*11 + 2 = 90.
         l = (j + 2) * 11 + 2
 
-        sz = g.MeasureString("Z", New Font(Me.m_Font.Name, Me.m_Font.SizeInPoints * ff / 100, Me.m_Font.Style), New Drawing.SizeF, New StringFormat)
+        Using fnt As New Font(Me.m_Font.Name, Me.m_Font.SizeInPoints * ff / 100, Me.m_Font.Style)
+        sz = g.MeasureString("Z", fnt, New Drawing.SizeF, New StringFormat)
+        End Using
 
         ' Assigning the Double result to an Integer rounds it. For width 200 and l 90, 2.22 gives
         ' 2. A floor of 1 keeps the path from collapsing when width is smaller than l.
@@ -149,10 +154,12 @@ Partial Public Class Barcode
         listOfPoint(1) = New PointF(width + 1, iYPos)
         listOfPoint(2) = New PointF(0, (iYPos + nH))
 
-        sp.Transform(New Matrix(rcFull, listOfPoint))
+        Using mx As New Matrix(rcFull, listOfPoint), br As New SolidBrush(m_BarsColor)
+        sp.Transform(mx)
 
         g.SmoothingMode = SmoothingMode.Default
-        g.FillPath((New SolidBrush(m_BarsColor)), sp)
+        g.FillPath(br, sp)
+        End Using
 
         sp.Dispose()
 
@@ -160,6 +167,7 @@ Partial Public Class Barcode
             rc.Width = width
             rc.Height = sz.Height
 
+            Using fnt As New Font(Me.m_Font.Name, Me.m_Font.SizeInPoints * ff / 100, Me.m_Font.Style), br As New SolidBrush(m_BarsColor)
             If m_TextAlign = BarcodeTextAlignEnum.TopJustify OrElse _
                      m_TextAlign = BarcodeTextAlignEnum.BottomJustify Then
 
@@ -170,15 +178,16 @@ Partial Public Class Barcode
                 Dim fSingleSpaceWidth As Single = (rc.Width - sz.Width) / (sDraw.Length - 1)
                 rc.Width = sz.Width
                 For i = 0 To sDraw.Length - 1
-                    g.DrawString(sDraw.Substring(i, 1), New Font(Me.m_Font.Name, Me.m_Font.SizeInPoints * ff / 100, Me.m_Font.Style),
-                                 New SolidBrush(m_BarsColor), rc, sf)
+                    g.DrawString(sDraw.Substring(i, 1), fnt,
+                                 br, rc, sf)
                     rc.X = rc.X + fSingleSpaceWidth
                 Next
 
             Else
-                g.DrawString(sDraw, New Font(Me.m_Font.Name, Me.m_Font.SizeInPoints * ff / 100, Me.m_Font.Style),
-                             New SolidBrush(m_BarsColor), rc, sf)
+                g.DrawString(sDraw, fnt,
+                             br, rc, sf)
             End If
+            End Using
         End If
 
         DrawDemo(g, width, height, ff, False)
@@ -221,8 +230,11 @@ Partial Public Class Barcode
         End If
 
         If bOK = False Then
-            g.DrawString("Invalid Code:" & vbLf & sDraw, New Font(Me.m_Font.Name, Me.m_Font.SizeInPoints * ff / 100, Me.m_Font.Style), _
-                         New SolidBrush(m_BarsColor), iXPos, iYPos)
+            Using fnt As New Font(Me.m_Font.Name, Me.m_Font.SizeInPoints * ff / 100, Me.m_Font.Style), br As New SolidBrush(m_BarsColor)
+            g.DrawString("Invalid Code:" & vbLf & sDraw, fnt, _
+                         br, iXPos, iYPos)
+            End Using
+            sp.Dispose()
             Exit Sub
         End If
 
@@ -392,8 +404,11 @@ Partial Public Class Barcode
 
 
         If bOK = False Then
-            g.DrawString("Invalid Code:" & vbLf & sDraw2, New Font(Me.m_Font.Name, Me.m_Font.SizeInPoints * ff / 100, Me.m_Font.Style), _
-                         New SolidBrush(m_BarsColor), iXPos, iYPos)
+            Using fnt As New Font(Me.m_Font.Name, Me.m_Font.SizeInPoints * ff / 100, Me.m_Font.Style), br As New SolidBrush(m_BarsColor)
+            g.DrawString("Invalid Code:" & vbLf & sDraw2, fnt, _
+                         br, iXPos, iYPos)
+            End Using
+            sp.Dispose()
             Exit Sub
         End If
 
@@ -602,8 +617,11 @@ Partial Public Class Barcode
         End If
 
         If bOK = False Then
-            g.DrawString("Invalid Code:" & vbLf & sOri, New Font(Me.m_Font.Name, Me.m_Font.SizeInPoints * ff / 100, Me.m_Font.Style), _
-                         New SolidBrush(m_BarsColor), iXPos, iYPos)
+            Using fnt As New Font(Me.m_Font.Name, Me.m_Font.SizeInPoints * ff / 100, Me.m_Font.Style), br As New SolidBrush(m_BarsColor)
+            g.DrawString("Invalid Code:" & vbLf & sOri, fnt, _
+                         br, iXPos, iYPos)
+            End Using
+            sp.Dispose()
             Exit Sub
         End If
         If Not DrawSupplement(g, width, height, ff, 95) Then Exit Sub

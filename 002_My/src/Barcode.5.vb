@@ -145,16 +145,18 @@ Partial Public Class Barcode
         If m_ShowText Then
             ' The leading "0" matches the "0" put in front of every expansion and sits in the left
             ' reserved column.
-            g.DrawString("0", New Font(m_Font.Name, m_Font.SizeInPoints * resolutionFactor / 100, m_Font.Style), New SolidBrush(m_BarsColor), 0, h)
+            Using fnt As New Font(m_Font.Name, m_Font.SizeInPoints * resolutionFactor / 100, m_Font.Style), br As New SolidBrush(m_BarsColor)
+            g.DrawString("0", fnt, br, 0, h)
             Dim r As New Rectangle(CType(factor.Width + 4 * barWidth, Integer), h, CType(factor.Width, Integer), CType(factor.Height, Integer))
             Dim rectSize As RectangleF = r
             For i = 0 To 5
-                g.DrawString(ansiString.Substring(i, 1), New Font(m_Font.Name, m_Font.SizeInPoints * resolutionFactor / 100, m_Font.Style), New SolidBrush(m_BarsColor), rectSize)
+                g.DrawString(ansiString.Substring(i, 1), fnt, br, rectSize)
                 ' The step spreads the six digits between the left guard and the right digit
                 ' column.
                 rectSize.X += (width - (factor.Width * 3) - (9 * barWidth)) / 5
             Next
-            g.DrawString(checknum.ToString, New Font(m_Font.Name, m_Font.SizeInPoints * resolutionFactor / 100, m_Font.Style), New SolidBrush(m_BarsColor), width - factor.Width, h)
+            g.DrawString(checknum.ToString, fnt, br, width - factor.Width, h)
+            End Using
         End If
 
         DrawDemo(g, width, height, resolutionFactor, False)
