@@ -61,7 +61,11 @@ Partial Public Class Barcode : Inherits System.Windows.Forms.UserControl
    Next
   End If
   If ii = False Then
-   g.DrawString("Invalid Code:" & vbLf & x, New Font(Me.m_Font.Name, Me.m_Font.SizeInPoints * ff / 100, Me.m_Font.Style), New SolidBrush(Me.m_BarsColor), cc, dd)
+   Using fnt As New Font(Me.m_Font.Name, Me.m_Font.SizeInPoints * ff / 100, Me.m_Font.Style), br As New SolidBrush(Me.m_BarsColor)
+   g.DrawString("Invalid Code:" & vbLf & x, fnt, br, cc, dd)
+   End Using
+   jj.Dispose()
+   mm.Dispose()
    Exit Sub
   End If
 #End Region
@@ -268,7 +272,9 @@ Partial Public Class Barcode : Inherits System.Windows.Forms.UserControl
   ' Module count is u symbols, plus check and stop, at 11 modules each, plus 2 because stop is 13
   ' wide. For "12", u=3, so m = 5*11+2 = 57.
   m = (u + 2) * 11 + 2
-  aa = g.MeasureString("Z", New Font(Me.m_Font.Name, Me.m_Font.SizeInPoints * ff / 100, Me.m_Font.Style), New SizeF(0.0F, 0.0F), New StringFormat)
+  Using fnt As New Font(Me.m_Font.Name, Me.m_Font.SizeInPoints * ff / 100, Me.m_Font.Style), sf As New StringFormat
+  aa = g.MeasureString("Z", fnt, New SizeF(0.0F, 0.0F), sf)
+  End Using
   ' Module width in pixels, at least 1. Example: width 300 and m=57 give 5.
   gg1 = CInt(areaWidth / m)
   If gg1 <= 0 Then gg1 = 1
@@ -521,27 +527,33 @@ Partial Public Class Barcode : Inherits System.Windows.Forms.UserControl
   hh = New PointF() {New PointF(0, dd), New PointF(areaWidth + 1, dd), New PointF(0, dd + hh1)}
   ll = New Drawing2D.Matrix(w, hh)
   jj.Transform(ll)
+  ll.Dispose()
   ' Default mode does not antialias, so bar edges are not blurred.
   g.SmoothingMode = SmoothingMode.Default
-  g.FillPath(New SolidBrush(Me.m_BarsColor), jj)
+  Using br As New SolidBrush(Me.m_BarsColor)
+  g.FillPath(br, jj)
+  End Using
   jj.Dispose()
 
   If Me.m_ShowText = True Then
    v.Width = areaWidth
    v.Height = aa.Height
+   Using fnt As New Font(Me.m_Font.Name, Me.m_Font.SizeInPoints * ff / 100, Me.m_Font.Style), br As New SolidBrush(Me.m_BarsColor)
    If Me.m_TextAlign = BarcodeTextAlignEnum.TopJustify OrElse Me.m_TextAlign = BarcodeTextAlignEnum.BottomJustify Then
     ' Gap between character starts, based on the width of "Z". Example: width 200, "Z" 10 wide and
     ' 11 characters give 19, so the last character ends at 200.
     nn = (v.Width - aa.Width) / (x.Length - 1)
     v.Width = aa.Width
     For i = 0 To x.Length - 1
-     g.DrawString(x.Substring(i, 1), New Font(Me.m_Font.Name, Me.m_Font.SizeInPoints * ff / 100, Me.m_Font.Style), New SolidBrush(Me.m_BarsColor), v, mm)
+     g.DrawString(x.Substring(i, 1), fnt, br, v, mm)
      v.X += nn
     Next
    Else
-    g.DrawString(x, New Font(Me.m_Font.Name, Me.m_Font.SizeInPoints * ff / 100, Me.m_Font.Style), New SolidBrush(Me.m_BarsColor), v, mm)
+    g.DrawString(x, fnt, br, v, mm)
    End If
+   End Using
   End If
+  mm.Dispose()
 
   DrawDemo(g, areaWidth, areaHeight, ff, False)
  End Sub

@@ -379,7 +379,9 @@ Partial Public Class Barcode
             ' taken from a screen graphics object. The caller owns the result and should dispose
             ' it. A zero width or height, as on a collapsed control, makes the Bitmap constructor
             ' throw.
-            bm = New Bitmap(Me.ClientRectangle.Width, Me.ClientRectangle.Height, CreateGraphics)
+            Using sg As Graphics = CreateGraphics()
+            bm = New Bitmap(Me.ClientRectangle.Width, Me.ClientRectangle.Height, sg)
+            End Using
             gr = Graphics.FromImage(bm)
             ' Clearing first makes BackColor the image background, so the bitmap does not keep
             ' transparent pixels.
@@ -413,7 +415,9 @@ Partial Public Class Barcode
         Try
             ' Image renders a fresh bitmap for this call. File and format errors pass through the
             ' empty Finally to the caller.
-            Image.Save(FileName, Format)
+            Using img As Image = Image
+            img.Save(FileName, Format)
+            End Using
         Finally
         End Try
     End Sub

@@ -284,12 +284,17 @@ Partial Public Class Barcode
 
         ' An invalid value is shown as text and the routine returns before the DEMO mark is drawn.
         If Not (retval) Then
-            g.DrawString("Invalid Code:" & vbLf & text, New Font(m_Font.Name, ((m_Font.SizeInPoints * ff) / 100), m_Font.Style), New SolidBrush(m_BarsColor), xt, yt)
+            Using fnt As New Font(m_Font.Name, ((m_Font.SizeInPoints * ff) / 100), m_Font.Style), br As New SolidBrush(m_BarsColor)
+            g.DrawString("Invalid Code:" & vbLf & text, fnt, br, xt, yt)
+            End Using
+            gp.Dispose()
             Exit Sub
         End If
         If Not DrawSupplement(g, width, height, ff, 95) Then Exit Sub
 
-        letterwidth = g.MeasureString("0", New Font(m_Font.Name, ((m_Font.SizeInPoints * ff) / 100), m_Font.Style), New SizeF(), New StringFormat())
+        Using fnt As New Font(m_Font.Name, ((m_Font.SizeInPoints * ff) / 100), m_Font.Style)
+        letterwidth = g.MeasureString("0", fnt, New SizeF(), New StringFormat())
+        End Using
         ' EAN-13 has 95 modules: 3 start guard, 6x7 left, 5 centre guard, 6x7 right, 3 end guard.
         ' One letter width is reserved on each side. Example: width 300, letter 10 gives 280 / 95
         ' = 2.95, which CInt rounds to 3.
@@ -390,12 +395,15 @@ Partial Public Class Barcode
 
         ' Default smoothing draws the bar edges without antialiasing.
         g.SmoothingMode = SmoothingMode.Default
-        g.FillPath(New SolidBrush(m_BarsColor), gp)
+        Using br As New SolidBrush(m_BarsColor)
+        g.FillPath(br, gp)
+        End Using
         gp.Dispose()
 
         If m_ShowText = True Then
+            Using fnt As New Font(m_Font.Name, ((m_Font.SizeInPoints * ff) / 100), m_Font.Style), br As New SolidBrush(m_BarsColor)
             'Shows the Lead Digit
-            g.DrawString(intLeadDigit.ToString(), New Font(m_Font.Name, ((m_Font.SizeInPoints * ff) / 100), m_Font.Style), New SolidBrush(m_BarsColor), 0, intBarHeightPixel)
+            g.DrawString(intLeadDigit.ToString(), fnt, br, 0, intBarHeightPixel)
 
             'Places each digit...
             r = New Rectangle(CInt(letterwidth.Width + (4 * intBarWidthPixel)), intBarHeightPixel, CInt(letterwidth.Width), CInt(letterwidth.Height))
@@ -404,20 +412,21 @@ Partial Public Class Barcode
             ' gives (150 - 20 - 18) / 5 = 22.4 px.
             digitSpacing = CSng(((width / 2) - (letterwidth.Width * 2) - (intBarWidthPixel * 6)) / 5)
             For M = 1 To 6
-                g.DrawString(text.Substring(M, 1), New Font(m_Font.Name, ((m_Font.SizeInPoints * ff) / 100), m_Font.Style), New SolidBrush(m_BarsColor), rect2)
+                g.DrawString(text.Substring(M, 1), fnt, br, rect2)
                 rect2.X = rect2.X + digitSpacing
             Next M
 
             ' Right-half digits start two bar widths past the centre line.
             rect2.X = CSng((width / 2) + (intBarWidthPixel * 2))
             For RI = 7 To 12
-                g.DrawString(text.Substring(RI, 1), New Font(m_Font.Name, ((m_Font.SizeInPoints * ff) / 100), m_Font.Style), New SolidBrush(m_BarsColor), rect2)
+                g.DrawString(text.Substring(RI, 1), fnt, br, rect2)
                 rect2.X = rect2.X + digitSpacing
             Next RI
             ' The ">" marker in the right margin is drawn only in add-on mode.
             If m_AddOnMode = True Then
-                g.DrawString(">", New Font(m_Font.Name, ((m_Font.SizeInPoints * ff) / 100), m_Font.Style), New SolidBrush(m_BarsColor), width - letterwidth.Width, intBarHeightPixel)
+                g.DrawString(">", fnt, br, width - letterwidth.Width, intBarHeightPixel)
             End If
+            End Using
         End If
         DrawDemo(g, width, height, ff, False)
     End Sub

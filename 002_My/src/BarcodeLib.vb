@@ -57,7 +57,10 @@ Partial Public Class Barcode
 
         If Not ValidCode Then
             ' This path exits before DrawDemo is called at the end of the method.
-            g.DrawString("Invalid Code:" + vbLf + nsLabel, New Font(m_Font.Name, (m_Font.SizeInPoints * ff / 100), m_Font.Style), New SolidBrush(m_BarsColor), _leftMargin, _topMargin)
+            Using fnt As New Font(m_Font.Name, (m_Font.SizeInPoints * ff / 100), m_Font.Style), br As New SolidBrush(m_BarsColor)
+            g.DrawString("Invalid Code:" + vbLf + nsLabel, fnt, br, _leftMargin, _topMargin)
+            End Using
+            path.Dispose()
             Exit Sub
         End If
 
@@ -295,6 +298,7 @@ Partial Public Class Barcode
         ' "Z" gives the height of one text line and the width of one character. The justify layout
         ' treats every character as that wide.
         siz = g.MeasureString("Z", tempF, New SizeF(), New StringFormat)
+        tempF.Dispose()
 
         'Calulate unit width
         unit_width = width / bars
@@ -553,7 +557,9 @@ Partial Public Class Barcode
         path.Transform(matrix)
 
         g.SmoothingMode = SmoothingMode.Default
-        g.FillPath(New SolidBrush(m_BarsColor), path)
+        Using br As New SolidBrush(m_BarsColor)
+        g.FillPath(br, path)
+        End Using
         path.Dispose()
 
         'Draw label
@@ -564,6 +570,7 @@ Partial Public Class Barcode
             label_location.Width = width
             label_location.Height = siz.Height
 
+            Using fnt As New Font(m_Font.Name, (m_Font.SizeInPoints * ff / 100), m_Font.Style), br As New SolidBrush(m_BarsColor)
             If m_TextAlign = BarcodeTextAlignEnum.TopJustify OrElse m_TextAlign = BarcodeTextAlignEnum.BottomJustify Then
                 Dim blankW As Single
                 ' Justify places each character in its own box, spaced blankW apart, so the first
@@ -573,12 +580,13 @@ Partial Public Class Barcode
                 blankW = (label_location.Width - siz.Width) / (m_Text.Length - 1)
                 label_location.Width = siz.Width
                 For i = 0 To m_Text.Length - 1
-                    g.DrawString(m_Text.Substring(i, 1), New Font(m_Font.Name, (m_Font.SizeInPoints * ff / 100), m_Font.Style), New SolidBrush(m_BarsColor), label_location, sf)
+                    g.DrawString(m_Text.Substring(i, 1), fnt, br, label_location, sf)
                     label_location.X += blankW
                 Next
             Else
-                g.DrawString(m_Text, New Font(m_Font.Name, (m_Font.SizeInPoints * ff / 100), m_Font.Style), New SolidBrush(m_BarsColor), label_location, sf)
+                g.DrawString(m_Text, fnt, br, label_location, sf)
             End If
+            End Using
         End If
         DrawDemo(g, width, height, ff, False)
     End Sub
@@ -623,7 +631,10 @@ Partial Public Class Barcode
         End If
 
         If Not ValidCode Then
-            g.DrawString("Invalid Code:" + vbLf + s, New Font(m_Font.Name, (m_Font.SizeInPoints * ff / 100), m_Font.Style), New SolidBrush(m_BarsColor), _leftMargin, _topMargin)
+            Using fnt As New Font(m_Font.Name, (m_Font.SizeInPoints * ff / 100), m_Font.Style), br As New SolidBrush(m_BarsColor)
+            g.DrawString("Invalid Code:" + vbLf + s, fnt, br, _leftMargin, _topMargin)
+            End Using
+            path.Dispose()
             Exit Sub
         End If
 
@@ -644,6 +655,7 @@ Partial Public Class Barcode
         'Will be used to position & draw label string
         Dim tempF As New Font(m_Font.Name, (m_Font.SizeInPoints * ff / 100), m_Font.Style)
         siz = g.MeasureString("Z", tempF, New SizeF(), New StringFormat)
+        tempF.Dispose()
 
         'Calulate unit width
         unit_width = width / bars
@@ -739,7 +751,9 @@ Partial Public Class Barcode
         path.Transform(matrix)
 
         g.SmoothingMode = SmoothingMode.Default
-        g.FillPath(New SolidBrush(m_BarsColor), path)
+        Using br As New SolidBrush(m_BarsColor)
+        g.FillPath(br, path)
+        End Using
         path.Dispose()
 
         'Draw label
@@ -749,17 +763,19 @@ Partial Public Class Barcode
             label_location.Width = width
             label_location.Height = siz.Height
 
+            Using fnt As New Font(m_Font.Name, (m_Font.SizeInPoints * ff / 100), m_Font.Style), br As New SolidBrush(m_BarsColor)
             If m_TextAlign = BarcodeTextAlignEnum.TopJustify OrElse m_TextAlign = BarcodeTextAlignEnum.BottomJustify Then
                 Dim blankW As Single
                 blankW = (label_location.Width - siz.Width) / (m_Text.Length - 1)
                 label_location.Width = siz.Width
                 For i = 0 To m_Text.Length - 1
-                    g.DrawString(m_Text.Substring(i, 1), New Font(m_Font.Name, (m_Font.SizeInPoints * ff / 100), m_Font.Style), New SolidBrush(m_BarsColor), label_location, sf)
+                    g.DrawString(m_Text.Substring(i, 1), fnt, br, label_location, sf)
                     label_location.X += blankW
                 Next
             Else
-                g.DrawString(m_Text, New Font(m_Font.Name, (m_Font.SizeInPoints * ff / 100), m_Font.Style), New SolidBrush(m_BarsColor), label_location, sf)
+                g.DrawString(m_Text, fnt, br, label_location, sf)
             End If
+            End Using
         End If
         DrawDemo(g, width, height, ff, False)
     End Sub
