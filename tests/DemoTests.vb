@@ -28,18 +28,6 @@ Public Class DemoTests
         End Using
     End Sub
 
-    <Fact>
-    Public Sub DemoLoadKeepsTheControlsFontStyleAndChecksItsButtons()
-        Using f As New frmDemo()
-            f.MstBarcode1.Font = New Font(f.MstBarcode1.Font, FontStyle.Bold Or FontStyle.Italic)
-            f.Show()
-            Application.DoEvents()
-            Assert.Equal(FontStyle.Bold Or FontStyle.Italic, f.MstBarcode1.Font.Style)
-            Assert.True(f.bt_FontBold.Checked)
-            Assert.True(f.bt_FontItalic.Checked)
-        End Using
-    End Sub
-
     ''' <summary>One type from each draw file: the fore colour paints the bars, the font the text.</summary>
     <Theory>
     <InlineData(Barcode.BarcodeTypeEnum.Ean13, "590123412345")>

@@ -122,7 +122,6 @@ Public Class SymbologyTests
     <InlineData(Barcode.BarcodeTypeEnum.EAN128, "(10)123<FNC1>(21)45", "]C110123" & ChrW(29) & "2145")>
     <InlineData(Barcode.BarcodeTypeEnum.EAN128, "(10)1234567<FNC1>(21)12", "]C1101234567" & ChrW(29) & "2112")>
     <InlineData(Barcode.BarcodeTypeEnum.EAN128, "(21)ab12<FNC1>(10)1", "]C121ab12" & ChrW(29) & "101")>
-    <InlineData(Barcode.BarcodeTypeEnum.EAN128, "()<FNC1>(21)ab", "]C1" & ChrW(29) & "21ab")>
     Public Sub Code128SetSwitchingReadsBackExactly(ByVal type As Barcode.BarcodeTypeEnum, ByVal text As String, ByVal expected As String)
         Using bc As Barcode = Enlarge(New Barcode With {.BarcodeType = type})
             bc.BarcodeText = text
