@@ -12,7 +12,7 @@ Partial Public Class Barcode
     ''' ff scales the font as a percentage: a 10 pt font with ff 50 is drawn at 5 pt. The same
     ''' scaled font is used for measuring and for the text.
     ''' </summary>
-    Private Sub Code128Enc(ByVal g As Graphics, ByVal width As Integer, ByVal height As Integer, ByVal ff As Integer)
+    Private Sub DrawCode128B(ByVal g As Graphics, ByVal width As Integer, ByVal height As Integer, ByVal ff As Integer)
         Dim rc As RectangleF
         Dim sf As StringFormat
         Dim sz As Drawing.SizeF
@@ -194,7 +194,7 @@ Partial Public Class Barcode
 
     End Sub
 
-    Private Sub Code128CodeCEnc(ByVal g As Graphics, ByVal width As Integer, ByVal height As Integer, ByVal ff As Integer)
+    Private Sub DrawCode128C(ByVal g As Graphics, ByVal width As Integer, ByVal height As Integer, ByVal ff As Integer)
         Dim rc As RectangleF
         Dim sf As StringFormat
         Dim sz As Drawing.SizeF
@@ -365,7 +365,7 @@ Partial Public Class Barcode
 
     End Sub
 
-    Private Sub Code11Enc(ByVal g As Graphics, ByVal width As Integer, ByVal height As Integer, ByVal ff As Integer)
+    Private Sub DrawCode11(ByVal g As Graphics, ByVal width As Integer, ByVal height As Integer, ByVal ff As Integer)
         Dim rc As RectangleF
         Dim sf As StringFormat
         Dim sz As Drawing.SizeF
@@ -579,7 +579,7 @@ Partial Public Class Barcode
     End Sub
 
 
-    Private Sub UPCA(ByVal g As Graphics, ByVal width As Integer, ByVal height As Integer, ByVal ff As Integer)
+    Private Sub DrawUPCA(ByVal g As Graphics, ByVal width As Integer, ByVal height As Integer, ByVal ff As Integer)
 
         Dim iXPos As Integer = 0
         Dim iYPos As Integer = 0

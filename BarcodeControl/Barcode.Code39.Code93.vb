@@ -23,7 +23,7 @@ Partial Public Class Barcode
 #End Region
 
 #Region " Code 39 "
-    Private Sub Code_39_Draw(ByVal g As Graphics, ByVal width As Integer, ByVal height As Integer, ByVal imageScalePercent As Integer)
+    Private Sub DrawCode39(ByVal g As Graphics, ByVal width As Integer, ByVal height As Integer, ByVal imageScalePercent As Integer)
 
         Dim n, i, j, k, q As Integer
         Dim r As RectangleF
@@ -228,7 +228,7 @@ Partial Public Class Barcode
 #End Region
 
 #Region " Code 39 Extended"
-    Private Sub Code_39_Extended_Draw(ByVal g As Graphics, ByVal width As Integer, ByVal height As Integer, ByVal imageScalePercent As Integer)
+    Private Sub DrawCode39e(ByVal g As Graphics, ByVal width As Integer, ByVal height As Integer, ByVal imageScalePercent As Integer)
 
         Dim n, i, j, k, q As Integer
         Dim c1, c2 As Integer
@@ -417,7 +417,7 @@ Partial Public Class Barcode
 #End Region
 
 #Region " Code 93 "
-    Private Sub Code_93_Draw(ByVal g As Graphics, ByVal width As Integer, ByVal height As Integer, ByVal imageScalePercent As Integer)
+    Private Sub DrawCode93(ByVal g As Graphics, ByVal width As Integer, ByVal height As Integer, ByVal imageScalePercent As Integer)
 
         Dim l, i, j, k, m As Integer
         Dim r As RectangleF

@@ -7,7 +7,7 @@ Partial Public Class Barcode
     ''' percent. The drawn order is the index-47 pattern, one or two symbols per character, two
     ''' check symbols, the index-47 pattern again, and a termination bar.
     ''' </summary>
-    Private Sub BC_Code93(ByVal g As System.Drawing.Graphics, ByVal width As Integer, ByVal height As Integer, ByVal ff As Integer)
+    Private Sub DrawCode93e(ByVal g As System.Drawing.Graphics, ByVal width As Integer, ByVal height As Integer, ByVal ff As Integer)
         Dim LittleCode As Integer
         Dim BigCode As Integer
         Dim i As Integer
@@ -262,7 +262,7 @@ Partial Public Class Barcode
     ''' Draws a Codabar symbol for m_Text. The text is upper-cased before checking, so the error message
     ''' also shows the upper-cased form.
     ''' </summary>
-    Private Sub BC_Codabar(ByVal g As System.Drawing.Graphics, ByVal width As Integer, ByVal height As Integer, ByVal ff As Integer)
+    Private Sub DrawCodabar(ByVal g As System.Drawing.Graphics, ByVal width As Integer, ByVal height As Integer, ByVal ff As Integer)
         Dim i As Integer
         Dim j As Integer
         Dim StartPoint As Integer
@@ -315,7 +315,7 @@ Partial Public Class Barcode
                 End If
             Next
         End If
-        ' As in BC_Code93, this path returns before DrawDemo, so no DEMO mark is drawn.
+        ' As in DrawCode93e, this path returns before DrawDemo, so no DEMO mark is drawn.
         If Not BarcodeIsGood Then
             Using fnt As New System.Drawing.Font(Me.m_Font.Name, CType(Me.m_Font.SizeInPoints * ff / 100, Single), Me.m_Font.Style), br As New System.Drawing.SolidBrush(Me.m_BarsColor)
             g.DrawString("Invalid Code:" & vbLf & BarcodeText, fnt, br, StartPoint, StartTop)

@@ -8,7 +8,7 @@ Partial Public Class Barcode : Inherits System.Windows.Forms.UserControl
  ''' check symbol, stop. The data is walked twice, once for the checksum and once to draw. Both
  ''' walks must make the same choices, or the check symbol will not match the bars.
  ''' </summary>
- Private Sub Code128_DrawBarcode(ByVal g As Graphics, ByVal areaWidth As Integer, ByVal areaHeight As Integer, ByVal ff As Integer)
+ Private Sub DrawEAN128(ByVal g As Graphics, ByVal areaWidth As Integer, ByVal areaHeight As Integer, ByVal ff As Integer)
   Dim i As Integer
   Dim j As Integer
   Dim k As Integer
@@ -558,7 +558,7 @@ Partial Public Class Barcode : Inherits System.Windows.Forms.UserControl
   DrawDemo(g, areaWidth, areaHeight, ff, False)
  End Sub
 
- Private Sub Other_DrawBarcode(ByVal g As Graphics, ByVal areaWidth As Integer, ByVal areaHeight As Integer, ByVal ff As Integer)
+ Private Sub DrawPDF417(ByVal g As Graphics, ByVal areaWidth As Integer, ByVal areaHeight As Integer, ByVal ff As Integer)
   Try
    ' Any encoder exception draws the "Invalid Code" text instead and skips the demo mark.
    PDF417Writer.encode(g, Me.m_Text, areaWidth, areaHeight, Me.m_ErrorCorrection, Me.m_BarsColor, Me.m_BackgroundColor, Me.m_Columns, Me.m_Wrap)
@@ -569,7 +569,7 @@ Partial Public Class Barcode : Inherits System.Windows.Forms.UserControl
   DrawDemo(g, areaWidth, areaHeight, ff, True)
  End Sub
 
- Private Sub Matrix_DrawBarcode(ByVal g As Graphics, ByVal areaWidth As Integer, ByVal areaHeight As Integer, ByVal ff As Integer)
+ Private Sub DrawQRCode(ByVal g As Graphics, ByVal areaWidth As Integer, ByVal areaHeight As Integer, ByVal ff As Integer)
   Dim q1 As ErrorCorrectionLevel
   Dim s As Integer
 
@@ -601,7 +601,7 @@ Partial Public Class Barcode : Inherits System.Windows.Forms.UserControl
  ''' as the QR Code is, in the smaller side of the area; an encoder error draws the "Invalid Code"
  ''' text instead and skips the demo mark.
  ''' </summary>
- Private Sub Matrix_DrawBarcode(ByVal g As Graphics, ByVal areaWidth As Integer, ByVal areaHeight As Integer, ByVal ff As Integer, ByVal format As ZXing.BarcodeFormat)
+ Private Sub DrawMatrixCode(ByVal g As Graphics, ByVal areaWidth As Integer, ByVal areaHeight As Integer, ByVal ff As Integer, ByVal format As ZXing.BarcodeFormat)
   Dim hints As New Dictionary(Of ZXing.EncodeHintType, Object)
   Dim s As Integer
 

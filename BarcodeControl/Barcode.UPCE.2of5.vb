@@ -14,7 +14,7 @@ Partial Public Class Barcode
     ''' Draws a UPC-E symbol into width by height. Font sizes are multiplied by resolutionFactor /
     ''' 100, so 100 leaves them unchanged.
     ''' </summary>
-    Private Sub BarImageRender(ByVal g As Graphics, ByVal width As Integer, ByVal height As Integer, ByVal resolutionFactor As Integer)
+    Private Sub DrawUPCE(ByVal g As Graphics, ByVal width As Integer, ByVal height As Integer, ByVal resolutionFactor As Integer)
         'Initialization
         Dim x As Integer = 0
         Dim y As Integer = 0
@@ -165,7 +165,7 @@ Partial Public Class Barcode
     ''' <summary>
     ''' Draws m_Text as Standard 2 of 5, optionally with a check digit, scaled to width by height.
     ''' </summary>
-    Private Sub Standard2of5ImageRender(ByVal g As Graphics, ByVal width As Integer, ByVal height As Integer, ByVal resolutionFactor As Integer)
+    Private Sub DrawStandard2of5(ByVal g As Graphics, ByVal width As Integer, ByVal height As Integer, ByVal resolutionFactor As Integer)
         'Initialization
         Dim x As Integer = 0
         Dim y As Integer = 0
@@ -344,7 +344,7 @@ Partial Public Class Barcode
     ''' Draws m_Text as Interleaved 2 of 5, always with an even digit count, scaled to width by
     ''' height.
     ''' </summary>
-    Private Sub Interleaved2of5ImageRender(ByVal g As Graphics, ByVal width As Integer, ByVal height As Integer, ByVal resolutionFactor As Integer)
+    Private Sub DrawInterleaved2of5(ByVal g As Graphics, ByVal width As Integer, ByVal height As Integer, ByVal resolutionFactor As Integer)
         'Initializations
         Dim x As Integer = 0
         Dim y As Integer = 0

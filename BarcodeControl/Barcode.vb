@@ -178,46 +178,46 @@ Partial Public Class Barcode
                 Case BarcodeTypeEnum.Ean8
                     DrawEan8(gr, xBcWid, xBcHei, ff)
                 Case BarcodeTypeEnum.Code39
-                    Code_39_Draw(gr, xBcWid, xBcHei, ff)
+                    DrawCode39(gr, xBcWid, xBcHei, ff)
                 Case BarcodeTypeEnum.Code39Extended
-                    Code_39_Extended_Draw(gr, xBcWid, xBcHei, ff)
+                    DrawCode39e(gr, xBcWid, xBcHei, ff)
                 Case BarcodeTypeEnum.Code93
-                    Code_93_Draw(gr, xBcWid, xBcHei, ff)
+                    DrawCode93(gr, xBcWid, xBcHei, ff)
                 Case BarcodeTypeEnum.Code93Extended
-                    BC_Code93(gr, xBcWid, xBcHei, ff)
+                    DrawCode93e(gr, xBcWid, xBcHei, ff)
                 Case BarcodeTypeEnum.Codabar
-                    BC_Codabar(gr, xBcWid, xBcHei, ff)
+                    DrawCodabar(gr, xBcWid, xBcHei, ff)
                 Case BarcodeTypeEnum.Code128
                     DrawCode128(gr, xBcWid, xBcHei, ff)
                 Case BarcodeTypeEnum.Code128A
                     DrawCode128A(gr, xBcWid, xBcHei, ff)
                 Case BarcodeTypeEnum.Code128B
-                    Code128Enc(gr, xBcWid, xBcHei, ff)
+                    DrawCode128B(gr, xBcWid, xBcHei, ff)
                 Case BarcodeTypeEnum.Code128C
-                    Code128CodeCEnc(gr, xBcWid, xBcHei, ff)
+                    DrawCode128C(gr, xBcWid, xBcHei, ff)
                 Case BarcodeTypeEnum.Code11
-                    Code11Enc(gr, xBcWid, xBcHei, ff)
+                    DrawCode11(gr, xBcWid, xBcHei, ff)
                 Case BarcodeTypeEnum.UPCA
-                    UPCA(gr, xBcWid, xBcHei, ff)
+                    DrawUPCA(gr, xBcWid, xBcHei, ff)
                 Case BarcodeTypeEnum.UPCE
-                    BarImageRender(gr, xBcWid, xBcHei, ff)
+                    DrawUPCE(gr, xBcWid, xBcHei, ff)
                 Case BarcodeTypeEnum.Standard2of5
-                    Standard2of5ImageRender(gr, xBcWid, xBcHei, ff)
+                    DrawStandard2of5(gr, xBcWid, xBcHei, ff)
                 Case BarcodeTypeEnum.Interleaved2of5
-                    Interleaved2of5ImageRender(gr, xBcWid, xBcHei, ff)
+                    DrawInterleaved2of5(gr, xBcWid, xBcHei, ff)
                 Case BarcodeTypeEnum.EAN128
-                    Code128_DrawBarcode(gr, xBcWid, xBcHei, ff)
+                    DrawEAN128(gr, xBcWid, xBcHei, ff)
                 ' UCC128 shares the EAN128 drawing routine.
                 Case BarcodeTypeEnum.UCC128
-                    Code128_DrawBarcode(gr, xBcWid, xBcHei, ff)
+                    DrawEAN128(gr, xBcWid, xBcHei, ff)
                 Case BarcodeTypeEnum.PDF417
-                    Other_DrawBarcode(gr, xBcWid, xBcHei, ff)
+                    DrawPDF417(gr, xBcWid, xBcHei, ff)
                 Case BarcodeTypeEnum.QRCode
-                    Matrix_DrawBarcode(gr, xBcWid, xBcHei, ff)
+                    DrawQRCode(gr, xBcWid, xBcHei, ff)
                 Case BarcodeTypeEnum.Aztec
-                    Matrix_DrawBarcode(gr, xBcWid, xBcHei, ff, ZXing.BarcodeFormat.AZTEC)
+                    DrawMatrixCode(gr, xBcWid, xBcHei, ff, ZXing.BarcodeFormat.AZTEC)
                 Case BarcodeTypeEnum.DataMatrix
-                    Matrix_DrawBarcode(gr, xBcWid, xBcHei, ff, ZXing.BarcodeFormat.DATA_MATRIX)
+                    DrawMatrixCode(gr, xBcWid, xBcHei, ff, ZXing.BarcodeFormat.DATA_MATRIX)
             End Select
             ' The bitmap's Graphics is released before the bitmap is copied onto g.
             gr.Dispose()
