@@ -43,7 +43,7 @@ Partial Public Class Barcode
 
         ch = m_Text
 
-        ' "*" is rejected here because Code39.dj also holds it as the start and stop character
+        ' "*" is rejected here because Code39.ValidChars also holds it as the start and stop character
         ' added below. Without this check it would pass validation.
         If String.IsNullOrEmpty(ch) OrElse ch.Contains("*") Then
             isValidBarcode = False
@@ -52,7 +52,7 @@ Partial Public Class Barcode
             ' what the text shows.
             ch = ch.ToUpper()
             For i = 0 To ch.Length - 1
-                If Code39.dj.Contains(ch.Substring(i, 1)) = False Then
+                If Code39.ValidChars.Contains(ch.Substring(i, 1)) = False Then
                     isValidBarcode = False
                     Exit For
                 End If
@@ -68,14 +68,14 @@ Partial Public Class Barcode
             Return
         End If
 
-        ' The check value is the sum of the characters' positions in Code39.dj mod 43, so it
+        ' The check value is the sum of the characters' positions in Code39.ValidChars mod 43, so it
         ' always picks one of the first 43 entries. A sum of 50 gives position 7.
         If m_ShowCheckSum Then
             For i = 0 To ch.Length - 1
-                n += Code39.dj.IndexOf(ch.Substring(i, 1))
+                n += Code39.ValidChars.IndexOf(ch.Substring(i, 1))
             Next
             n = n Mod 43
-            shownText = Code39.dj.Substring(n, 1)
+            shownText = Code39.ValidChars.Substring(n, 1)
             barText = "*" & ch & shownText & "*"
         Else
             shownText = ""
@@ -143,13 +143,13 @@ Partial Public Class Barcode
         End If
 
         For i = 0 To barText.Length - 1
-            n = Code39.dj.IndexOf(barText.Substring(i, 1))
+            n = Code39.ValidChars.IndexOf(barText.Substring(i, 1))
             ' Elements alternate bar and space, starting with a bar. Each must be a digit, and 1
             ' makes the element k times the narrow width.
-            For j = 0 To Code39.dk(n).Length - 1
+            For j = 0 To Code39.Encodings(n).Length - 1
                 If ((j + 1) Mod 2) <> 0 Then
                     ' bar
-                    If CInt(Code39.dk(n).Substring(j, 1)) = 1 Then
+                    If CInt(Code39.Encodings(n).Substring(j, 1)) = 1 Then
                         path.AddRectangle(New Rectangle(px, 0, tx * k, q))
                         px += tx * k
                     Else
@@ -158,7 +158,7 @@ Partial Public Class Barcode
                     End If
                 Else
                     ' space
-                    If CInt(Code39.dk(n).Substring(j, 1)) = 1 Then
+                    If CInt(Code39.Encodings(n).Substring(j, 1)) = 1 Then
                         px += tx * k
                     Else
                         px += tx
@@ -280,10 +280,10 @@ Partial Public Class Barcode
         ' accumulator here and is set again as the bar height below.
         If m_ShowCheckSum Then
             For n = 0 To shownText.Length - 1
-                q = q + Code39.dj.IndexOf(shownText.Substring(n, 1))
+                q = q + Code39.ValidChars.IndexOf(shownText.Substring(n, 1))
             Next n
             q = q Mod 43
-            ch = Code39.dj.Substring(q, 1)
+            ch = Code39.ValidChars.Substring(q, 1)
             shownText = "*" & shownText & ch & "*"
         Else
             ch = ""
@@ -345,11 +345,11 @@ Partial Public Class Barcode
         End If
 
         For i = 0 To shownText.Length - 1
-            n = Code39.dj.IndexOf(shownText.Substring(i, 1))
-            For j = 0 To Code39.dk(n).Length - 1
+            n = Code39.ValidChars.IndexOf(shownText.Substring(i, 1))
+            For j = 0 To Code39.Encodings(n).Length - 1
                 If ((j + 1) Mod 2) <> 0 Then
                     ' bar
-                    If CInt(Code39.dk(n).Substring(j, 1)) = 1 Then
+                    If CInt(Code39.Encodings(n).Substring(j, 1)) = 1 Then
                         path.AddRectangle(New Rectangle(px, 0, tx * k, q))
                         px += tx * k
                     Else
@@ -358,7 +358,7 @@ Partial Public Class Barcode
                     End If
                 Else
                     ' space
-                    If CInt(Code39.dk(n).Substring(j, 1)) = 1 Then
+                    If CInt(Code39.Encodings(n).Substring(j, 1)) = 1 Then
                         px += tx * k
                     Else
                         px += tx
@@ -441,7 +441,7 @@ Partial Public Class Barcode
         Else
             ch = ch.ToUpper()
             For i = 0 To ch.Length - 1
-                If Code93.dl.Contains(ch.Substring(i, 1)) = False Then
+                If Code93.ValidChars.Contains(ch.Substring(i, 1)) = False Then
                     isValidBarcode = False
                     Exit For
                 End If
@@ -509,19 +509,19 @@ Partial Public Class Barcode
             End Select
         End If
 
-        ' Code93.dm(47) is the start and stop pattern. Each digit is one module, and 1 draws a bar
+        ' Code93.Encodings(47) is the start and stop pattern. Each digit is one module, and 1 draws a bar
         ' module.
-        For i = 0 To Code93.dm(47).Length - 1
-            If CInt(Code93.dm(47).Substring(i, 1)) = 1 Then
+        For i = 0 To Code93.Encodings(47).Length - 1
+            If CInt(Code93.Encodings(47).Substring(i, 1)) = 1 Then
                 path.AddRectangle(New Rectangle(px, 0, tx, l))
             End If
             px += tx
         Next i
 
         For k = 0 To ch.Length - 1
-            m = Code93.dl.IndexOf(ch.Substring(k, 1))
-            For i = 0 To Code93.dm(m).Length - 1
-                If CInt(Code93.dm(m).Substring(i, 1)) = 1 Then
+            m = Code93.ValidChars.IndexOf(ch.Substring(k, 1))
+            For i = 0 To Code93.Encodings(m).Length - 1
+                If CInt(Code93.Encodings(m).Substring(i, 1)) = 1 Then
                     path.AddRectangle(New Rectangle(px, 0, tx, l))
                 End If
                 px += tx
@@ -535,14 +535,14 @@ Partial Public Class Barcode
         ' wrapping after 20 back to 1, then summed and reduced mod 47. For three characters the
         ' weights are 3, 2, 1 from left to right.
         For k = ch.Length - 1 To 0 Step -1
-            c += Code93.dl.IndexOf(ch.Substring(k, 1)) * kk
+            c += Code93.ValidChars.IndexOf(ch.Substring(k, 1)) * kk
             kk += 1
             If kk > 20 Then kk = 1
         Next k
         c = c Mod 47
 
-        For i = 0 To Code93.dm(c).Length - 1
-            If CInt(Code93.dm(c).Substring(i, 1)) = 1 Then
+        For i = 0 To Code93.Encodings(c).Length - 1
+            If CInt(Code93.Encodings(c).Substring(i, 1)) = 1 Then
                 path.AddRectangle(New Rectangle(px, 0, tx, l))
             End If
             px += tx
@@ -555,21 +555,21 @@ Partial Public Class Barcode
             ' weight 1. The K check thus weights the C check 1 and the data, from the right, 2 up
             ' to 15, then wraps to 1. For three data characters the weights are check 1, last 2,
             ' middle 3, first 4.
-            c += Code93.dl.IndexOf(ch.Substring(k, 1)) * kk
+            c += Code93.ValidChars.IndexOf(ch.Substring(k, 1)) * kk
             kk += 1
             If kk > 15 Then kk = 1
         Next k
         c = c Mod 47
 
-        For i = 0 To Code93.dm(c).Length - 1
-            If CInt(Code93.dm(c).Substring(i, 1)) = 1 Then
+        For i = 0 To Code93.Encodings(c).Length - 1
+            If CInt(Code93.Encodings(c).Substring(i, 1)) = 1 Then
                 path.AddRectangle(New Rectangle(px, 0, tx, l))
             End If
             px += tx
         Next i
 
-        For i = 0 To Code93.dm(47).Length - 1
-            If CInt(Code93.dm(47).Substring(i, 1)) = 1 Then
+        For i = 0 To Code93.Encodings(47).Length - 1
+            If CInt(Code93.Encodings(47).Substring(i, 1)) = 1 Then
                 path.AddRectangle(New Rectangle(px, 0, tx, l))
             End If
             px += tx

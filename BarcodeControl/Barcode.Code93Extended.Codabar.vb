@@ -141,8 +141,8 @@ Partial Public Class Barcode
         ' Patterns are read one module at a time. A "1" adds a dark bar realwidth wide, other
         ' digits leave a gap, and StartPoint advances either way. The pattern at index 47 is drawn
         ' both before the data and after the check symbols.
-        For i = 0 To Code93.dm(47).Length - 1
-            If CInt(Code93.dm(47).Substring(i, 1)) = 1 Then
+        For i = 0 To Code93.Encodings(47).Length - 1
+            If CInt(Code93.Encodings(47).Substring(i, 1)) = 1 Then
                 MyBarcodeGraphics.AddRectangle(New System.Drawing.Rectangle(StartPoint, 0, realwidth, BarcodeHeight))
             End If
             StartPoint = StartPoint + realwidth
@@ -150,15 +150,15 @@ Partial Public Class Barcode
 
         For i = 0 To BarcodeText.Length - 1
             Code93.Code93Extended_Split(Asc(BarcodeText.Substring(i, 1)), LittleCode, BigCode)
-            For j = 0 To Code93.dm(LittleCode).Length - 1
-                If CInt(Code93.dm(LittleCode).Substring(j, 1)) = 1 Then
+            For j = 0 To Code93.Encodings(LittleCode).Length - 1
+                If CInt(Code93.Encodings(LittleCode).Substring(j, 1)) = 1 Then
                     MyBarcodeGraphics.AddRectangle(New System.Drawing.Rectangle(StartPoint, 0, realwidth, BarcodeHeight))
                 End If
                 StartPoint = StartPoint + realwidth
             Next
             If BigCode <> (-1) Then
-                For j = 0 To Code93.dm(BigCode).Length - 1
-                    If CInt(Code93.dm(BigCode).Substring(j, 1)) = 1 Then
+                For j = 0 To Code93.Encodings(BigCode).Length - 1
+                    If CInt(Code93.Encodings(BigCode).Substring(j, 1)) = 1 Then
                         MyBarcodeGraphics.AddRectangle(New System.Drawing.Rectangle(StartPoint, 0, realwidth, BarcodeHeight))
                     End If
                     StartPoint = StartPoint + realwidth
@@ -181,8 +181,8 @@ Partial Public Class Barcode
             c += 1 : If c > 20 Then c = 1
         Next
         CheckSum = CheckSum Mod 47
-        For i = 0 To Code93.dm(CheckSum).Length - 1
-            If CInt(Code93.dm(CheckSum).Substring(i, 1)) = 1 Then
+        For i = 0 To Code93.Encodings(CheckSum).Length - 1
+            If CInt(Code93.Encodings(CheckSum).Substring(i, 1)) = 1 Then
                 MyBarcodeGraphics.AddRectangle(New System.Drawing.Rectangle(StartPoint, 0, realwidth, BarcodeHeight))
             End If
             StartPoint = StartPoint + realwidth
@@ -201,14 +201,14 @@ Partial Public Class Barcode
             c += 1 : If c > 15 Then c = 1
         Next
         CheckSum = CheckSum Mod 47
-        For i = 0 To Code93.dm(CheckSum).Length - 1
-            If CInt(Code93.dm(CheckSum).Substring(i, 1)) = 1 Then
+        For i = 0 To Code93.Encodings(CheckSum).Length - 1
+            If CInt(Code93.Encodings(CheckSum).Substring(i, 1)) = 1 Then
                 MyBarcodeGraphics.AddRectangle(New System.Drawing.Rectangle(StartPoint, 0, realwidth, BarcodeHeight))
             End If
             StartPoint = StartPoint + realwidth
         Next
-        For i = 0 To Code93.dm(47).Length - 1
-            If CInt(Code93.dm(47).Substring(i, 1)) = 1 Then
+        For i = 0 To Code93.Encodings(47).Length - 1
+            If CInt(Code93.Encodings(47).Substring(i, 1)) = 1 Then
                 MyBarcodeGraphics.AddRectangle(New System.Drawing.Rectangle(StartPoint, 0, realwidth, BarcodeHeight))
             End If
             StartPoint = StartPoint + realwidth

@@ -178,13 +178,13 @@ Partial Public Class Barcode
         Dim Value As New Drawing2D.GraphicsPath
         Dim bOk As Boolean = True
         ' Empty input is invalid; otherwise any length is accepted as long as every character is
-        ' in Standard2of5.eh.
+        ' in Standard2of5.ValidChars.
         If String.IsNullOrEmpty(ansiString) Then
             bOk = False
         Else
             index = CInt(ansiString.Length - 1)
             For i = 0 To index
-                If Not Standard2of5.eh.Contains(ansiString.Substring(i, 1)) Then
+                If Not Standard2of5.ValidChars.Contains(ansiString.Substring(i, 1)) Then
                     bOk = False
                     Exit For
                 End If
@@ -204,7 +204,7 @@ Partial Public Class Barcode
             Dim checknum As Integer = 0
             i = CInt(ansiString.Length - 1)
             Do While i >= 0
-                ' CInt on each character expects Standard2of5.eh to hold only digits; any
+                ' CInt on each character expects Standard2of5.ValidChars to hold only digits; any
                 ' other character would throw here.
                 checknum += CInt(ansiString.Substring(i, 1)) * 3
                 i += -2
@@ -295,9 +295,9 @@ Partial Public Class Barcode
         For i = 0 To data.Length - 1
             j = CInt(data.Substring(i, 1))
             ' An empty parity entry adds no modules for that digit.
-            If Standard2of5.ei(j).Length > 0 Then
-                For index = 0 To Standard2of5.ei(j).Length - 1
-                    If CInt(Standard2of5.ei(j).Substring(index, 1)) = 1 Then Value.AddRectangle(New Rectangle(x, 0, barWidth, h))
+            If Standard2of5.Encodings(j).Length > 0 Then
+                For index = 0 To Standard2of5.Encodings(j).Length - 1
+                    If CInt(Standard2of5.Encodings(j).Substring(index, 1)) = 1 Then Value.AddRectangle(New Rectangle(x, 0, barWidth, h))
                     x += barWidth
                 Next
             End If
@@ -360,7 +360,7 @@ Partial Public Class Barcode
         Else
             index = CInt(ansiString.Length - 1)
             For i = 0 To index
-                If Not Interleaved2of5.du.Contains(ansiString.Substring(i, 1)) Then
+                If Not Interleaved2of5.ValidChars.Contains(ansiString.Substring(i, 1)) Then
                     bOk = False
                     Exit For
                 End If
@@ -465,13 +465,13 @@ Partial Public Class Barcode
         'Converting to binary UPC
         For i = 0 To data.Length - 1 Step 2
             Dim first As Boolean = True
-            ' Both digits of a pair use Interleaved2of5.dv. The first digit supplies the bar widths and
+            ' Both digits of a pair use Interleaved2of5.Encodings. The first digit supplies the bar widths and
             ' the second the space widths, merged element by element into ten.
-            Dim strA As String = Interleaved2of5.dv(CInt(data.Substring(i, 1)))
+            Dim strA As String = Interleaved2of5.Encodings(CInt(data.Substring(i, 1)))
             ' i + 1 always exists because data has an even length by this point.
-            Dim strB As String = Interleaved2of5.dv(CInt(data.Substring(i + 1, 1)))
+            Dim strB As String = Interleaved2of5.Encodings(CInt(data.Substring(i + 1, 1)))
             newISBN = ""
-            ' Each Interleaved2of5.dv entry must have at least five characters.
+            ' Each Interleaved2of5.Encodings entry must have at least five characters.
             For j = 0 To 4
                 newISBN += strA.Substring(j, 1) & strB.Substring(j, 1)
             Next j

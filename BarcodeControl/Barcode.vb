@@ -275,7 +275,7 @@ Partial Public Class Barcode
             tmpCode = text.Substring(0, 12)
             For k = 0 To tmpCode.Length - 1
                 ' Every character accepted here must also convert with CInt in the drawing loop.
-                If Not (Ean13.dn.Contains(tmpCode.Substring(k, 1))) Then
+                If Not (Ean13.ValidChars.Contains(tmpCode.Substring(k, 1))) Then
                     retval = False
                     Exit For
                 End If
@@ -329,7 +329,7 @@ Partial Public Class Barcode
         For i = 0 To 12
             intCode = CInt(text.Substring(i, 1))
             ' The lead digit gets no bars of its own. It only selects the left-half pattern
-            ' through Ean13.dp.
+            ' through Ean13.Parity.
             If i = 0 Then
                 'Works out the LeadDigit
                 intLeadDigit = intCode
@@ -344,7 +344,7 @@ Partial Public Class Barcode
                 If i < 7 Then
                     'If within the first six digits, then look up in the 2 tables
                     'to get the encoding structure
-                    intLeft = Ean13.ToInt(Ean13.dp(intLeadDigit), i - 1)
+                    intLeft = Ean13.ToInt(Ean13.Parity(intLeadDigit), i - 1)
                 Else
                     ' Created for the rigt hand digits, always right structure
                     intLeft = 2
@@ -364,7 +364,7 @@ Partial Public Class Barcode
                 ' Each digit spans 7 modules, and a bar is added where ToInt returns 1 for module
                 ' k.
                 For k = 0 To 6
-                    If Ean13.ToInt(Ean13.dq(intLeft, intCode), k) = 1 Then
+                    If Ean13.ToInt(Ean13.Encodings(intLeft, intCode), k) = 1 Then
                         gp.AddRectangle(New Rectangle(xt, 0, intBarWidthPixel, intBarHeightPixel))
                     End If
                     xt += intBarWidthPixel
@@ -455,7 +455,7 @@ Partial Public Class Barcode
         Else
             tmpCode = text.Substring(0, 7)
             For k = 0 To tmpCode.Length - 1
-                If Not (Ean13.dn.Contains(tmpCode.Substring(k, 1))) Then
+                If Not (Ean13.ValidChars.Contains(tmpCode.Substring(k, 1))) Then
                     retval = False
                     Exit For
                 End If
@@ -511,7 +511,7 @@ Partial Public Class Barcode
             End If
 
             ' EAN-8 has no lead digit, so the left half always uses table row 0 and never
-            ' Ean13.dp.
+            ' Ean13.Parity.
             If i < 4 Then
                 intLeft = 0
             Else
@@ -530,7 +530,7 @@ Partial Public Class Barcode
             End If
 
             For k = 0 To 6
-                If Ean13.ToInt(Ean13.dq(intLeft, intCode), k) = 1 Then
+                If Ean13.ToInt(Ean13.Encodings(intLeft, intCode), k) = 1 Then
                     gp.AddRectangle(New Rectangle(xt, 0, intBarWidthPixel, intBarHeightPixel))
                 End If
                 xt += intBarWidthPixel

@@ -4,15 +4,15 @@
 Module Code39
 
     ''' <summary>
-    ''' Position in dj is the index into dk: digits at 0-9, letters at 10-35, then - . space $ / + %
-    ''' at 36-42 and * at 43. Both must keep the same order when either is edited.
+    ''' Position in ValidChars is the index into Encodings: digits at 0-9, letters at 10-35, then
+    ''' - . space $ / + % at 36-42 and * at 43. Both must keep the same order when either is edited.
     ''' </summary>
-    Public dj As String
+    Public ValidChars As String
     ''' <summary>
-    ''' Code39_Init fills dk(0) to dk(43); dk(44) stays Nothing, as does every entry until
-    ''' Code39_Init runs.
+    ''' Code39_Init fills Encodings(0) to Encodings(43); Encodings(44) stays Nothing, as does every
+    ''' entry until Code39_Init runs.
     ''' </summary>
-    Public dk(44) As String
+    Public Encodings(44) As String
 
     ''' <summary>
     ''' Each pattern is nine elements alternating bar and space, starting with a bar; 1 is wide and
@@ -20,58 +20,58 @@ Module Code39
     ''' spaces, and an edited pattern has to keep that count.
     ''' </summary>
     Public Sub Code39_Init()
-        dj = "0123456789ABCDEFGHIJKLMNOPQRSTUVWXYZ-. $/+%*"
-        dk(0) = "000110100"
-        dk(1) = "100100001"
-        dk(2) = "001100001"
-        dk(3) = "101100000"
-        dk(4) = "000110001"
-        dk(5) = "100110000"
-        dk(6) = "001110000"
-        dk(7) = "000100101"
-        dk(8) = "100100100"
-        dk(9) = "001100100"
-        dk(10) = "100001001"
-        dk(11) = "001001001"
-        dk(12) = "101001000"
-        dk(13) = "000011001"
-        dk(14) = "100011000"
-        dk(15) = "001011000"
-        dk(16) = "000001101"
-        dk(17) = "100001100"
-        dk(18) = "001001100"
-        dk(19) = "000011100"
-        dk(20) = "100000011"
-        dk(21) = "001000011"
-        dk(22) = "101000010"
-        dk(23) = "000010011"
-        dk(24) = "100010010"
-        dk(25) = "001010010"
-        dk(26) = "000000111"
-        dk(27) = "100000110"
-        dk(28) = "001000110"
-        dk(29) = "000010110"
-        dk(30) = "110000001"
-        dk(31) = "011000001"
-        dk(32) = "111000000"
-        dk(33) = "010010001"
-        dk(34) = "110010000"
-        dk(35) = "011010000"
-        dk(36) = "010000101"
-        dk(37) = "110000100"
-        dk(38) = "011000100"
-        dk(39) = "010101000"
-        dk(40) = "010100010"
-        dk(41) = "010001010"
-        ' The start and stop character *, at position 43 of dj.
-        dk(42) = "000101010"
-        dk(43) = "010010100"
+        ValidChars = "0123456789ABCDEFGHIJKLMNOPQRSTUVWXYZ-. $/+%*"
+        Encodings(0) = "000110100"
+        Encodings(1) = "100100001"
+        Encodings(2) = "001100001"
+        Encodings(3) = "101100000"
+        Encodings(4) = "000110001"
+        Encodings(5) = "100110000"
+        Encodings(6) = "001110000"
+        Encodings(7) = "000100101"
+        Encodings(8) = "100100100"
+        Encodings(9) = "001100100"
+        Encodings(10) = "100001001"
+        Encodings(11) = "001001001"
+        Encodings(12) = "101001000"
+        Encodings(13) = "000011001"
+        Encodings(14) = "100011000"
+        Encodings(15) = "001011000"
+        Encodings(16) = "000001101"
+        Encodings(17) = "100001100"
+        Encodings(18) = "001001100"
+        Encodings(19) = "000011100"
+        Encodings(20) = "100000011"
+        Encodings(21) = "001000011"
+        Encodings(22) = "101000010"
+        Encodings(23) = "000010011"
+        Encodings(24) = "100010010"
+        Encodings(25) = "001010010"
+        Encodings(26) = "000000111"
+        Encodings(27) = "100000110"
+        Encodings(28) = "001000110"
+        Encodings(29) = "000010110"
+        Encodings(30) = "110000001"
+        Encodings(31) = "011000001"
+        Encodings(32) = "111000000"
+        Encodings(33) = "010010001"
+        Encodings(34) = "110010000"
+        Encodings(35) = "011010000"
+        Encodings(36) = "010000101"
+        Encodings(37) = "110000100"
+        Encodings(38) = "011000100"
+        Encodings(39) = "010101000"
+        Encodings(40) = "010100010"
+        Encodings(41) = "010001010"
+        ' The start and stop character *, at position 43 of ValidChars.
+        Encodings(42) = "000101010"
+        Encodings(43) = "010010100"
     End Sub
 
     ''' <summary>
     ''' Expands a character code 0 to 127 into one or two Code 39 characters for full-ASCII mode.
     ''' Unlike Code93Extended_Split, aw and ey are character codes, not table indices, so they are
-    ''' looked up in dj through Chr. ey = -1 means the character is written as aw alone. Example:
+    ''' looked up in ValidChars through Chr. ey = -1 means the character is written as aw alone. Example:
     ''' "a" (97) gives 43 and 65, written "+A"; NUL gives "%U"; "B" (66) gives 66 and -1. A code
     ''' outside 0 to 127 matches no case, so aw and ey keep the caller's values.
     ''' </summary>
@@ -176,7 +176,7 @@ Module Code39
             Case 31
                 aw = 37
                 ey = 69
-            ' Space, digits, uppercase letters, - and . exist directly in dj and come back
+            ' Space, digits, uppercase letters, - and . exist directly in ValidChars and come back
             ' unchanged with ey = -1.
             Case 32
                 aw = 32

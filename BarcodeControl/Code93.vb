@@ -4,74 +4,74 @@
 Module Code93
 
     ''' <summary>
-    ''' dl covers dm(0) to dm(42) only: digits at 0-9, letters at 10-35, - . space $ / + % at 36-42.
-    ''' The shift symbols at 43-46 and start/stop at 47 have no character here and are reached only
-    ''' by index.
+    ''' ValidChars covers Encodings(0) to Encodings(42) only: digits at 0-9, letters at 10-35,
+    ''' - . space $ / + % at 36-42. The shift symbols at 43-46 and start/stop at 47 have no character
+    ''' here and are reached only by index.
     ''' </summary>
-    Public dl As String
+    Public ValidChars As String
     ''' <summary>
-    ''' Code93_Init fills dm(0) to dm(47); dm(48) stays Nothing, as does every entry until
-    ''' Code93_Init runs.
+    ''' Code93_Init fills Encodings(0) to Encodings(47); Encodings(48) stays Nothing, as does every
+    ''' entry until Code93_Init runs.
     ''' </summary>
-    Public dm(48) As String
+    Public Encodings(48) As String
 
     ''' <summary>
     ''' Each pattern is nine modules, 1 for bar and 0 for space, starting with a bar and ending with
     ''' a space, with three bars and three spaces per symbol.
     ''' </summary>
     Public Sub Code93_Init()
-        dl = "0123456789ABCDEFGHIJKLMNOPQRSTUVWXYZ-. $/+%"
-        dm(0) = "100010100"
-        dm(1) = "101001000"
-        dm(2) = "101000100"
-        dm(3) = "101000010"
-        dm(4) = "100101000"
-        dm(5) = "100100100"
-        dm(6) = "100100010"
-        dm(7) = "101010000"
-        dm(8) = "100010010"
-        dm(9) = "100001010"
-        dm(10) = "110101000"
-        dm(11) = "110100100"
-        dm(12) = "110100010"
-        dm(13) = "110010100"
-        dm(14) = "110010010"
-        dm(15) = "110001010"
-        dm(16) = "101101000"
-        dm(17) = "101100100"
-        dm(18) = "101100010"
-        dm(19) = "100110100"
-        dm(20) = "100011010"
-        dm(21) = "101011000"
-        dm(22) = "101001100"
-        dm(23) = "101000110"
-        dm(24) = "100101100"
-        dm(25) = "100010110"
-        dm(26) = "110110100"
-        dm(27) = "110110010"
-        dm(28) = "110101100"
-        dm(29) = "110100110"
-        dm(30) = "110010110"
-        dm(31) = "110011010"
-        dm(32) = "101101100"
-        dm(33) = "101100110"
-        dm(34) = "100110110"
-        dm(35) = "100111010"
-        dm(36) = "100101110"
-        dm(37) = "111010100"
-        dm(38) = "111010010"
-        dm(39) = "111001010"
-        dm(40) = "101101110"
-        dm(41) = "101110110"
-        dm(42) = "110101110"
+        ValidChars = "0123456789ABCDEFGHIJKLMNOPQRSTUVWXYZ-. $/+%"
+        Encodings(0) = "100010100"
+        Encodings(1) = "101001000"
+        Encodings(2) = "101000100"
+        Encodings(3) = "101000010"
+        Encodings(4) = "100101000"
+        Encodings(5) = "100100100"
+        Encodings(6) = "100100010"
+        Encodings(7) = "101010000"
+        Encodings(8) = "100010010"
+        Encodings(9) = "100001010"
+        Encodings(10) = "110101000"
+        Encodings(11) = "110100100"
+        Encodings(12) = "110100010"
+        Encodings(13) = "110010100"
+        Encodings(14) = "110010010"
+        Encodings(15) = "110001010"
+        Encodings(16) = "101101000"
+        Encodings(17) = "101100100"
+        Encodings(18) = "101100010"
+        Encodings(19) = "100110100"
+        Encodings(20) = "100011010"
+        Encodings(21) = "101011000"
+        Encodings(22) = "101001100"
+        Encodings(23) = "101000110"
+        Encodings(24) = "100101100"
+        Encodings(25) = "100010110"
+        Encodings(26) = "110110100"
+        Encodings(27) = "110110010"
+        Encodings(28) = "110101100"
+        Encodings(29) = "110100110"
+        Encodings(30) = "110010110"
+        Encodings(31) = "110011010"
+        Encodings(32) = "101101100"
+        Encodings(33) = "101100110"
+        Encodings(34) = "100110110"
+        Encodings(35) = "100111010"
+        Encodings(36) = "100101110"
+        Encodings(37) = "111010100"
+        Encodings(38) = "111010010"
+        Encodings(39) = "111001010"
+        Encodings(40) = "101101110"
+        Encodings(41) = "101110110"
+        Encodings(42) = "110101110"
         ' 43 to 46 are the shift symbols ($), (%), (/) and (+), separate from the plain $ / + % at
         ' 39, 40, 41 and 42.
-        dm(43) = "100100110"
-        dm(44) = "111011010"
-        dm(45) = "111010110"
-        dm(46) = "100110010"
+        Encodings(43) = "100100110"
+        Encodings(44) = "111011010"
+        Encodings(45) = "111010110"
+        Encodings(46) = "100110010"
         ' 47 is the start/stop symbol.
-        dm(47) = "101011110"
+        Encodings(47) = "101011110"
     End Sub
 
     ''' <summary>
@@ -81,8 +81,8 @@ Module Code93
     ''' <param name="aw">Value Pair of Real One</param>
     ''' <param name="ey">Second Value needed</param>
     Public Sub Code93Extended_Split(ByVal ASCII As Integer, ByRef aw As Integer, ByRef ey As Integer)
-        ' Unlike Code39Extended_Split, aw and ey are indices into dm, not character codes, because
-        ' the shift symbols 43-46 have no entry in dl. ey = -1 means only aw is drawn. Example:
+        ' Unlike Code39Extended_Split, aw and ey are indices into Encodings, not character codes, because
+        ' the shift symbols 43-46 have no entry in ValidChars. ey = -1 means only aw is drawn. Example:
         ' "a" (97) gives 46 and 10, the (+) shift then A; NUL gives 44 and 30, (%)U; "7" (55)
         ' gives 7 and -1. A code outside 0 to 127 matches no case, so aw and ey keep the caller's
         ' values.
@@ -238,7 +238,7 @@ Module Code93
             Case 47
                 aw = 40
                 ey = -1
-            ' Digits and uppercase letters map to their own position in dl: code - 48 for digits,
+            ' Digits and uppercase letters map to their own position in ValidChars: code - 48 for digits,
             ' code - 55 for letters.
             Case 48
                 aw = 0

@@ -1,57 +1,57 @@
 Module Ean13
 
-    Public dn As String
-    Public dq(3, 10) As String
-    Public dp(10) As String
+    Public ValidChars As String
+    Public Encodings(3, 10) As String
+    Public Parity(10) As String
 
     Public Sub Ean13_Init()
-        dn = "0123456789"
+        ValidChars = "0123456789"
 
-        dq(0, 0) = "0001101"
-        dq(0, 1) = "0011001"
-        dq(0, 2) = "0010011"
-        dq(0, 3) = "0111101"
-        dq(0, 4) = "0100011"
-        dq(0, 5) = "0110001"
-        dq(0, 6) = "0101111"
-        dq(0, 7) = "0111011"
-        dq(0, 8) = "0110111"
-        dq(0, 9) = "0001011"
+        Encodings(0, 0) = "0001101"
+        Encodings(0, 1) = "0011001"
+        Encodings(0, 2) = "0010011"
+        Encodings(0, 3) = "0111101"
+        Encodings(0, 4) = "0100011"
+        Encodings(0, 5) = "0110001"
+        Encodings(0, 6) = "0101111"
+        Encodings(0, 7) = "0111011"
+        Encodings(0, 8) = "0110111"
+        Encodings(0, 9) = "0001011"
 
-        dq(1, 0) = "0100111"
-        dq(1, 1) = "0110011"
-        dq(1, 2) = "0011011"
-        dq(1, 3) = "0100001"
-        dq(1, 4) = "0011101"
-        dq(1, 5) = "0111001"
-        dq(1, 6) = "0000101"
-        dq(1, 7) = "0010001"
-        dq(1, 8) = "0001001"
-        dq(1, 9) = "0010111"
+        Encodings(1, 0) = "0100111"
+        Encodings(1, 1) = "0110011"
+        Encodings(1, 2) = "0011011"
+        Encodings(1, 3) = "0100001"
+        Encodings(1, 4) = "0011101"
+        Encodings(1, 5) = "0111001"
+        Encodings(1, 6) = "0000101"
+        Encodings(1, 7) = "0010001"
+        Encodings(1, 8) = "0001001"
+        Encodings(1, 9) = "0010111"
 
-        dq(2, 0) = "1110010"
-        dq(2, 1) = "1100110"
-        dq(2, 2) = "1101100"
-        dq(2, 3) = "1000010"
-        dq(2, 4) = "1011100"
-        dq(2, 5) = "1001110"
-        dq(2, 6) = "1010000"
-        dq(2, 7) = "1000100"
-        dq(2, 8) = "1001000"
-        dq(2, 9) = "1110100"
+        Encodings(2, 0) = "1110010"
+        Encodings(2, 1) = "1100110"
+        Encodings(2, 2) = "1101100"
+        Encodings(2, 3) = "1000010"
+        Encodings(2, 4) = "1011100"
+        Encodings(2, 5) = "1001110"
+        Encodings(2, 6) = "1010000"
+        Encodings(2, 7) = "1000100"
+        Encodings(2, 8) = "1001000"
+        Encodings(2, 9) = "1110100"
 
         ' The first digit selects the parity of the six left-hand digits: 0 picks row 0, 1 picks
         ' row 1.
-        dp(0) = "000000"
-        dp(1) = "001011"
-        dp(2) = "001101"
-        dp(3) = "001110"
-        dp(4) = "010011"
-        dp(5) = "011001"
-        dp(6) = "011100"
-        dp(7) = "010101"
-        dp(8) = "010110"
-        dp(9) = "011010"
+        Parity(0) = "000000"
+        Parity(1) = "001011"
+        Parity(2) = "001101"
+        Parity(3) = "001110"
+        Parity(4) = "010011"
+        Parity(5) = "011001"
+        Parity(6) = "011100"
+        Parity(7) = "010101"
+        Parity(8) = "010110"
+        Parity(9) = "011010"
     End Sub
 
     ''' <summary>
