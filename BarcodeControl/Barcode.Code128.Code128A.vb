@@ -3,11 +3,6 @@ Imports System.Drawing.Drawing2D
 Partial Public Class Barcode
     Inherits System.Windows.Forms.UserControl
 
-#Region "Variables"
-
-
-#End Region
-
 #Region "Draw Methods"
 
 #Region "Code 128"

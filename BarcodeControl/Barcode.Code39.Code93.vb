@@ -19,7 +19,7 @@ Partial Public Class Barcode
     ''' <summary>
     ''' Set by ShowStartStopChar: Code 39 prints its start and stop characters in the text.
     ''' </summary>
-    Private _showconvertedtext As Boolean
+    Private m_ShowStartStopChar As Boolean
 #End Region
 
 #Region " Code 39 "
@@ -190,9 +190,9 @@ Partial Public Class Barcode
 
         If m_ShowText Then
             ' Shows the data plus the check character, if any. The start and stop stars appear
-            ' only with _showconvertedtext.
+            ' only with m_ShowStartStopChar.
             shownText = ch & shownText
-            If _showconvertedtext Then
+            If m_ShowStartStopChar Then
                 shownText = "*" & shownText & "*"
             End If
             r.Width = width
@@ -385,7 +385,7 @@ Partial Public Class Barcode
             ' The text shows the original value, not expanded and not upper-cased, plus the check
             ' character, while the bars carry the expanded form.
             shownText = m_Text & ch
-            If _showconvertedtext Then
+            If m_ShowStartStopChar Then
                 shownText = "*" & shownText & "*"
             End If
             r.Width = width

@@ -570,25 +570,25 @@ Partial Public Class Barcode : Inherits System.Windows.Forms.UserControl
  End Sub
 
  Private Sub DrawQRCode(ByVal g As Graphics, ByVal areaWidth As Integer, ByVal areaHeight As Integer, ByVal ff As Integer)
-  Dim q1 As ErrorCorrectionLevel
+  Dim level As ErrorCorrectionLevel
   Dim s As Integer
 
-  q1 = ErrorCorrectionLevel.M
+  level = ErrorCorrectionLevel.M
   Select Case Me.m_ErrorCorrectionLevel
    Case QRCodeErrorCorrectionLevelEnum.L
-    q1 = ErrorCorrectionLevel.L
+    level = ErrorCorrectionLevel.L
    Case QRCodeErrorCorrectionLevelEnum.M
-    q1 = ErrorCorrectionLevel.M
+    level = ErrorCorrectionLevel.M
    Case QRCodeErrorCorrectionLevelEnum.Q
-    q1 = ErrorCorrectionLevel.Q
+    level = ErrorCorrectionLevel.Q
    Case QRCodeErrorCorrectionLevelEnum.H
-    q1 = ErrorCorrectionLevel.H
+    level = ErrorCorrectionLevel.H
   End Select
 
   ' The QR code is drawn square, using the smaller side of the area.
   s = CInt(IIf((areaWidth < areaHeight), areaWidth, areaHeight))
   Try
-   QRCodeWriter.encode(g, Me.m_Text, s, s, q1, Me.m_BarsColor, Me.m_BackgroundColor)
+   QRCodeWriter.encode(g, Me.m_Text, s, s, level, Me.m_BarsColor, Me.m_BackgroundColor)
   Catch ex As Exception
    g.DrawString("Invalid Code:" & vbLf & Me.m_Text, New Font(Me.m_Font.Name, Me.m_Font.SizeInPoints * ff / 100, Me.m_Font.Style), New SolidBrush(Me.m_BarsColor), 0, 0)
    Exit Sub

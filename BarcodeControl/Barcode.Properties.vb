@@ -158,9 +158,6 @@ Partial Public Class Barcode
     Dim m_SupplementTopGap As Single
     Dim m_LicenseKey As String = ""
 
-#Region "PDF417"
-#End Region
-
 #End Region
 
 #End Region
@@ -447,10 +444,10 @@ Partial Public Class Barcode
     <System.ComponentModel.DefaultValue(False), System.ComponentModel.Browsable(True), System.ComponentModel.Category("Appearance")> _
     Public Property ShowStartStopChar() As Boolean
         Get
-            Return _showconvertedtext
+            Return m_ShowStartStopChar
         End Get
         Set(ByVal value As Boolean)
-            _showconvertedtext = value
+            m_ShowStartStopChar = value
             Refresh()
         End Set
     End Property

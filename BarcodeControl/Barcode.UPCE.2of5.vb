@@ -5,11 +5,6 @@ Imports System.Drawing.Drawing2D
 Partial Public Class Barcode
     Inherits System.Windows.Forms.UserControl
 
-#Region "Lib variables"
-
-
-#End Region
-
     ''' <summary>
     ''' Draws a UPC-E symbol into width by height. Font sizes are multiplied by resolutionFactor /
     ''' 100, so 100 leaves them unchanged.
