@@ -19,7 +19,7 @@ Partial Public Class Barcode
         Dim ansiString As String = m_Text
 
         'Validation
-        Dim Value As New Drawing2D.GraphicsPath
+        Dim path As New Drawing2D.GraphicsPath
         Dim bOk As Boolean = True
         ' Only the first six characters are checked and drawn; anything after them is dropped.
         ' Length is tested before and after Trim so surrounding spaces cannot count toward the
@@ -93,10 +93,10 @@ Partial Public Class Barcode
         checknum = UPC.UPC_CheckDigit(binaryString)
 
         'Left Margin
-        Value.AddRectangle(New Rectangle(x, 0, barWidth, h0))
+        path.AddRectangle(New Rectangle(x, 0, barWidth, h0))
         x += 2 * barWidth
         'UL
-        Value.AddRectangle(New Rectangle(x, 0, barWidth, h0))
+        path.AddRectangle(New Rectangle(x, 0, barWidth, h0))
         x += barWidth
 
         'First group
@@ -108,7 +108,7 @@ Partial Public Class Barcode
             End If
             For j = 0 To 6
                 If CInt(binaryString.Substring(j, 1)) = 1 Then
-                    Value.AddRectangle(New Rectangle(x, 0, barWidth, h))
+                    path.AddRectangle(New Rectangle(x, 0, barWidth, h))
                 End If
                 x += barWidth
             Next
@@ -116,25 +116,25 @@ Partial Public Class Barcode
 
         'Central Margin
         x += barWidth
-        Value.AddRectangle(New Rectangle(x, 0, barWidth, h0))
+        path.AddRectangle(New Rectangle(x, 0, barWidth, h0))
         'UR
         x += 2 * barWidth
-        Value.AddRectangle(New Rectangle(x, 0, barWidth, h0))
+        path.AddRectangle(New Rectangle(x, 0, barWidth, h0))
 
         'Right group
         x += 2 * barWidth
-        Value.AddRectangle(New Rectangle(x, 0, barWidth, h0))
+        path.AddRectangle(New Rectangle(x, 0, barWidth, h0))
 
         'Converting
-        Dim bound As RectangleF = Value.GetBounds
+        Dim bound As RectangleF = path.GetBounds
         bound = New RectangleF(bound.X, bound.Y, bound.Width + 1, bound.Height)
         ' Maps the path bounds onto the strip between the two reserved digit columns, so the bars
         ' fill that width however barWidth was rounded.
-        Value.Transform(New Matrix(bound, New PointF() {New PointF(factor.Width, 0), New PointF(width - factor.Width, 0), New PointF(factor.Width, h0)}))
+        path.Transform(New Matrix(bound, New PointF() {New PointF(factor.Width, 0), New PointF(width - factor.Width, 0), New PointF(factor.Width, h0)}))
 
         g.SmoothingMode = Drawing2D.SmoothingMode.Default
-        g.FillPath(New SolidBrush(m_BarsColor), Value)
-        Value.Dispose()
+        g.FillPath(New SolidBrush(m_BarsColor), path)
+        path.Dispose()
 
         'Numerical text
         If m_ShowText Then
@@ -170,7 +170,7 @@ Partial Public Class Barcode
         Dim ansiString As String = m_Text
 
         'Validation
-        Dim Value As New Drawing2D.GraphicsPath
+        Dim path As New Drawing2D.GraphicsPath
         Dim bOk As Boolean = True
         ' Empty input is invalid; otherwise any length is accepted as long as every character is
         ' in Standard2of5.ValidChars.
@@ -282,7 +282,7 @@ Partial Public Class Barcode
 
         'UL
         For i = 0 To 7
-            If "11011010".Substring(i, 1) = "1" Then Value.AddRectangle(New Rectangle(x, 0, barWidth, h))
+            If "11011010".Substring(i, 1) = "1" Then path.AddRectangle(New Rectangle(x, 0, barWidth, h))
             x += barWidth
         Next i
 
@@ -292,7 +292,7 @@ Partial Public Class Barcode
             ' An empty parity entry adds no modules for that digit.
             If Standard2of5.Encodings(j).Length > 0 Then
                 For index = 0 To Standard2of5.Encodings(j).Length - 1
-                    If CInt(Standard2of5.Encodings(j).Substring(index, 1)) = 1 Then Value.AddRectangle(New Rectangle(x, 0, barWidth, h))
+                    If CInt(Standard2of5.Encodings(j).Substring(index, 1)) = 1 Then path.AddRectangle(New Rectangle(x, 0, barWidth, h))
                     x += barWidth
                 Next
             End If
@@ -300,19 +300,19 @@ Partial Public Class Barcode
 
         'UR
         For i = 0 To 6
-            If "1101011".Substring(i, 1) = "1" Then Value.AddRectangle(New Rectangle(x, 0, barWidth, h))
+            If "1101011".Substring(i, 1) = "1" Then path.AddRectangle(New Rectangle(x, 0, barWidth, h))
             x += barWidth
         Next
 
         'Converting
-        Dim bound As RectangleF = Value.GetBounds
+        Dim bound As RectangleF = path.GetBounds
         bound = New RectangleF(bound.X, bound.Y, bound.Width + 1, bound.Height)
         ' Stretches the path horizontally to width + 1 and places it from y down to y + h.
-        Value.Transform(New Matrix(bound, New PointF() {New PointF(0, y), New PointF(width + 1, y), New PointF(0, y + h)}))
+        path.Transform(New Matrix(bound, New PointF() {New PointF(0, y), New PointF(width + 1, y), New PointF(0, y + h)}))
 
         g.SmoothingMode = Drawing2D.SmoothingMode.Default
-        g.FillPath(New SolidBrush(m_BarsColor), Value)
-        Value.Dispose()
+        g.FillPath(New SolidBrush(m_BarsColor), path)
+        path.Dispose()
 
         'Numerical text
         If m_ShowText Then
@@ -348,7 +348,7 @@ Partial Public Class Barcode
         Dim e As New StringFormat
         Dim ansiString As String = m_Text
 
-        Dim Value As New Drawing2D.GraphicsPath
+        Dim path As New Drawing2D.GraphicsPath
         Dim bOk As Boolean = True
         If String.IsNullOrEmpty(ansiString) Then
             bOk = False
@@ -453,7 +453,7 @@ Partial Public Class Barcode
 
         'UL
         For i = 0 To 3
-            If "1010".Substring(i, 1) = "1" Then Value.AddRectangle(New Rectangle(x, 0, barWidth, h))
+            If "1010".Substring(i, 1) = "1" Then path.AddRectangle(New Rectangle(x, 0, barWidth, h))
             x += barWidth
         Next
 
@@ -476,10 +476,10 @@ Partial Public Class Barcode
                 ' with a bar.
                 If first Then
                     If newISBN.Substring(j, 1) = "N" Then
-                        Value.AddRectangle(New Rectangle(x, 0, barWidth, h))
+                        path.AddRectangle(New Rectangle(x, 0, barWidth, h))
                         x += barWidth
                     Else
-                        Value.AddRectangle(New Rectangle(x, 0, barWidth * 2, h))
+                        path.AddRectangle(New Rectangle(x, 0, barWidth * 2, h))
                         x += barWidth * 2
                     End If
                 Else
@@ -495,18 +495,18 @@ Partial Public Class Barcode
 
         'UR
         For i = 0 To 3
-            If "1101".Substring(i, 1) = "1" Then Value.AddRectangle(New Rectangle(x, 0, barWidth, h))
+            If "1101".Substring(i, 1) = "1" Then path.AddRectangle(New Rectangle(x, 0, barWidth, h))
             x += barWidth
         Next
 
         'Converting
-        Dim bound As RectangleF = Value.GetBounds
+        Dim bound As RectangleF = path.GetBounds
         bound = New RectangleF(bound.X, bound.Y, bound.Width + 1, bound.Height)
-        Value.Transform(New Matrix(bound, New PointF() {New PointF(0, y), New PointF(width + 1, y), New PointF(0, y + h)}))
+        path.Transform(New Matrix(bound, New PointF() {New PointF(0, y), New PointF(width + 1, y), New PointF(0, y + h)}))
 
         g.SmoothingMode = SmoothingMode.Default
-        g.FillPath(New SolidBrush(m_BarsColor), Value)
-        Value.Dispose()
+        g.FillPath(New SolidBrush(m_BarsColor), path)
+        path.Dispose()
 
         'Numerical text
         If m_ShowText Then
